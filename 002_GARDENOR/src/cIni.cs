@@ -1,0 +1,284 @@
+using System;
+using System.Collections;
+using System.Collections.Specialized;
+using System.Runtime.InteropServices;
+using System.Text;
+using Microsoft.VisualBasic;
+using Microsoft.VisualBasic.CompilerServices;
+
+namespace GARDENOR
+{
+    
+    public class cIni
+    {
+        [DllImport("kernel32.dll", SetLastError = true, CharSet = CharSet.Unicode)]
+        private static extern int GetPrivateProfileStringW(
+            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpApplicationName,
+            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpKeyName,
+            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpDefault,
+            StringBuilder lpReturnedString,
+            int nSize,
+            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpFileName);
+        [DllImport("kernel32.dll", SetLastError = true, CharSet = CharSet.Unicode)]
+        private static extern int WritePrivateProfileStringW(
+            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpApplicationName,
+            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpKeyName,
+            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpString,
+            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpFileName);
+
+        [DllImport("kernel32.dll", SetLastError = true, CharSet = CharSet.Unicode)]
+        private static extern int GetPrivateProfileIntW(
+            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpApplicationName,
+            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpKeyName,
+            int nDefault,
+            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpFileName);
+
+        [DllImport("kernel32.dll", SetLastError = true, CharSet = CharSet.Unicode)]
+        private static extern int WritePrivateProfileStringW(
+            int lpApplicationName,
+            int lpKeyName,
+            int lpString,
+            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpFileName);
+
+        [DllImport("kernel32.dll", SetLastError = true, CharSet = CharSet.Unicode)]
+        private static extern int WritePrivateProfileSectionW(
+            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpApplicationName,
+            int lpString,
+            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpFileName);
+
+        [DllImport("kernel32.dll", SetLastError = true, CharSet = CharSet.Unicode)]
+        private static extern int GetPrivateProfileSectionNamesW(
+            nint lpReturnedString,
+            int nSize,
+            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpFileName);
+
+        [DllImport("kernel32.dll", SetLastError = true, CharSet = CharSet.Unicode)]
+        private static extern int GetPrivateProfileSectionW(
+            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpAppName,
+            nint lpReturnedString,
+            int nSize,
+            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpFileName);
+
+
+        private string strFilename;
+        public bool UniCode;
+
+        public cIni(string Filename)
+        {
+            UniCode = true;
+            strFilename = Filename;
+        }
+
+        public string FileName
+        {
+            get
+            {
+                return strFilename;
+            }
+        }
+
+        // Returns an array of Strings representing the various sections present in an ini file
+        public string[] GetSections()
+        {
+            _ = new string[3];
+            ArrayList SectionArrayList;
+            int SectionCount;
+            nint SectAlloc;
+            int Ret;
+            string[] SectArray;
+
+            // ANSI = 65534
+            // Unicode = 131070
+
+            var SectBuilder = new StringBuilder(32767);
+            var mNemc = new NameValueCollection();
+
+            // Allocate the necessary memory
+            SectAlloc = Marshal.AllocHGlobal(65534);
+            // Get the sections
+            Ret = GetPrivateProfileSectionNamesW(SectAlloc, 32767, ref strFilename);
+            // Are there any sections?
+            if (Ret == 0)
+            {
+                Marshal.FreeHGlobal(SectAlloc);
+                return null;
+            }
+
+            // Copy the information from unmanaged to managed memory
+            int SectCounter = 0;
+            int LoopTo = Ret - 1;
+            for (int i = SectCounter; i <= LoopTo; i++)
+                SectBuilder.Append((char)Marshal.ReadInt16(SectAlloc, i * 2));
+            Marshal.FreeHGlobal(SectAlloc);
+
+            // Show parsed section names
+            // Each name finishes with a NULL character
+            // (a double NULL indicates the end)
+            // Remove the last NULL character from the
+            // output and split the items along the NULLs.
+            SectBuilder.Remove(SectBuilder.Length - 1, 1);
+            SectionArrayList = default;
+            SectionCount = 0;
+            SectionArrayList = new ArrayList();
+
+            string[] Lines = SectBuilder.ToString().Split(Convert.ToChar(0));
+            foreach (string Line in Lines)
+            {
+                var _Item = Line;
+                SectionCount += 1;
+            }
+
+            // No need to return Nothing if the split line contains no sections
+            SectArray = new string[SectionCount + 1];
+            SectionCount = 0;
+
+            string[] SectLines = SectBuilder.ToString().Split(Convert.ToChar(0));
+            foreach (string Line in SectLines)
+            {
+                var sect = Line;
+                if (!string.IsNullOrEmpty(sect))
+                {
+                    SectArray[SectionCount] = sect;
+                    SectionCount += 1;
+                }
+            }
+
+            return SectArray;
+        }
+
+
+        private string MakeUnicode(string instr)
+        {
+            byte[] rawBytes = Encoding.Default.GetBytes(instr);
+            byte[] buildBytes = Encoding.Convert(Encoding.Default, Encoding.Unicode, rawBytes);
+            string ReturnStr = Encoding.ASCII.GetString(buildBytes);
+            return instr;
+        }
+
+        public string GetString(string Section, string Key, string Default)
+        {
+            int retVal = 0;
+            var Buffer = new StringBuilder(256);
+
+            string strValue = "";
+
+            retVal = GetPrivateProfileStringW(ref Section, ref Key, ref Default, Buffer, Buffer.Capacity, ref strFilename);
+            if (retVal > 0)
+            {
+                strValue = Strings.Left(Buffer.ToString(), retVal);
+            }
+
+            return strValue;
+        }
+
+        public int GetInteger(string Section, string Key, int Default)
+        {
+            return GetPrivateProfileIntW(ref Section, ref Key, Default, ref strFilename);
+        }
+
+        public bool GetBoolean(string Section, string Key, bool Default)
+        {
+            return !(GetPrivateProfileIntW(ref Section, ref Key, -(Default ? 1 : 0), ref strFilename) == 0);
+        }
+
+        public void WriteString(string Section, string Key, string Value)
+        {
+            WritePrivateProfileStringW(ref Section, ref Key, ref Value, ref strFilename);
+            Flush();
+        }
+
+        public void WriteInteger(string Section, string Key, int Value)
+        {
+            WriteString(Section, Key, Conversions.ToString(Value));
+            Flush();
+        }
+
+        public void WriteBoolean(string Section, string Key, bool Value)
+        {
+            WriteString(Section, Key, Conversions.ToString(-(Value ? 1 : 0)));
+            Flush();
+        }
+
+        private void Flush()
+        {
+            WritePrivateProfileStringW(0, 0, 0, ref strFilename);
+        }
+
+        public void EraseSection(string Section)
+        {
+            WritePrivateProfileSectionW(ref Section, Conversions.ToInteger(null), ref strFilename);
+        }
+
+        public string[,] GetSection(string Section)
+        {
+            _ = new string[3];
+            nint SectAlloc;
+            int Ret;
+
+            // ANSI = 65534
+            // Unicode = 131070
+
+            var SectBuilder = new StringBuilder(32767);
+            var mNemc = new NameValueCollection();
+
+            // Allocate the necessary memory
+            SectAlloc = Marshal.AllocHGlobal(65534);
+            // Get the section entries
+            Ret = GetPrivateProfileSectionW(ref Section, SectAlloc, 32767, ref strFilename);
+
+            // Copy the information from unmanaged to managed memory
+            int SectCounter = 0;
+            int LoopTo = Ret - 1;
+            for (int i = SectCounter; i <= LoopTo; i++)
+                SectBuilder.Append((char)Marshal.ReadInt16(SectAlloc, i * 2));
+            Marshal.FreeHGlobal(SectAlloc);
+
+            // Show parsed keys and values
+            // Each name finishes with a NULL character
+            // (a double NULL indicates the end)
+            // Remove the last NULL character from the
+            // output and split the items along the NULLs.
+            if (SectBuilder.Length > 0)
+            {
+                SectBuilder.Remove(SectBuilder.Length - 1, 1);
+                var keyArrayList = default(ArrayList);
+                int equalSignPos;
+                int entryCount = 0;
+                keyArrayList = new ArrayList();
+
+                // Count the number of lines
+                string[] keyLines = SectBuilder.ToString().Split(Convert.ToChar(0));
+                foreach (string keyLine in keyLines)
+                {
+                    string _Item = keyLine;
+                    entryCount += 1;
+                }
+
+                string[,] keyArray = new string[entryCount + 1, 2];
+                entryCount = 0;
+
+
+                // Assign the entries in the Lines array to the 2D array
+                string[] Lines = SectBuilder.ToString().Split(Convert.ToChar(0));
+                foreach (string line in Lines)
+                {
+                    equalSignPos = line.IndexOf("=");
+                    if (equalSignPos > -1)
+                    {
+                        string key = line.Substring(0, equalSignPos);
+                        string value = line.Substring(equalSignPos + 1);
+                        keyArray[entryCount, 0] = key;
+                        keyArray[entryCount, 1] = value;
+                        entryCount += 1;
+                    }
+                }
+
+                return keyArray;
+            }
+            else
+            {
+                return null;
+            }
+        }
+    }
+}

@@ -1,0 +1,532 @@
+using System;
+using System.Collections;
+using System.Drawing;
+using System.IO;
+using System.Runtime.CompilerServices;
+using System.Windows.Forms;
+using Microsoft.VisualBasic;
+using Microsoft.VisualBasic.CompilerServices;
+
+namespace GARDENOR
+{
+    // System types which can be selected for saving/loading settings
+    // The settings only have a literal mapping to an ini file
+    public class cSettings
+    {
+        // Settings file
+        private string mPath;
+        // Type of settings
+        private SettingsType mType = 0;
+        private bool _unicode;
+
+        // Types of settings
+        public enum SettingsType
+        {
+            // INI files
+            Ini = 0,
+            // Windows registry
+            Registry = 1,
+            // XML files
+            Xml = 2,
+            // Database
+            DB = 3
+        }
+
+        public cSettings(string sPath = "")
+        {
+            // Empty path -> init with default value
+            if (string.IsNullOrEmpty(sPath))
+            {
+                mPath = "1234";
+            }
+            else
+            {
+                mPath = sPath;
+            }
+        }
+
+        // @ Use unicode (WritePrivateProfileStringW, GetPrivateProfileStringW)
+        public bool Unicode
+        {
+            get
+            {
+                return _unicode;
+            }
+
+            set
+            {
+                _unicode = value;
+            }
+        }
+
+        // Set type of settings as in the Enum above
+        public SettingsType SetType
+        {
+            get
+            {
+                return mType;
+            }
+
+            set
+            {
+                mType = value;
+            }
+        }
+
+        // Settings path
+        public string Path
+        {
+            get
+            {
+                return mPath;
+            }
+
+            set
+            {
+                mPath = value;
+            }
+        }
+
+        // Write a string
+        public bool WriteString(string sSection, string sParameter, string sValue)
+        {
+            switch (mType)
+            {
+                case SettingsType.Ini:
+                    {
+                        var ini = new cIni(mPath);
+                        ini.WriteString(sSection, sParameter, sValue);
+                        break;
+                    }
+            }
+
+            return true;
+        }
+
+        // Write an integer
+        public bool WriteInteger(string sSection, string sParameter, int sValue)
+        {
+            switch (mType)
+            {
+                case SettingsType.Ini:
+                    {
+                        var ini = new cIni(mPath);
+                        ini.WriteInteger(sSection, sParameter, sValue);
+                        break;
+                    }
+            }
+
+            return true;
+        }
+
+        // Write a bool
+        public bool WriteBool(string sSection, string sParameter, bool sValue)
+        {
+            switch (mType)
+            {
+                case SettingsType.Ini:
+                    {
+                        var ini = new cIni(mPath);
+                        ini.WriteBoolean(sSection, sParameter, sValue);
+                        break;
+                    }
+            }
+
+            return true;
+        }
+
+        // Read a string
+        public string ReadString(string sSection, string sParameter, string sDefault = "")
+        {
+            switch (mType)
+            {
+                case SettingsType.Ini:
+                    {
+                        var ini = new cIni(mPath);
+                        ini.UniCode = Unicode;
+                        return ini.GetString(sSection, sParameter, sDefault);
+                    }
+
+                default:
+                    {
+                        return sDefault;
+                    }
+            }
+        }
+
+        // Read an integer
+        public int ReadInteger(string sSection, string sParameter, int iDefault = 0)
+        {
+            switch (mType)
+            {
+                case SettingsType.Ini:
+                    {
+                        var ini = new cIni(mPath);
+                        return ini.GetInteger(sSection, sParameter, iDefault);
+                    }
+
+                default:
+                    {
+                        return iDefault;
+                    }
+            }
+        }
+
+        // Read a bool
+        public bool ReadBool(string sSection, string sParameter, bool bDefault = false)
+        {
+            switch (mType)
+            {
+                case SettingsType.Ini:
+                    {
+                        var ini = new cIni(mPath);
+                        return ini.GetInteger(sSection, sParameter, -(bDefault ? 1 : 0)) != 0;
+                    }
+
+                default:
+                    {
+                        return bDefault;
+                    }
+            }
+        }
+
+        // Read a section
+        public string[,] ReadSection(string sSection)
+        {
+            var ini = new cIni(mPath);
+            return ini.GetSection(sSection);
+        }
+
+        // Read sections
+        public string[] ReadSections()
+        {
+            var ini = new cIni(mPath);
+            return (string[])new ArrayList(ini.GetSections()).ToArray(typeof(string));
+        }
+
+        // Read general setting
+        public string Setting(string sSetting, string sDefault)
+        {
+            return ReadString("General", sSetting, sDefault);
+        }
+
+        // Read general setting
+        public bool Setting(string sSetting, bool bDefault)
+        {
+            return ReadBool("General", sSetting, bDefault);
+        }
+
+        // Load a setting from the ini file into a control
+        public bool LoadSetting(string sSetting, object oControl, string sSection, bool sDefault)
+        {
+            bool LoadSetting = default;
+            try
+            {
+                // We check (in order) vor VB6-like values, .NET-like values
+                switch (oControl)
+                {
+                    // Checkbox
+                    case CheckBox:
+                        {
+                            ((CheckBox)oControl).Checked = ReadBool(sSection, sSetting, sDefault);
+                            break;
+                        }
+
+                    case DevComponents.DotNetBar.Controls.CheckBoxX:
+                        {
+                            ((DevComponents.DotNetBar.Controls.CheckBoxX)oControl).Checked = ReadBool(sSection, sSetting, sDefault);
+                            break;
+                        }
+
+                    // RadioButton
+                    case RadioButton:
+                        {
+                            ((RadioButton)oControl).Checked = ReadBool(sSection, sSetting, sDefault);
+                            break;
+                        }
+                }
+            }
+            catch (Exception)
+            {
+            }
+
+            return LoadSetting;
+        }
+
+        // Load a setting from the ini file into a control (Section = General, no default)
+        public bool LoadSetting(string sSetting, object oControl)
+        {
+            return LoadSetting(sSetting, RuntimeHelpers.GetObjectValue(oControl), "General", "");
+        }
+
+        // Load a setting from the ini file into a control (Section = General)
+        public bool LoadSetting(string sSetting, object oControl, string sDefault)
+        {
+            return LoadSetting(sSetting, RuntimeHelpers.GetObjectValue(oControl), "General", sDefault);
+        }
+
+
+        // Load a setting from the ini file into a control (Section = General, Default as bool)
+        public bool LoadSetting(string sSetting, object oControl, bool bDefault)
+        {
+            return LoadSetting(sSetting, RuntimeHelpers.GetObjectValue(oControl), "General", Conversions.ToString(bDefault));
+        }
+
+        // Load a setting from the ini file into a control
+        public bool LoadSetting(string sSetting, object oControl, string sSection, string sDefault)
+        {
+            bool LoadSetting = default;
+            if (Information.IsArray(RuntimeHelpers.GetObjectValue(oControl)))
+            {
+                return LoadSetting;
+            }
+
+            try
+            {
+                // We check (in order) vor VB6-like values, .NET-like values
+                switch (oControl)
+                {
+                    // @ Form (title)
+                    case Form:
+                        {
+                            ((Form)oControl).Text = ReadString(sSection, sSetting, sDefault);
+                            break;
+                        }
+
+                    // @ ToolStripMenuItem (checked)
+                    case ToolStripMenuItem:
+                        {
+                            ((ToolStripMenuItem)oControl).Checked = ReadBool(sSection, sSetting, false);
+                            break;
+                        }
+
+                    // @ Button (caption)
+                    case Button:
+                        {
+                            ((Button)oControl).Text = ReadString(sSection, sSetting, sDefault);
+                            break;
+                        }
+
+                    // @ Label (caption)
+                    case Label:
+                        {
+                            ((Label)oControl).Text = ReadString(sSection, sSetting, sDefault);
+                            break;
+                        }
+
+                    // @ TextBox (caption)
+                    case TextBox:
+                        {
+                            ((TextBox)oControl).Text = ReadString(sSection, sSetting, sDefault);
+                            break;
+                        }
+
+                    // Checkbox
+                    case CheckBox:
+                        {
+                            if (string.IsNullOrEmpty(sDefault))
+                            {
+                                sDefault = "0";
+                            }
+
+                            ((CheckBox)oControl).Checked = ReadBool(sSection, sSetting, Conversions.ToBoolean(sDefault));
+                            break;
+                        }
+
+                    // RadioButton
+                    case RadioButton:
+                        {
+                            if (string.IsNullOrEmpty(sDefault))
+                            {
+                                sDefault = "0";
+                            }
+
+                            ((RadioButton)oControl).Checked = ReadBool(sSection, sSetting, Conversions.ToBoolean(sDefault));
+                            break;
+                        }
+
+                    // @ ComboBox (text)
+                    case ComboBox:
+                        {
+                            string sValue = ReadString(sSection, sSetting, sDefault);
+                            var mCB = (ComboBox)oControl;
+                            if (cSettings.SelectInCombo(ref mCB, sValue))
+                                break;
+                            ((ComboBox)oControl).Text = ReadString(sSection, sSetting, sDefault);
+                            break;
+                        }
+
+                    // @ FontDialog
+                    case FontDialog:
+                        {
+                            string fontName = ReadString(sSection, sSetting + ".Name", "Arial");
+                            int fontSize = ReadInteger(sSection, sSetting + ".Size", 7);
+                            ((FontDialog)oControl).Font = new Font(fontName, fontSize);
+                            break;
+                        }
+                }
+            }
+            catch (Exception)
+            {
+            }
+
+            return LoadSetting;
+        }
+
+        // Save a setting from a control to the ini file
+        public bool SaveSetting(string sSetting, object oControl, string sSection = "General")
+        {
+            if (Information.IsArray(RuntimeHelpers.GetObjectValue(oControl)))
+            {
+                // Arrays are skipped
+            }
+            // @ Form (title)
+            else if (oControl is Form)
+            {
+                WriteString(sSection, sSetting, ((Form)oControl).Text);
+            }
+            // @ ToolStripMenuItem (checked)
+            else if (oControl is ToolStripMenuItem)
+            {
+                WriteBool(sSection, sSetting, ((ToolStripMenuItem)oControl).Checked);
+            }
+            // @ Button (caption)
+            else if (oControl is Button)
+            {
+                WriteString(sSection, sSetting, ((Button)oControl).Text);
+            }
+            // @ Label (caption)
+            else if (oControl is Label)
+            {
+                WriteString(sSection, sSetting, ((Label)oControl).Text);
+            }
+            // @ TextBox (caption)
+            else if (oControl is TextBox)
+            {
+                WriteString(sSection, sSetting, ((TextBox)oControl).Text);
+            }
+            // @ ComboBox (text)
+            else if (oControl is ComboBox)
+            {
+                WriteString(sSection, sSetting, ((ComboBox)oControl).Text);
+            }
+            // Checkbox
+            else if (oControl is CheckBox)
+            {
+                WriteBool(sSection, sSetting, ((CheckBox)oControl).Checked);
+            }
+            else if (oControl is DevComponents.DotNetBar.Controls.CheckBoxX)
+            {
+                WriteBool(sSection, sSetting, ((DevComponents.DotNetBar.Controls.CheckBoxX)oControl).Checked);
+            }
+            // RadioButton
+            else if (oControl is RadioButton)
+            {
+                WriteBool(sSection, sSetting, ((RadioButton)oControl).Checked);
+            }
+            // FontDialog
+            else if (oControl is FontDialog)
+            {
+                WriteString(sSection, sSetting + ".Name", ((FontDialog)oControl).Font.Name);
+                WriteInteger(sSection, sSetting + ".Size", checked((int)Math.Round(((FontDialog)oControl).Font.Size)));
+            }
+
+            bool SaveSetting = default;
+            return SaveSetting;
+        }
+
+        // Load a caption from the ini file into a control
+        public bool LoadCaption(string sSetting, object oControl, string sSection = "General", string sDefault = "")
+        {
+            bool LoadCaption = default;
+
+            // TreeView
+            if (oControl is TreeView)
+            {
+                // TreeView is different than others - there are node items (for each subnode)
+                foreach (TreeNode mNode in ((TreeView)oControl).Nodes)
+                    mNode.Text = ReadString(sSection, sSetting + ".Item." + Conversions.ToString(mNode.Index), mNode.Text);
+            }
+            // ListView
+            else if (oControl is ListView)
+            {
+                // ListView is different than others - there are column items (for headers)
+                foreach (ColumnHeader mColumn in ((ListView)oControl).Columns)
+                    mColumn.Text = ReadString(sSection, sSetting + ".Header" + Conversions.ToString(mColumn.Index), mColumn.Text);
+            }
+            // @ ComboBox (items + text)
+            else if (oControl is ComboBox)
+            {
+                ((ComboBox)oControl).Text = ReadString(sSection, sSetting, sDefault);
+                int Lim = ((ComboBox)oControl).Items.Count - 1;
+                for (int i = 0, loopTo = Lim; i <= loopTo; i++)
+                    ((ComboBox)oControl).Items[i] = ReadString(sSection, sSetting + ".Item." + Conversions.ToString(i), ((ComboBox)oControl).Items[i].ToString());
+            }
+            // UI (items)
+            else
+            {
+                // UI
+                switch (oControl)
+                {
+                    // @ ToolStripItem (text)
+                    case ToolStripItem:
+                        {
+                            ((ToolStripItem)oControl).Text = ReadString(sSection, sSetting, sDefault);
+                            break;
+                        }
+
+                    // GroupBox (caption)
+                    case GroupBox:
+                        {
+                            ((GroupBox)oControl).Text = ReadString(sSection, sSetting, sDefault);
+                            break;
+                        }
+
+                    // Checkbox (caption)
+                    case CheckBox:
+                        {
+                            ((CheckBox)oControl).Text = ReadString(sSection, sSetting, sDefault);
+                            break;
+                        }
+
+                    // RadioButton (caption)
+                    case RadioButton:
+                        {
+                            ((RadioButton)oControl).Text = ReadString(sSection, sSetting, sDefault);
+                            break;
+                        }
+
+                    // Panel (caption)
+                    case Panel:
+                        {
+                            ((Panel)oControl).Text = ReadString(sSection, sSetting, sDefault);
+                            break;
+                        }
+
+                    default:
+                        {
+                            // Otherwise, let the variant version do the job
+                            LoadSetting(sSetting, RuntimeHelpers.GetObjectValue(oControl), sSection, sDefault);
+                            break;
+                        }
+                }
+            }
+
+            return LoadCaption;
+        }
+
+        public static bool SelectInCombo(ref ComboBox c, string s)
+        {
+            foreach (object Item in c.Items)
+            {
+                var mValue = RuntimeHelpers.GetObjectValue(Item);
+                if (mValue.ToString().ToUpper() == s.ToUpper())
+                {
+                    c.SelectedItem = RuntimeHelpers.GetObjectValue(mValue);
+                    return true; // The item was found; select it and get out.
+                }
+            }
+            return false; // No match
+        }
+    }
+}
