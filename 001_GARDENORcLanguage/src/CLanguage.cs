@@ -5,7 +5,6 @@ using System.Windows.Forms;
 using System.IO;
 using System.Reflection;
 
-using Settings;
 using DevComponents.DotNetBar;
 
 using Microsoft.VisualBasic;
@@ -708,7 +707,7 @@ namespace GARDENOR.cLanguage
         /// </summary>
         /// <param name="sIdentifier"></param>
         /// <returns></returns>
-        public string GetText(string sIdentifier, string sDefault)
+        public string GetText(string sIdentifier = "", string sDefault = "")
         {
             return GetText(a.y(-1146514524), sIdentifier, sDefault);
         }

@@ -14,13 +14,13 @@ Public Class frmView
     ''' them.
     ''' </summary>
     Private Sub frmView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim l As String = SystemMgr.Settings.ReadString("Global", "Language", String.Empty)
+        Dim l As String = frmMain.Settings.ReadString("Global", "Language", String.Empty)
         ' An empty or English language setting skips translation and keeps the designer's English
         ' texts.
         If l <> String.Empty And l.ToLower <> "english" Then
             Language.LanguageFile(Path.GetDirectoryName(Application.ExecutablePath) & "\Languages\" & l & ".xml")
             Language.Translate(Me)
-            l = SystemMgr.Settings.ReadString("Global", "PrintLanguage", String.Empty)
+            l = frmMain.Settings.ReadString("Global", "PrintLanguage", String.Empty)
         End If
         MazFileView.ViewLanguage = PreviewLanguage
         MazFileView.ViewInch = Inch
@@ -36,10 +36,10 @@ Public Class frmView
         MazFileView.DisplayTitle = FileComment
         MazFileView.DisplayFooter = OrgFilename
         MazFileView.MazakType = MazakType
-        MazFileView.ShowInch = SystemMgr.CurrentMachine.ReadBool("Global", "ViewInch", True)
-        MazFileView.ShowChop = SystemMgr.CurrentMachine.ReadBool("Global", "ViewChop", True)
-        If SystemMgr.CurrentMachine.ReadBool("Global", "UseCustomFont", False) Then
-            MazFileView.OpenFont = New Font(SystemMgr.CurrentMachine.ReadString("Global", "CustomFontName", "Arial"), SystemMgr.CurrentMachine.ReadInteger("Global", "CustomFontSize", 8))
+        MazFileView.ShowInch = frmMain.CurrentMachine.ReadBool("Global", "ViewInch", True)
+        MazFileView.ShowChop = frmMain.CurrentMachine.ReadBool("Global", "ViewChop", True)
+        If frmMain.CurrentMachine.ReadBool("Global", "UseCustomFont", False) Then
+            MazFileView.OpenFont = New Font(frmMain.CurrentMachine.ReadString("Global", "CustomFontName", "Arial"), frmMain.CurrentMachine.ReadInteger("Global", "CustomFontSize", 8))
         End If
 
         MazFileView.DoOpen()
