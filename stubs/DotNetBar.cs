@@ -78,16 +78,16 @@ namespace DevComponents.DotNetBar
 
     public class BaseItem : Component
     {
-        string text = "";
+        string name = "", text = "";
         bool enabled = true, visible = true;
         Control view;
         readonly SubItemsCollection subItems;
 
-        public BaseItem() { subItems = new SubItemsCollection(this); Name = ""; }
+        public BaseItem() { subItems = new SubItemsCollection(this); }
 
         internal SubItemsCollection Parent;
 
-        public string Name { get; set; }
+        public string Name { get { return name; } set { name = value ?? ""; Changed(); } }
         public virtual string Text { get { return text; } set { text = value ?? ""; Changed(); } }
         public bool Enabled { get { return enabled; } set { enabled = value; Changed(); } }
         public bool Visible { get { return visible; } set { visible = value; Changed(); } }
@@ -136,11 +136,10 @@ namespace DevComponents.DotNetBar
         public Image Image { get { return image; } set { image = value; Changed(); } }
         public eButtonStyle ButtonStyle { get; set; }
         public int ImagePaddingHorizontal { get; set; }
-        public bool Checked { get; set; }
 
         protected override Control CreateView()
         {
-            Button b = new Button { AutoSize = true, TextImageRelation = TextImageRelation.ImageBeforeText };
+            Button b = new Button { AutoSize = true, AutoSizeMode = AutoSizeMode.GrowAndShrink, Margin = new Padding(1), TextImageRelation = TextImageRelation.ImageBeforeText };
             b.Click += delegate { RaiseClick(); };
             return b;
         }
@@ -191,12 +190,12 @@ namespace DevComponents.DotNetBar
         public BaseItem MenuBox { get { return menu; } }
     }
 
-    // ---- bars: their items shown as controls in a row ----
+    // ---- bars: their items shown as controls, in columns that wrap ----
     public class Bar : FlowLayoutPanel, IItemHost
     {
         readonly SubItemsCollection items;
         readonly List<Control> shown = new List<Control>();
-        public Bar() { items = new SubItemsCollection(this); WrapContents = false; }
+        public Bar() { items = new SubItemsCollection(this); FlowDirection = FlowDirection.TopDown; }
         public SubItemsCollection Items { get { return items; } }
 
         static void Flatten(SubItemsCollection list, List<Control> into)
@@ -276,12 +275,12 @@ namespace DevComponents.DotNetBar
 
         internal abstract Control PanelOf(BaseItem tab);
 
-        public int SelectedTabIndex { get { return selectedIndex; } set { selectedIndex = value; Sync(true); } }
+        public int SelectedTabIndex { get { return selectedIndex; } set { selectedIndex = value; Sync(); } }
         public Font SelectedTabFont { get; set; }
-        public bool TabsVisible { get { return tabsVisible; } set { tabsVisible = value; Sync(true); } }
+        public bool TabsVisible { get { return tabsVisible; } set { tabsVisible = value; Sync(); } }
 
         public void BeginInit() { }
-        public void EndInit() { Sync(true); }
+        public void EndInit() { Sync(); }
 
         BaseItem Selected
         {
@@ -294,9 +293,9 @@ namespace DevComponents.DotNetBar
             }
         }
 
-        void IItemHost.ItemsChanged(bool structure) { Sync(structure); }
+        void IItemHost.ItemsChanged(bool structure) { Sync(); }
 
-        void Sync(bool layout)
+        void Sync()
         {
             BaseItem sel = Selected;
             foreach (BaseItem t in tabs)
@@ -304,11 +303,11 @@ namespace DevComponents.DotNetBar
                 Control p = PanelOf(t);
                 if (p != null) p.Visible = t == sel;
             }
-            if (layout) PerformLayout();
+            PerformLayout();
             Invalidate();
         }
 
-        protected override void OnControlAdded(ControlEventArgs e) { base.OnControlAdded(e); Sync(true); }
+        protected override void OnControlAdded(ControlEventArgs e) { base.OnControlAdded(e); Sync(); }
 
         Font FontOf(BaseItem t)
         {
@@ -363,7 +362,7 @@ namespace DevComponents.DotNetBar
                 if (kv.Key == sel) e.Graphics.FillRectangle(SystemBrushes.Window, r);
                 e.Graphics.DrawRectangle(SystemPens.ControlDark, r.X, r.Y, r.Width - 1, r.Height - 1);
                 TextRenderer.DrawText(e.Graphics, kv.Key.Text, FontOf(kv.Key), r,
-                    kv.Key.ShownEnabled ? ForeColor : SystemColors.GrayText, TextFormatFlags.HorizontalCenter | TextFormatFlags.VerticalCenter);
+                    Enabled && kv.Key.ShownEnabled ? ForeColor : SystemColors.GrayText, TextFormatFlags.HorizontalCenter | TextFormatFlags.VerticalCenter);
             }
         }
 
@@ -508,7 +507,6 @@ namespace DevComponents.DotNetBar
     // ---- components ----
     public class StyleManager : Component
     {
-        public StyleManager() { }
         public StyleManager(IContainer container) { container.Add(this); }
         public eStyle ManagerStyle { get; set; }
         public Metro.ColorTables.MetroColorGeneratorParameters MetroColorParameters { get; set; }
@@ -550,8 +548,6 @@ namespace DevComponents.DotNetBar.Metro.ColorTables
 {
     public class MetroColorGeneratorParameters
     {
-        public MetroColorGeneratorParameters(Color canvasColor, Color baseColor) { CanvasColor = canvasColor; BaseColor = baseColor; }
-        public Color CanvasColor { get; private set; }
-        public Color BaseColor { get; private set; }
+        public MetroColorGeneratorParameters(Color canvasColor, Color baseColor) { }
     }
 }

@@ -515,6 +515,111 @@ namespace GARDENOR
             return LoadCaption;
         }
 
+        // Load a caption from the ini file into a control, DotNetBar items and panels included
+        public bool LoadCaptionEx(string sSetting, object oControl, string sSection, string sDefault)
+        {
+            bool LoadCaptionEx = default;
+            switch (oControl)
+            {
+                // @ BaseItem (text)
+                case DevComponents.DotNetBar.BaseItem:
+                    {
+                        ((DevComponents.DotNetBar.BaseItem)oControl).Text = ReadString(sSection, sSetting, sDefault);
+                        break;
+                    }
+
+                // @ ExpandablePanel (title)
+                case DevComponents.DotNetBar.ExpandablePanel:
+                    {
+                        ((DevComponents.DotNetBar.ExpandablePanel)oControl).TitleText = ReadString(sSection, sSetting, sDefault);
+                        break;
+                    }
+
+                // @ TabControlPanel (tab text)
+                case DevComponents.DotNetBar.TabControlPanel:
+                    {
+                        ((DevComponents.DotNetBar.TabControlPanel)oControl).TabItem.Text = ReadString(sSection, sSetting, sDefault);
+                        break;
+                    }
+
+                // @ SuperTabControlPanel (tab text)
+                case DevComponents.DotNetBar.SuperTabControlPanel:
+                    {
+                        ((DevComponents.DotNetBar.SuperTabControlPanel)oControl).TabItem.Text = ReadString(sSection, sSetting, sDefault);
+                        break;
+                    }
+
+                default:
+                    {
+                        LoadCaption(sSetting, RuntimeHelpers.GetObjectValue(oControl), sSection, sDefault);
+                        break;
+                    }
+            }
+
+            return LoadCaptionEx;
+        }
+
+        // Save a caption from a control to the ini file (the mirror of LoadCaptionEx)
+        public bool SaveCaption(string sSetting, object oControl, string sSection)
+        {
+            // @ BaseItem (text)
+            if (oControl is DevComponents.DotNetBar.BaseItem)
+            {
+                WriteString(sSection, sSetting, ((DevComponents.DotNetBar.BaseItem)oControl).Text);
+            }
+            // @ ExpandablePanel (title)
+            else if (oControl is DevComponents.DotNetBar.ExpandablePanel)
+            {
+                WriteString(sSection, sSetting, ((DevComponents.DotNetBar.ExpandablePanel)oControl).TitleText);
+            }
+            // @ TabControlPanel (tab text)
+            else if (oControl is DevComponents.DotNetBar.TabControlPanel)
+            {
+                WriteString(sSection, sSetting, ((DevComponents.DotNetBar.TabControlPanel)oControl).TabItem.Text);
+            }
+            // @ SuperTabControlPanel (tab text)
+            else if (oControl is DevComponents.DotNetBar.SuperTabControlPanel)
+            {
+                WriteString(sSection, sSetting, ((DevComponents.DotNetBar.SuperTabControlPanel)oControl).TabItem.Text);
+            }
+            // TreeView (node items)
+            else if (oControl is TreeView)
+            {
+                foreach (TreeNode mNode in ((TreeView)oControl).Nodes)
+                    WriteString(sSection, sSetting + ".Item." + Conversions.ToString(mNode.Index), mNode.Text);
+            }
+            // ListView (column headers)
+            else if (oControl is ListView)
+            {
+                foreach (ColumnHeader mColumn in ((ListView)oControl).Columns)
+                    WriteString(sSection, sSetting + ".Header" + Conversions.ToString(mColumn.Index), mColumn.Text);
+            }
+            // @ ComboBox (items + text)
+            else if (oControl is ComboBox)
+            {
+                WriteString(sSection, sSetting, ((ComboBox)oControl).Text);
+                for (int i = 0, loopTo = ((ComboBox)oControl).Items.Count - 1; i <= loopTo; i++)
+                    WriteString(sSection, sSetting + ".Item." + Conversions.ToString(i), ((ComboBox)oControl).Items[i].ToString());
+            }
+            // @ ToolStripItem, GroupBox, CheckBox, RadioButton, Panel (caption)
+            else if (oControl is ToolStripItem)
+            {
+                WriteString(sSection, sSetting, ((ToolStripItem)oControl).Text);
+            }
+            else if (oControl is GroupBox || oControl is CheckBox || oControl is RadioButton || oControl is Panel)
+            {
+                WriteString(sSection, sSetting, ((Control)oControl).Text);
+            }
+            // Otherwise, let the variant version do the job
+            else
+            {
+                SaveSetting(sSetting, RuntimeHelpers.GetObjectValue(oControl), sSection);
+            }
+
+            bool SaveCaption = default;
+            return SaveCaption;
+        }
+
         public static bool SelectInCombo(ref ComboBox c, string s)
         {
             foreach (object Item in c.Items)

@@ -123,6 +123,351 @@ Partial Public NotInheritable Class FileBrowser
         Me.InitializeComponent()
     End Sub
 
+#Region "Public Members"
+
+    ' Extensions listed besides the machine's program extension held in _filter.
+    Private _extensions As String = String.Empty
+    Private sortorder As SortOrder = SortOrder.Ascending
+
+    ''' <summary>
+    ''' Stores the folder without listing it. Both separators are accepted, as frmMain joins paths
+    ''' with "".
+    ''' </summary>
+    Public Sub SetFolder(ByVal folder As String)
+        _folder = folder.Replace("\"c, IO.Path.DirectorySeparatorChar)
+        Dim trimmed As String = _folder.TrimEnd(IO.Path.DirectorySeparatorChar)
+        If trimmed <> String.Empty AndAlso Not trimmed.EndsWith(":") Then _folder = trimmed
+    End Sub
+
+    ''' <summary>
+    ''' The address box passes the typed folder on every key; it is listed by the next refresh.
+    ''' </summary>
+    Public Sub SetSelectPath(ByVal folder As String)
+        Me.SetFolder(folder)
+    End Sub
+
+    Public Sub SetRoot(ByVal folder As String)
+        Me.SetFolder(folder)
+        Me.RefreshFiles(False)
+    End Sub
+
+    Public ReadOnly Property RootPath() As String
+        Get
+            Return _folder
+        End Get
+    End Property
+
+    Public Function GetCurrentPath() As String
+        Return _folder
+    End Function
+
+    ''' <summary>
+    ''' The selected file's full path, as used by the machine commands.
+    ''' </summary>
+    Public ReadOnly Property CurrentPath() As String
+        Get
+            Return Me.SelectedFile()
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The machine's program extension (".nc", "*.nc" or "nc"; several may be separated by ";", ","
+    ''' or spaces). Applied by the next refresh.
+    ''' </summary>
+    Public Sub FileType(ByVal extension As String)
+        _filter = extension
+    End Sub
+
+    ''' <summary>
+    ''' Further extensions of the machine that are listed too, written as for FileType.
+    ''' </summary>
+    Public Sub Configure(ByVal extensions As String)
+        _extensions = extensions
+    End Sub
+
+    ''' <summary>
+    ''' Files can be dragged out of the list and dropped onto it.
+    ''' </summary>
+    Public Sub Configure(ByVal allowdragdrop As Boolean)
+        enableddragdrop = allowdragdrop
+        ListView1.AllowDrop = allowdragdrop
+    End Sub
+
+    Public Sub FileType(ByVal showall As Boolean)
+        Me.SetShowAllFiles(showall)
+    End Sub
+
+    Public Sub SetShowAllFiles(ByVal showall As Boolean)
+        showfiletypes = showall
+        Me.RefreshFiles(True)
+    End Sub
+
+    ''' <summary>
+    ''' The grid lines of the list.
+    ''' </summary>
+    Public Sub SelectedFile(ByVal showgrid As Boolean)
+        ListView1.GridLines = showgrid
+    End Sub
+
+    Public Sub SelectedFile(ByVal name As String)
+        Me.SelectFile(name)
+    End Sub
+
+    ''' <summary>
+    ''' Full path of the first selected file, or an empty string.
+    ''' </summary>
+    Public Function SelectedFile() As String
+        If ListView1.SelectedItems.Count = 0 Then Return String.Empty
+        Return IO.Path.Combine(_folder, ListView1.SelectedItems(0).Text)
+    End Function
+
+    ''' <summary>
+    ''' Kind of the selected file (a TransferMode name), None when nothing is selected.
+    ''' </summary>
+    Public Function FileType() As String
+        If ListView1.SelectedItems.Count = 0 Then Return LanguageSession.GetName(LanguageSession.TransferMode.None)
+        Return ListView1.SelectedItems(0).SubItems(3).Text
+    End Function
+
+    Public ReadOnly Property SelectedMode() As String
+        Get
+            Return Me.FileType()
+        End Get
+    End Property
+
+    Public Property Filename() As String
+        Get
+            Return currentfilename
+        End Get
+        Set(ByVal value As String)
+            Me.SelectFile(value)
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Selects the file of that name (a full path or a name) alone and remembers it, so a later
+    ''' refresh that keeps the selection selects it once it is listed.
+    ''' </summary>
+    Public Sub SelectFile(ByVal name As String)
+        name = NameOfPath(name)
+        For Each item As ListViewItem In ListView1.Items
+            item.Selected = String.Equals(item.Text, name, StringComparison.OrdinalIgnoreCase)
+            If item.Selected Then
+                item.Focused = True
+                item.EnsureVisible()
+            End If
+        Next
+        currentfilename = name
+    End Sub
+
+    Public Function SelectedFiles() As String()
+        Dim files As New List(Of String)
+        For Each item As ListViewItem In ListView1.SelectedItems
+            files.Add(IO.Path.Combine(_folder, item.Text))
+        Next
+        Return files.ToArray()
+    End Function
+
+    Public Function GetSelectedFilenames() As String()
+        Return Me.SelectedFiles()
+    End Function
+
+    Public Function SelectedCount() As Integer
+        Return ListView1.SelectedItems.Count
+    End Function
+
+    Public Function SelectedItem() As ListViewItem
+        If ListView1.SelectedItems.Count = 0 Then Return Nothing
+        Return ListView1.SelectedItems(0)
+    End Function
+
+    Public Function GetSelectedItem() As ListViewItem
+        Return Me.SelectedItem()
+    End Function
+
+    ''' <summary>
+    ''' Files of the folder changed on disk: it is listed again, keeping the selection only when
+    ''' asked.
+    ''' </summary>
+    Public Sub SetChanged(ByVal keepselection As Boolean)
+        Me.RefreshFiles(keepselection)
+    End Sub
+
+    Public Sub Reload(ByVal keepselection As Boolean)
+        Me.RefreshFiles(keepselection)
+    End Sub
+
+    Public Sub RefreshList()
+        Me.RefreshFiles(True)
+    End Sub
+
+    ''' <summary>
+    ''' Empties the list before a new folder is loaded.
+    ''' </summary>
+    Public Sub ClearFilters()
+        ListView1.Items.Clear()
+    End Sub
+
+    Public Sub ClearList()
+        ListView1.Items.Clear()
+        currentfilename = String.Empty
+    End Sub
+
+    ''' <summary>
+    ''' The list holds nothing to keep between runs: frmMain saves the options it passes in.
+    ''' </summary>
+    Public Sub SaveState()
+    End Sub
+
+    ''' <summary>
+    ''' Lists the folder's files that match the machine's extensions (every file while "show all"
+    ''' is on), sorted by the last clicked column. Without keepselection nothing stays selected.
+    ''' </summary>
+    Public Sub RefreshFiles(ByVal keepselection As Boolean)
+        Dim keep As New List(Of String)
+        If keepselection Then
+            For Each item As ListViewItem In ListView1.SelectedItems
+                keep.Add(item.Text.ToLower())
+            Next
+            keep.Add(LCase(currentfilename))
+        Else
+            currentfilename = String.Empty
+        End If
+        IsActive = True
+        pnlWait.Visible = True
+        pnlWait.Refresh()
+        ListView1.BeginUpdate()
+        ListView1.ListViewItemSorter = Nothing
+        ListView1.Items.Clear()
+        Try
+            If _folder <> String.Empty Then
+                For Each file As String In IO.Directory.GetFiles(_folder)
+                    Dim info As New IO.FileInfo(file)
+                    If showfiletypes OrElse IsListed(info.Name) Then
+                        Dim item As ListViewItem = ListView1.Items.Add(info.Name)
+                        item.SubItems.Add(info.Length.ToString())
+                        item.SubItems.Add(info.Extension.TrimStart("."c).ToUpper())
+                        item.SubItems.Add(LanguageSession.GetName(LanguageSession.DetectMode(file)))
+                        item.SubItems.Add(info.LastWriteTime.ToString())
+                        item.Selected = keep.Contains(info.Name.ToLower())
+                    End If
+                Next
+            End If
+        Catch ex As Exception
+            RaiseEvent MessageNotice(ex.Message)
+        Finally
+            Me.SortList()
+            ListView1.EndUpdate()
+            pnlWait.Visible = False
+            IsActive = False
+        End Try
+        RaiseEvent FolderLoaded(Me, EventArgs.Empty)
+        RaiseEvent ListViewSelectedItemChanged(Me, EventArgs.Empty)
+    End Sub
+
+    ''' <summary>
+    ''' Deletes the selected files and lists the folder again; a file that cannot be deleted is
+    ''' reported and the others are still deleted.
+    ''' </summary>
+    Public Sub DeleteSelectedFiles()
+        For Each file As String In Me.SelectedFiles()
+            Try
+                IO.File.Delete(file)
+            Catch ex As Exception
+                RaiseEvent MessageNotice(ex.Message)
+            End Try
+        Next
+        Me.RefreshFiles(False)
+    End Sub
+
+    Private Function IsListed(ByVal name As String) As Boolean
+        For Each pattern As String In (_filter & ";" & _extensions).Split(New Char() {";"c, ","c, " "c, "|"c}, StringSplitOptions.RemoveEmptyEntries)
+            If Not pattern.Contains("*") AndAlso Not pattern.Contains("?") Then pattern = "*." & pattern.TrimStart("."c)
+            If name.ToLower() Like pattern.ToLower() Then Return True
+        Next
+        Return False
+    End Function
+
+    Private Shared Function NameOfPath(ByVal path As String) As String
+        Return path.Substring(path.LastIndexOfAny(New Char() {"\"c, "/"c}) + 1)
+    End Function
+
+    ''' <summary>
+    ''' Names are put in number order when the current machine's numeric sort setting is on.
+    ''' </summary>
+    Private Sub SortList()
+        Dim main As frmMain = TryCast(Me.FindForm(), frmMain)
+        Dim numeric As Boolean = True
+        If main IsNot Nothing AndAlso main.CurrentMachine IsNot Nothing Then numeric = main.CurrentMachine.ReadBool(StringTable.GetString(-584140454), StringTable.GetString(-584158004), True)
+        Dim column As Integer = 0
+        If headerclickedevent IsNot Nothing Then column = headerclickedevent.Index
+        ListView1.ListViewItemSorter = New ColumnSorter(column, sortorder, numeric)
+    End Sub
+
+    Private Sub ListView1_ColumnClick(ByVal sender As Object, ByVal e As ColumnClickEventArgs) Handles ListView1.ColumnClick
+        If headerclickedevent Is ListView1.Columns(e.Column) AndAlso sortorder = SortOrder.Ascending Then
+            sortorder = SortOrder.Descending
+        Else
+            sortorder = SortOrder.Ascending
+        End If
+        headerclickedevent = ListView1.Columns(e.Column)
+        Me.SortList()
+    End Sub
+
+    Private Sub ListView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ListView1.SelectedIndexChanged
+        If IsActive Then Return
+        If ListView1.SelectedItems.Count > 0 Then
+            currentfilename = ListView1.SelectedItems(0).Text
+            RaiseEvent UserSelection(Me.SelectedFile())
+        End If
+        RaiseEvent ListViewSelectedItemChanged(Me, e)
+    End Sub
+
+    ''' <summary>
+    ''' Passes on the second press of a double click on a file (frmMain opens its viewer there).
+    ''' </summary>
+    Private Sub ListView1_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles ListView1.MouseDown
+        If e.Clicks > 1 AndAlso ListView1.GetItemAt(e.X, e.Y) IsNot Nothing Then RaiseEvent ListViewMouseDown(Me, e)
+    End Sub
+
+    ''' <summary>
+    ''' Drags the selected files out as a file drop list. While it lasts, ddfiles holds them, and
+    ''' drops back onto this list are not passed on.
+    ''' </summary>
+    Private Sub ListView1_ItemDrag(ByVal sender As Object, ByVal e As ItemDragEventArgs) Handles ListView1.ItemDrag
+        If Not enableddragdrop Then Return
+        ddfiles = Me.SelectedFiles()
+        Try
+            ListView1.DoDragDrop(New DataObject(DataFormats.FileDrop, ddfiles), DragDropEffects.Copy Or DragDropEffects.Move)
+        Finally
+            ddfiles = New String() {""}
+        End Try
+    End Sub
+
+    Private Sub ListView1_DragEnter(ByVal sender As Object, ByVal e As DragEventArgs) Handles ListView1.DragEnter
+        If ddfiles(0) = String.Empty Then RaiseEvent ListViewDragEnter(Me, e)
+    End Sub
+
+    Private Sub ListView1_DragOver(ByVal sender As Object, ByVal e As DragEventArgs) Handles ListView1.DragOver
+        If ddfiles(0) = String.Empty Then RaiseEvent ListViewDragOver(Me, e)
+    End Sub
+
+    Private Sub ListView1_DragDrop(ByVal sender As Object, ByVal e As DragEventArgs) Handles ListView1.DragDrop
+        If ddfiles(0) <> String.Empty Then Return
+        RaiseEvent ListViewDragDrop(Me, e)
+        RaiseEvent lvFoldersDroppedInThis(Me)
+    End Sub
+
+    ''' <summary>
+    ''' The list fills the control, so it carries the control's context menu.
+    ''' </summary>
+    Protected Overrides Sub OnContextMenuStripChanged(ByVal e As EventArgs)
+        ListView1.ContextMenuStrip = Me.ContextMenuStrip
+        MyBase.OnContextMenuStripChanged(e)
+    End Sub
+
+#End Region
+
     ''' <summary>
     ''' IComparer for ListView rows by one column. Descending order is the ascending comparison with
     ''' its arguments swapped.

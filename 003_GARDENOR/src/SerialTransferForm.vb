@@ -50,13 +50,14 @@ Partial Public NotInheritable Class SerialTransferForm
     Private gui As LanguageSession = New LanguageSession
     Private settings As GARDENOR.cSettings
     Private currentcolor As Color
+    Private transferdata As New System.Text.StringBuilder   'what is sent, or what has come in
 
     Public Sub New(ByVal file As String)
         InitializeComponent()
         ' Runs first. The settings file opened below uses strfilename as it stands after this
         ' call.
         LoadTransferFile(file)
-        Dim language As String = AppContext.Current().Core().Settings.ReadString(StringTable.Decode(-584140454), StringTable.Decode(-584140472), String.Empty)
+        Dim language As String = frmMain.Settings.ReadString(StringTable.Decode(-584140454), StringTable.Decode(-584140472), String.Empty)
         ' Translation is skipped when the setting is empty or equals one excluded name, compared
         ' lower-cased.
         If language <> String.Empty And language.ToLower() <> StringTable.Decode(-584140417) Then
@@ -68,8 +69,8 @@ Partial Public NotInheritable Class SerialTransferForm
         Dim mode As String = settings.ReadString(StringTable.Decode(-584140454), StringTable.Decode(-584140448), StringTable.Decode(-584133199))
         ' Parsed into two fields. Both hold the same mode here but can be changed independently
         ' afterwards.
-        rx = LanguageSession.ParseTransferMode(mode)
-        pbiconmode = LanguageSession.ParseTransferMode(mode)
+        rx = LanguageSession.LookupLanguage(mode)
+        pbiconmode = LanguageSession.LookupLanguage(mode)
         SetTransferIcon(pbiconmode)
         ' Encoding.Default is the system ANSI code page, so bytes above 127 decode differently on
         ' machines with other locales.
@@ -93,7 +94,12 @@ Partial Public NotInheritable Class SerialTransferForm
         spComm.DataBits = 8
         ' Received 0x00 bytes are dropped before they reach the read buffer, so they never appear
         ' in received data or counts.
-        spComm.DiscardNull = True
+        ' Mono does not implement DiscardNull and throws on it, so there it is skipped and the
+        ' 0x00 bytes are dropped where the data is read.
+        Try
+            spComm.DiscardNull = True
+        Catch ex As NotImplementedException
+        End Try
         ' RTS and DTR are held high while the port is open, even though no handshaking is used.
         spComm.RtsEnable = True
         spComm.DtrEnable = True
@@ -106,6 +112,155 @@ Partial Public NotInheritable Class SerialTransferForm
             Me.DialogResult = DialogResult.Abort
         End Try
         AddHandler Me.KeyUp, AddressOf SerialTransferForm_KeyUp
+    End Sub
+
+    ''' <summary>
+    ''' Takes the machine file whose port, speed and mode the constructor reads; its name is the
+    ''' machine's.
+    ''' </summary>
+    Private Sub LoadTransferFile(ByVal file As String)
+        strfilename = file
+        _remoteDevice = Path.GetFileNameWithoutExtension(file)
+        devicesname = Environment.MachineName
+    End Sub
+
+    Private Sub SetTransferIcon(ByVal mode As LanguageSession.TransferMode)
+        pbiconmode = mode
+        Dim img As New Bitmap(pbIcon.Width, pbIcon.Height)
+        Using g As Graphics = Graphics.FromImage(img)
+            g.DrawString(mode.ToString(), Me.Font, Brushes.Black, 0, 0)
+        End Using
+        pbIcon.Image = img
+    End Sub
+
+    ''' <summary>
+    ''' Readies the form to send tempFile, the program in tape form that LanguageSession wrote
+    ''' from sourceFile. False when the port is not open or there is nothing to send.
+    ''' </summary>
+    Public Function ConfigureConsumable(ByVal tempFile As String, ByVal sourceFile As String) As Boolean
+        sending = True
+        filename = tempFile
+        rffilename = Path.GetFileName(sourceFile)
+        rffrom = devicesname
+        rfto = _remoteDevice
+        ExtraInfo = "Sending"
+        If Not spComm.IsOpen OrElse Not File.Exists(tempFile) Then Return False
+        transferdata.Append(File.ReadAllText(tempFile, spComm.Encoding))
+        rffilesize = transferdata.Length
+        ' One frame a tick, as much as the line carries in a tick (11 bits a byte, see above).
+        speed = spComm.BaudRate \ 11
+        packetsize = Math.Max(1, speed * BlinkTimer.Interval \ 1000)
+        numframes = (rffilesize + packetsize - 1) \ packetsize
+        Return rffilesize > 0
+    End Function
+
+    ''' <summary>
+    ''' Readies the form to receive a program into tempFile. False when the port is not open.
+    ''' </summary>
+    Public Function Receive(ByVal tempFile As String, ByVal title As String) As Boolean
+        sending = False
+        filename = tempFile
+        Me.Text = title
+        rffrom = _remoteDevice
+        rfto = devicesname
+        Return spComm.IsOpen
+    End Function
+
+    ''' <summary>
+    ''' The number of the received program (its O word), empty when its first block has none.
+    ''' </summary>
+    Public ReadOnly Property ReceivedFileName() As String
+        Get
+            Return rffilename
+        End Get
+    End Property
+
+    Private Sub SerialTransferForm_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
+        lblFilename.Text = rffilename
+        lblFrom.Text = rffrom
+        lblTo.Text = rfto
+        lblExtraInfo.Text = ExtraInfo
+        lblMsg.Visible = Not sending
+        lastdate = DateTime.Now
+        BlinkTimer.Start()
+    End Sub
+
+    ' Mono raises no DataReceived, so each tick sends the next frame or reads what has arrived.
+    Private Sub BlinkTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles BlinkTimer.Tick
+        Try
+            If sending Then SendFrame() Else ReceiveFrame()
+        Catch ex As Exception
+            BlinkTimer.Stop()
+            lasterror = ex.Message
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+            Me.DialogResult = DialogResult.Abort
+        End Try
+    End Sub
+
+    Private Sub SendFrame()
+        If framesdone <= numframes Then
+            Dim start As Integer = (framesdone - 1) * packetsize
+            spComm.Write(transferdata.ToString(start, Math.Min(packetsize, rffilesize - start)))
+            percent = framesdone * 100 \ numframes
+            pbProgress.Value = percent
+            lblExtraInfo.Text = ExtraInfo & " " & framesdone & " / " & numframes
+            lblTimeLeft.Text = TimeSpan.FromSeconds(Math.Round((DateTime.Now - lastdate).TotalSeconds / framesdone * (numframes - framesdone))).ToString()
+            framesdone += 1
+        ElseIf spComm.BytesToWrite = 0 Then
+            ' Done once the last frame has left the port.
+            EndTransfer(DialogResult.OK)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Keeps what comes from the first % to the closing % (the program in tape form) and takes
+    ''' the program number from the O word of its first block.
+    ''' </summary>
+    Private Sub ReceiveFrame()
+        If spComm.BytesToRead > 0 Then transferdata.Append(spComm.ReadExisting().Replace(ChrW(0), String.Empty))
+        Dim first As Integer = transferdata.ToString().IndexOf("%"c)
+        If first < 0 Then
+            ' Still waiting for the machine; what comes before the first % is not kept.
+            transferdata.Length = 0
+            lblMsg.Visible = Not lblMsg.Visible
+            Return
+        End If
+        transferdata.Remove(0, first)
+        lblMsg.Visible = False
+        pbProgress.Style = ProgressBarStyle.Marquee
+        lblExtraInfo.Text = ExtraInfo & " " & transferdata.Length
+        Dim last As Integer = transferdata.ToString().IndexOf("%"c, 1)
+        If last < 0 Then Return
+        transferdata.Length = last + 1
+        File.WriteAllBytes(filename, spComm.Encoding.GetBytes(transferdata.ToString()))
+        rffilename = System.Text.RegularExpressions.Regex.Match(LanguageSession.ReadBMPStr(filename), "^O(\d+)", System.Text.RegularExpressions.RegexOptions.IgnoreCase).Groups(1).Value
+        lblFilename.Text = rffilename
+        EndTransfer(DialogResult.OK)
+    End Sub
+
+    Private Sub EndTransfer(ByVal result As DialogResult)
+        BlinkTimer.Stop()
+        sentfile = (result = DialogResult.OK)
+        If sentfile AndAlso debug_isenabled_tosave AndAlso sfdDebug.ShowDialog() = DialogResult.OK Then
+            fullpath_irdadebug = sfdDebug.FileName
+            File.WriteAllBytes(fullpath_irdadebug, spComm.Encoding.GetBytes(transferdata.ToString()))
+        End If
+        Me.DialogResult = result
+    End Sub
+
+    ' Stops the transfer: what is still queued is not sent, a program coming in is not kept.
+    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCancel.Click
+        If spComm.IsOpen Then spComm.DiscardOutBuffer()
+        EndTransfer(DialogResult.Cancel)
+    End Sub
+
+    Private Sub SerialTransferForm_KeyUp(ByVal sender As Object, ByVal e As KeyEventArgs)
+        If e.KeyCode = Keys.Escape Then btnCancel.PerformClick()
+    End Sub
+
+    Private Sub SerialTransferForm_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        BlinkTimer.Stop()
+        If spComm.IsOpen Then spComm.Close()
     End Sub
 
     Private Delegate Sub TextCallback(ByVal text As String)

@@ -110,16 +110,17 @@ Partial Public NotInheritable Class TextViewer
 
     ' Each page: DisplayTitle and the program type at the top, the next lines of the program, then
     ' DisplayFooter and the page number at the bottom. The header and footer take pagingsize lines.
+    ' The page is laid out in points (Mono's PostScript printing places other units wrongly).
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
-        Dim area As Rectangle = e.MarginBounds
+        e.Graphics.PageUnit = GraphicsUnit.Point
+        Dim area As New RectangleF(e.MarginBounds.X * 0.72F, e.MarginBounds.Y * 0.72F, e.MarginBounds.Width * 0.72F, e.MarginBounds.Height * 0.72F)
         Dim lineheight As Single = myfont.GetHeight(e.Graphics)
         Dim bodylines As Integer = Math.Max(1, CInt(Math.Floor(area.Height / lineheight)) - 2 * pagingsize)
         Dim lines() As String = rtbDisplay.Lines
-        Dim alignright As New StringFormat With {.Alignment = StringAlignment.Far}
         Dim y As Single = area.Top + pagingsize * lineheight
         stackcountpage += 1
         e.Graphics.DrawString(DisplayTitle, myfont, Brushes.Black, area.Left, area.Top)
-        e.Graphics.DrawString(MazakType, myfont, Brushes.Black, New RectangleF(area.Left, area.Top, area.Width, lineheight), alignright)
+        e.Graphics.DrawString(MazakType, myfont, Brushes.Black, area.Right - e.Graphics.MeasureString(MazakType, myfont).Width, area.Top)
         Do While stackcount < lines.Length And bodylines > 0
             e.Graphics.DrawString(lines(stackcount), myfont, Brushes.Black, area.Left, y)
             y += lineheight
@@ -127,7 +128,8 @@ Partial Public NotInheritable Class TextViewer
             bodylines -= 1
         Loop
         e.Graphics.DrawString(DisplayFooter, myfont, Brushes.Black, area.Left, area.Bottom - lineheight)
-        e.Graphics.DrawString(String.Format(strformlang.GetText("ViewPage", "Page {0}"), stackcountpage), myfont, Brushes.Black, New RectangleF(area.Left, area.Bottom - lineheight, area.Width, lineheight), alignright)
+        Dim page As String = String.Format(strformlang.GetText("ViewPage", "Page {0}"), stackcountpage)
+        e.Graphics.DrawString(page, myfont, Brushes.Black, area.Right - e.Graphics.MeasureString(page, myfont).Width, area.Bottom - lineheight)
         e.HasMorePages = stackcount < lines.Length
     End Sub
 End Class

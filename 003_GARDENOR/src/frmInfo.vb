@@ -94,6 +94,7 @@ Public Class frmInfo
 
                 'Renombramos el archivo
                 System.IO.File.Move(OrgFileName, NewName)
+                OrgFileName = NewName
 
                 HasChanged = True
 
@@ -111,6 +112,7 @@ Public Class frmInfo
                     ' its name in the new folder.
                     File.Move(OrgFileName, _CurrentLocation & "\" & FileNameBox.Text & Ext)
                 End If
+                OrgFileName = _CurrentLocation & "\" & Path.GetFileName(OrgFileName)
 
             End If
 
@@ -188,7 +190,7 @@ Public Class frmInfo
 
         FileRepair(_Filename, tmpFile)
 
-        Dim MType As TransferMode = FileType(tmpFile)
+        Dim MType As TransferMode = DetectMode(tmpFile)
 
         Dim itemTypes, itemTitles, itemValues, itemComments As String()
 
@@ -200,7 +202,7 @@ Public Class frmInfo
         ReDim itemComments(0)
 
 
-        cParser.LoadFile(tmpFile, MType, itemTypes, itemTitles, itemValues, itemComments)
+        cParser.SearchFiles(tmpFile, MType, itemTypes, itemTitles, itemValues, itemComments)
 
         DetailsList.Items.Clear()
         For i As Integer = 0 To itemTypes.Length - 1
@@ -221,6 +223,7 @@ Public Class frmInfo
 
         If _fbrBrowse.ShowDialog = Windows.Forms.DialogResult.OK Then
 
+            LocationBox.Text = _fbrBrowse.Path
             FileNameBox.Text = Path.GetFileNameWithoutExtension(_fbrBrowse.Filename)
             UpdateInfo()
 
@@ -230,7 +233,7 @@ Public Class frmInfo
 
     Sub FormLoad(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
 
-        Dim LangFile As String = AppContext.Current.Setting.Settings.ReadString("Setting", "Language", String.Empty)
+        Dim LangFile As String = frmMain.Settings.ReadString("Setting", "Language", String.Empty)
 
         ' This reads as (LangFile = String.Empty) = False, so translation runs only for a
         ' non-empty setting other than spanish.ini, as the built-in texts are Spanish.
@@ -242,7 +245,7 @@ Public Class frmInfo
             objLang.LanguageFile(Path.GetDirectoryName(Application.ExecutablePath) & "\" & LangFile & "\messages.ini")
             objLang.Translate(Me)
 
-            cParser.LoadFile(objLang.GetLanguageFile)
+            cParser.LoadLanguage(objLang.GetLanguageFile)
 
 
         End If
@@ -276,12 +279,12 @@ Public Class frmInfo
             TheFile = OrgFileName
         End If
 
-        If AppContext.Current.Setting.Demo = True Then
+        If frmMain.Demo = True Then
             frmView.Chop = True
         End If
 
         FileRepair(TheFile, tempFile)
-        MType = FileType(tempFile)
+        MType = DetectMode(tempFile)
 
 
         FileComment(tempFile)
@@ -299,17 +302,17 @@ Public Class frmInfo
         frmView.OrgFilename = LocationBox.Text & "\" & FileNameBox.Text & ".mds"
 
         'Variables
-        frmView.MazakType = MazakType(MType)
+        frmView.MazakType = GetName(MType)
         frmView.FileComment = FileComment(TheFile)
 
 
-        frmView.PreviewLanguage = AppContext.Current.Setting.CurrentMachine.Setting("Language", String.Empty)
+        frmView.PreviewLanguage = frmMain.CurrentMachine.Setting("Language", String.Empty)
 
         'Show
         frmView.Show()
 
         'Add to Cleanup List
-        AppContext.Current.Setting.CleanupList.Add(tempFile)
+        frmMain.CleanupList.Add(tempFile)
 
     End Sub
 

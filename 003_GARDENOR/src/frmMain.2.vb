@@ -41,6 +41,8 @@ Partial Public Class frmMain
         ' path.
         CurrentMachine = New cSettings(String.Empty)
         Settings.SetType = cSettings.SettingsType.Ini
+        ' In demo mode the trial window shows the days left; it ends the program once the trial is over.
+        If Demo Then frmTrial.ShowDialog()
         EditorPanel.Configure(True)
         EditorPanel.ContextMenuStrip = contMain
         languageName = Settings.ReadString(StringTable.GetString(-584140454), StringTable.GetString(-584140472), String.Empty)
@@ -53,7 +55,7 @@ Partial Public Class frmMain
             Language.Translate(contMain, Me)
             Language.Translate(TabContextMenu, Me)
             ' The same language file supplies the column headings.
-            FileTools.LoadColumnTranslation(Path.GetDirectoryName(Application.ExecutablePath) & StringTable.GetString(-584131729) & Settings.ReadString(StringTable.GetString(-584140454), StringTable.GetString(-584140472), String.Empty) & StringTable.GetString(-584140435))
+            FileTools.LoadLanguage(Path.GetDirectoryName(Application.ExecutablePath) & StringTable.GetString(-584131729) & Settings.ReadString(StringTable.GetString(-584140454), StringTable.GetString(-584140472), String.Empty) & StringTable.GetString(-584140435))
 
             ribDocuments.Text = Language.GetText(StringTable.GetString(-584164107), StringTable.GetString(-584164468), StringTable.GetString(-584144744))
             ribMain.SystemText.MaximizeRibbonText = Language.GetText(StringTable.GetString(-584164107), StringTable.GetString(-584164477), StringTable.GetString(-584144012))
@@ -79,9 +81,9 @@ Partial Public Class frmMain
         DocumentPanel.Text &= StringTable.GetString(-584124926) & userName & StringTable.GetString(-584153128) & licenseNumber & StringTable.GetString(-584132856)
         RefreshFileList()
 
-        Settings.LoadSetting(StringTable.GetString(-584170102), cbMachines)
-        Settings.LoadSetting(StringTable.GetString(-584170064), ViewMenuItem)
-        Settings.LoadSetting(StringTable.GetString(-584170078), SaveAsMenuItem)
+        Settings.LoadSetting(StringTable.GetString(-584170102), cboCurrentMachine, StringTable.GetString(-584140454), String.Empty)
+        Settings.LoadSetting(StringTable.GetString(-584170064), ViewMenuItem, StringTable.GetString(-584140454), String.Empty)
+        Settings.LoadSetting(StringTable.GetString(-584170078), SaveAsMenuItem, StringTable.GetString(-584140454), String.Empty)
         ' The checkboxes mirror the restored menu items: the grid follows SaveAsMenuItem and the
         ' ruler follows ViewMenuItem.
         ShowGridCheckBox.Checked = SaveAsMenuItem.Checked
@@ -99,9 +101,9 @@ Partial Public Class frmMain
         btnRefresh.Enabled = True
         ' The first machine is picked only when no saved machine was restored and the list is not
         ' empty.
-        If cbMachines.Text = String.Empty Then
-            If cbMachines.Items.Count > 0 Then
-                cbMachines.SelectedIndex = 0
+        If cboCurrentMachine.Text = String.Empty Then
+            If cboCurrentMachine.Items.Count > 0 Then
+                cboCurrentMachine.SelectedIndex = 0
             End If
         End If
 
@@ -127,7 +129,7 @@ Partial Public Class frmMain
         ' Argument 0 is the executable, so argument 1 is taken as a file path: the tree opens its
         ' folder and the editor selects its name.
         If Environment.GetCommandLineArgs.Length > 1 Then
-            fbdFileTree.SelectPath = Path.GetDirectoryName(Environment.GetCommandLineArgs(1))
+            GARDENORDirectoryTree1.SelectPath = Path.GetDirectoryName(Environment.GetCommandLineArgs(1))
             EditorPanel.SelectedFile(Path.GetFileName(Environment.GetCommandLineArgs(1)))
         End If
 
@@ -139,7 +141,8 @@ Partial Public Class frmMain
                 ' the stored one, so a replacement file of the same length is not shown.
                 If Settings.ReadInteger(StringTable.GetString(-584140454), StringTable.GetString(-584170252), 0) <> updateInfo.Length Then
                     Dim updateForm As frmUpdate = New frmUpdate
-                    updateForm.InfoTextBox.LoadFile(updateFile)
+                    updateForm.txtbox.LoadFile(updateFile)
+                    updateForm.Settings = Settings
                     updateForm.Owner = Me
                     updateForm.Show(Me)
 
@@ -171,13 +174,13 @@ Partial Public Class frmMain
         Application.DoEvents()
         ' Each machine has its own settings file under SettingsPath(), named after the machine
         ' text in the list.
-        CurrentMachine.Path = SettingsPath() & StringTable.GetString(-584131729) & cbMachines.Text & StringTable.GetString(-584163616)
-        Settings.SaveSetting(StringTable.GetString(-584170102), cbMachines, StringTable.GetString(-584140454))
+        CurrentMachine.Path = SettingsPath() & StringTable.GetString(-584131729) & cboCurrentMachine.Text & StringTable.GetString(-584163616)
+        Settings.SaveSetting(StringTable.GetString(-584170102), cboCurrentMachine, StringTable.GetString(-584140454))
         Try
             Dim ShRoot As New CShItem(CurrentMachine.ReadString(StringTable.GetString(-584140454), StringTable.GetString(-584170266), StringTable.GetString(-584170347)))
             Dim LPath As String = CurrentMachine.ReadString(StringTable.GetString(-584140454), StringTable.GetString(-584170363), StringTable.GetString(-584170316))
-            fbdFileTree.RootItem = ShRoot
-            fbdFileTree.SelectPath = LPath.ToString()
+            GARDENORDirectoryTree1.RootItem = ShRoot
+            GARDENORDirectoryTree1.SelectPath = LPath.ToString()
             EditorPanel.FileType(CurrentMachine.ReadString(StringTable.GetString(-584140454), StringTable.GetString(-584170331), StringTable.GetString(-584130944)))
             EditorPanel.Configure(CurrentMachine.ReadString(StringTable.GetString(-584140454), StringTable.GetString(-584169647), StringTable.GetString(-584169602)))
         Catch ex As Exception
@@ -189,13 +192,13 @@ Partial Public Class frmMain
         End Try
         EditorPanel.SetChanged(False)
         RefreshCommandStates()
-        fbdFileTree.Cursor = Cursors.Default
+        GARDENORDirectoryTree1.Cursor = Cursors.Default
         Me.UseWaitCursor = False
         watch.Stop()
     End Sub
     Private Sub UpdateSelectionButtons(ByVal sender As Object, ByVal e As MouseEventArgs)
 
-        If lvwDocumentList.SelectedIndices.Count > 0 Then
+        If lvwPreviewPages.SelectedIndices.Count > 0 Then
             btnRemoveFiles.Enabled = True
         Else
             btnRemoveFiles.Enabled = False
@@ -303,7 +306,7 @@ Partial Public Class frmMain
 
                 EditorPanel.SetChanged(False)
                 ' The detail list is cleared because it described files that may now be gone.
-                lvwDocumentList.Items.Clear()
+                lvwPreviewPages.Items.Clear()
                 RefreshCommandStates()
             Catch ex As Exception
                 MsgBox(ex.Message, MsgBoxStyle.Critical, Nothing)
@@ -326,12 +329,12 @@ Partial Public Class frmMain
             infoForm.BrowseButton.Enabled = False
             infoForm.OrgFileName = EditorPanel.SelectedFile()
             infoForm.FileNameBox.Text = Path.GetFileNameWithoutExtension(EditorPanel.SelectedFile())
-            infoForm.FolderBox.Text = Path.GetDirectoryName(EditorPanel.SelectedFile())
+            infoForm.LocationBox.Text = Path.GetDirectoryName(EditorPanel.SelectedFile())
             infoForm.SizeBox.Text = FileLen(EditorPanel.SelectedFile()).ToString
             infoForm.LastModifiedBox.Text = File.GetLastWriteTime(EditorPanel.SelectedFile()).ToString
-            infoForm.FileCommentBox.Text = LanguageSession.GetFileComment(EditorPanel.SelectedFile())
+            infoForm.FileCommentBox.Text = LanguageSession.FileComment(EditorPanel.SelectedFile())
 
-            For Each it As ListViewItem In lvwDocumentList.Items
+            For Each it As ListViewItem In lvwPreviewPages.Items
                 ' Each item is cloned because a ListViewItem can belong to only one ListView at a
                 ' time; adding the original would throw.
                 infoForm.DetailsList.Items.Add(CType(it.Clone, ListViewItem))
@@ -360,7 +363,7 @@ Partial Public Class frmMain
         ' GetTempFileName creates an empty file on every call. It is added to CleanupList at the
         ' end and deleted when the form closes.
         Dim tempFile As String = Path.GetTempFileName()
-        LanguageSession.ConvertFile(EditorPanel.SelectedFile(), tempFile)
+        LanguageSession.FileRepair(EditorPanel.SelectedFile(), tempFile)
         If Demo Then XView.Chop = True
         ' Plain, text and ASCII files are shown directly; other types are shown from the converted
         ' temporary copy.
@@ -378,7 +381,7 @@ Partial Public Class frmMain
         End If
 
 
-        XView.FileComment = LanguageSession.GetFileComment(EditorPanel.SelectedFile())
+        XView.FileComment = LanguageSession.FileComment(EditorPanel.SelectedFile())
         XView.PreviewLanguage = CurrentMachine.Setting(StringTable.GetString(-584143378), String.Empty)
         XView.Inch = CurrentMachine.Setting(StringTable.GetString(-584169930), False)
         XView.Show()
@@ -413,10 +416,10 @@ Partial Public Class frmMain
 
     End Sub
     Private Sub ShowHelpBubbles(ByVal sender As Object, ByVal e As EventArgs)
-        fbdMainFormDirectory.Show(StringTable.GetString(-584169952), fbdFileTree)
+        fbdMainFormDirectory.Show(StringTable.GetString(-584169952), GARDENORDirectoryTree1)
         fdMainFormOpenFile.Show(StringTable.GetString(-584171169), EditorPanel)
-        fdMainFormDuplicate.Show(StringTable.GetString(-584171469), lvwDocumentList)
-        opfCboMachines.Show(StringTable.GetString(-584170659), cbMachines)
+        fdMainFormDuplicate.Show(StringTable.GetString(-584171469), lvwPreviewPages)
+        opfCboMachines.Show(StringTable.GetString(-584170659), cboCurrentMachine)
         fbdfbMainFormDirectory.Show(StringTable.GetString(-584170635), MainMenuStrip)
     End Sub
     Private Sub RefreshCommandStates()
@@ -494,8 +497,8 @@ Partial Public Class frmMain
         If e.Button = MouseButtons.Right Then
             Dim XNode As System.Windows.Forms.TreeNode
             Dim XPoint As System.Drawing.Point = New Point(e.X, e.Y)
-            fbdFileTree.TreeView.PointToClient(XPoint)
-            XNode = fbdFileTree.TreeView.GetNodeAt(XPoint)
+            GARDENORDirectoryTree1.TreeView.PointToClient(XPoint)
+            XNode = GARDENORDirectoryTree1.TreeView.GetNodeAt(XPoint)
             ' If a TreeNode object is returned, the pointer is at the node.
             If XNode IsNot Nothing Then
                 'Determine whether the pointer is on the node or in an area 
@@ -504,9 +507,9 @@ Partial Public Class frmMain
 
                     ' The node is selected before the menu opens so the menu commands act on the
                     ' right-clicked node.
-                    fbdFileTree.TreeView.SelectedNode = XNode
+                    GARDENORDirectoryTree1.TreeView.SelectedNode = XNode
 
-                    TabContextMenu.Show(fbdFileTree.TreeView, XPoint)
+                    TabContextMenu.Show(GARDENORDirectoryTree1.TreeView, XPoint)
 
                 End If
             End If

@@ -9,25 +9,11 @@ Imports System.Collections.Specialized
 Partial Public Class frmMain
     Inherits DevComponents.DotNetBar.Office2007RibbonForm
 
-#Region " Override license win api"
-    Private Declare Function CheckWebLicIsOk Lib "license.dll" (ByVal WebClass As Integer) As Integer
-    Private Declare Function CheckLicIsOk Lib "license.dll" (ByVal WebClass As Integer) As Integer
-
-    Private Declare Function GetUserName Lib "license.dll" (ByRef UserName As String) As Integer
-    Private Declare Function GetUserNameEx Lib "license.dll" (ByRef UserName As String, ByVal Length As Integer) As Integer
-    Private Declare Function GetLicenseNumber Lib "license.dll" (ByRef LicNumber As String, ByVal Length As Integer) As Integer
-
-#End Region
     ''' <summary>
     ''' Shared by the drop and paste handlers and the menu item handlers; Pending means the menu is
     ''' still waiting for a choice.
     ''' </summary>
     Private _dropAction As DropAction
-    Private Declare Function SendMessageA Lib "User32.dll" ( _
-            ByVal Hwnd As IntPtr, _
-            ByVal Msg As UInt32, _
-            ByVal wParam As IntPtr, _
-            ByVal lParam As IntPtr) As IntPtr
     Private Sub CreateFolderClick(ByVal e As System.Object, ByVal as1 As System.EventArgs)
         ' Cancelling the input box returns an empty string, so no folder is created.
         Dim MDIname As String = InputBox(Language.GetText(2040, "Enter the name of the new folder"), Language.GetText(2041, "New folder"))
@@ -254,7 +240,7 @@ Partial Public Class frmMain
         Dim fileList3 As StringCollection
         ' Written as the 4-byte "Preferred DropEffect" value; the paste handlers branch only on
         ' its first byte, so this byte must match a case there.
-        Dim byteArray4 As Byte() = {2, 0, 0, 0}
+        Dim byteArray4 As Byte() = {5, 0, 0, 0}
         byteArray3 = byteArray4
         stream3 = New MemoryStream()
         stream3.Write(byteArray3, 0, byteArray3.Length)
@@ -271,7 +257,7 @@ Partial Public Class frmMain
         Dim fileList2 As StringCollection
         ' Same layout as in CopyFilesToClipboard; only the first byte differs, and the paste
         ' handlers map it to the other action.
-        Dim byteArray1 As Byte() = {5, 0, 0, 0}
+        Dim byteArray1 As Byte() = {2, 0, 0, 0}
         byteArray2 = byteArray1
         stream2 = New MemoryStream()
         stream2.Write(byteArray2, 0, byteArray2.Length)
@@ -596,7 +582,7 @@ Partial Public Class frmMain
     ''' The path is passed on every key, but the file list is reloaded only on Enter.
     ''' </summary>
     Private Sub FilterKeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
-        EditorPanel.SetSelectPath(AddressTextBox.Text)
+        EditorPanel.SetSelectPath(FilterTextBox.Text)
         If e.KeyCode = Keys.Enter Then
             EditorPanel.RefreshFiles(False)
 

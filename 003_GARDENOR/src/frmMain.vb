@@ -21,9 +21,9 @@ Partial Public Class frmMain
 
   Private WithEvents HelpButton As ButtonItem
 
-  Private Language As GARDENOR.cLanguage.CLanguage
+  Private Language As New GARDENOR.cLanguage.CLanguage
 
-  Public CleanupList As ArrayList
+  Public CleanupList As New ArrayList
 
   Private Declare Function CheckWebLicIsOk Lib "license.dll" (ByVal value As Integer) As Integer
   Private Declare Function CheckLicIsOk Lib "license.dll" (ByVal value As Integer) As Integer
@@ -50,9 +50,9 @@ Partial Public Class frmMain
     Me.cboCurrentMachine.Items.Clear()
     Dim files As String
     Try
-      ' Machine settings are the .amc files beside the executable; if listing fails, the combo
+      ' Machine settings are the .map files beside the executable; if listing fails, the combo
       ' stays empty.
-      Dim listFiles() As String = Directory.GetFiles(SettingsPath(), "*.amc")
+      Dim listFiles() As String = Directory.GetFiles(SettingsPath(), "*.map")
       For Each files In listFiles
         Me.cboCurrentMachine.Items.Add(System.IO.Path.GetFileNameWithoutExtension(files))
       Next
@@ -133,11 +133,11 @@ Partial Public Class frmMain
     End If
 
     cmdSelectMachine.Enabled = False
-    cmdConfigure.Enabled = True
+    cmdConfigure.Enabled = Not IsArchiveOpen
     HelpMenuItem.Enabled = False
-    AboutMenuItem.Enabled = True
+    AboutMenuItem.Enabled = Not IsArchiveOpen
     cmdSetups.Enabled = False
-    PrintPreviewContextMenu.Enabled = True
+    PrintPreviewContextMenu.Enabled = Not IsArchiveOpen
 
     lvwPreviewPages.Items.Clear()
     Cursor.Current = ncsr
@@ -170,7 +170,7 @@ Partial Public Class frmMain
       ReDim sMapID(0)
       ReDim sAreaDescription(0)
 
-      LanguageSession.ReadBmp(sMachine, cTempFile)
+      LanguageSession.FileRepair(sMachine, cTempFile)
       ' Mode is tried in order: the mode selected in the editor, then the one detected from the
       ' file contents, then the machine's configured language.
       mode = LanguageSession.LookupLanguage(EditorPanel.SelectedMode)
@@ -218,8 +218,8 @@ Partial Public Class frmMain
     If sSelectedMachine <> String.Empty Then
       Dim frmSetups As New TransferDialog(Settings.ReadString("Current", "Machine", sSelectedMachine), sSelectedMachine)
       frmSetups.Outcome = TransferDialog.TransferResult.CreateMachine
-      frmSetups.txtMachine.Text = Me.cboCurrentMachine.Text
-      frmSetups.txtMachineFile.Text = sSelectedMachine
+      frmSetups.lblTo.Text = Me.cboCurrentMachine.Text
+      frmSetups.TargetName = sSelectedMachine
       frmSetups.LoadSettings(EditorPanel.CurrentPath)
       frmSetups.ShowDialog()
     Else
@@ -231,12 +231,12 @@ Partial Public Class frmMain
         MsgBox(Language.GetText("frmMain", "NoLanguage"), MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly)
         Exit Sub
       End If
-      Select Case LanguageSession.LookupConsumableItem(EditorPanel.CurrentPath)
+      Select Case LanguageSession.FileCheck(EditorPanel.CurrentPath)
         Case LanguageSession.LicenseStatus.Avery, LanguageSession.LicenseStatus.Glabels, LanguageSession.LicenseStatus.lblTemplate, LanguageSession.LicenseStatus.Maco, LanguageSession.LicenseStatus.Posey, LanguageSession.LicenseStatus.Rill, LanguageSession.LicenseStatus.tlTemplate
           MsgBox(Language.GetText("frmMain", "ThisAddinOnlySupportsLabelsSoftware"), MsgBoxStyle.Critical + MsgBoxStyle.OkOnly)
         Case Else
           If Demo = True Then MsgBox("Demo mode, the setup combo box will not be populated.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly)
-          Dim frmSetups As New SerialTransferForm(SettingsPath() & "\" & cboCurrentMachine.Text & ".amc")
+          Dim frmSetups As New SerialTransferForm(SettingsPath() & "\" & cboCurrentMachine.Text & ".map")
           ' Checked before the form is shown, so this only catches an Abort set while the form was
           ' being built.
           If frmSetups.DialogResult = DialogResult.Abort Then
@@ -249,7 +249,7 @@ Partial Public Class frmMain
             ' selection.
             sFile = EditorPanel.RootPath & "\avery\env9493.bmp"
           End If
-          LanguageSession.ReadBmp(sFile, tempfile)
+          LanguageSession.FileRepair(sFile, tempfile)
 
           If Not FileTools.VerifyLabelType(tempfile, curm) Then
             ' Answering Yes continues with a label type that failed verification; only No stops
@@ -281,7 +281,7 @@ Partial Public Class frmMain
       Dim frmSetups As New TransferHistoryForm(Settings.ReadString("Current", "Machine", sSelectedMachine), sSelectedMachine)
       If frmSetups.ShowDialog() = Windows.Forms.DialogResult.OK Then
         Dim sFoldername As String = System.IO.Path.GetDirectoryName(frmSetups.FileName)
-        If sFoldername <> String.Empty Then Me.FolderBrowserDialog.SelectPath = sFoldername
+        If sFoldername <> String.Empty Then Me.GARDENORDirectoryTree1.SelectPath = sFoldername
         If sFoldername <> String.Empty Then EditorPanel.SetRoot(sFoldername)
         EditorPanel.Filename = IO.Path.GetFileName(frmSetups.FileName)
       End If
@@ -299,7 +299,7 @@ Partial Public Class frmMain
         MsgBox(Language.GetText("frmMain", "NoLanguage"), MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly)
         Exit Sub
       End If
-      Dim frmSetups As New SerialTransferForm(SettingsPath() & "\" & cboCurrentMachine.Text & ".amc")
+      Dim frmSetups As New SerialTransferForm(SettingsPath() & "\" & cboCurrentMachine.Text & ".map")
       If Demo = True Then MsgBox(StringTable.mv(-584164879), MsgBoxStyle.Information + MsgBoxStyle.OkOnly)
 
       Dim tempfile As String = System.IO.Path.GetTempFileName
@@ -312,7 +312,7 @@ Partial Public Class frmMain
         newsamName = frmSetups.ReceivedFileName
         ttype = LanguageSession.DetectMode(tempfile)
         If curm <> ttype Then
-          MsgBox(Language.GetText(StringTable.mv(-584165370), StringTable.mv(-584165332) & LanguageSession.ModeName(curm) & StringTable.mv(-584165142) & LanguageSession.ModeName(ttype) & StringTable.mv(-584165150)), MsgBoxStyle.Exclamation, StringTable.mv(-584165207))
+          MsgBox(Language.GetText(StringTable.mv(-584165370), StringTable.mv(-584165332) & LanguageSession.GetName(curm) & StringTable.mv(-584165142) & LanguageSession.GetName(ttype) & StringTable.mv(-584165150)), MsgBoxStyle.Exclamation, StringTable.mv(-584165207))
         End If
         ' A numeric received name loses leading zeros, e.g. "00042" becomes "42".
         If CurrentMachine.Setting(StringTable.mv(-584164513), True) AndAlso IsNumeric(newsamName) Then
@@ -328,12 +328,12 @@ Partial Public Class frmMain
         info.TempFileName = tempfile
         If Demo = True Then
           info.FileNameBox.Text = StringTable.mv(-584164544)
-          info.FolderBox.Text = StringTable.mv(-584164485)
+          info.LocationBox.Text = StringTable.mv(-584164485)
           info.FileNameBox.Enabled = False
-          info.FolderBox.Enabled = False
+          info.LocationBox.Enabled = False
         Else
           info.FileNameBox.Text = newsamName
-          info.FolderBox.Text = Me.FolderBrowserDialog.SelectPath
+          info.LocationBox.Text = Me.GARDENORDirectoryTree1.SelectPath
         End If
         info.SizeBox.Text = FileLen(tempfile).ToString()
         info.LastModifiedBox.Text = File.GetLastWriteTime(tempfile).ToString()
@@ -349,7 +349,7 @@ Partial Public Class frmMain
                 If LanguageSession.CanWrite(info.Filename, 5) Then
                   System.IO.File.Delete(info.Filename)
                   System.IO.File.Move(tempfile, info.Filename)
-                  LanguageSession.SaveComment(info.Filename, info.FileCommentBox.Text)
+                  LanguageSession.FileComment(info.Filename, info.FileCommentBox.Text)
                 Else
                   MsgBox(Language.GetText("cExtensions", "MessageCannotSaveCollection"), MsgBoxStyle.Critical + MsgBoxStyle.OkOnly)
                 End If
@@ -357,7 +357,7 @@ Partial Public Class frmMain
                 ' In this branch the temp file stays in place and is removed by the cleanup below.
                 System.IO.File.Delete(info.Filename)
                 System.IO.File.Copy(tempfile, info.Filename, True)
-                LanguageSession.SaveComment(info.Filename, info.FileCommentBox.Text)
+                LanguageSession.FileComment(info.Filename, info.FileCommentBox.Text)
               End If
             Catch ex As Exception
               MsgBox(ex.Message, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly)
@@ -414,7 +414,7 @@ Partial Public Class frmMain
     Dim aSettings As New frmSettings
     aSettings.SelectedMachine = cboCurrentMachine.Text
     aSettings.ShowDialog()
-    ' Rebuilds the combo from the .amc files present after the dialog, keeping the current machine
+    ' Rebuilds the combo from the .map files present after the dialog, keeping the current machine
     ' selected when it still exists.
     RefreshFileList()
   End Sub
@@ -447,6 +447,25 @@ Partial Public Class frmMain
 
   Private IsArchiveOpen As Boolean
 
-  Private FileTools As LanguageSession
+  Private FileTools As New LanguageSession
+
+  Private Declare Function GetHash Lib "License.dll" () As Integer
+
+  Private Enum DropAction
+    Pending
+    Copy
+    Move
+    Cancel
+  End Enum
+
+  ' Section and keys of the list options, the machine's program extension key with its default,
+  ' and the filter text of the program save dialogs.
+  Private Const SEC_SETTINGS As String = "Settings"
+  Private Const KEY_SHOW_DIRS As String = "ShowDirs"
+  Private Const KEY_SHOW_ALL_FILES As String = "ShowAllFiles"
+  Private Const PROGRAM_TYPE As String = "ProgramType"
+  Private Const ProgExt As String = ".sio"
+  Private Const DescString As String = "Program files"
+  Private Const DblQuote As String = """"
 
 End Class

@@ -82,7 +82,7 @@ Public Class frmSettings
 
         ' The path stays empty until a preset is loaded or saved; each of those sets it first.
         objSettings = New cSettings(String.Empty)
-        objSettings.SetType = cSettings.SettingsType.frmGeneral
+        objSettings.SetType = cSettings.SettingsType.Ini
 
         strCurrLang = frmMain.Settings.ReadString(Global.StringTable.Decode(-584140454), "Language", String.Empty)
         If (strCurrLang <> String.Empty) And (strCurrLang.ToLower <> "none") Then

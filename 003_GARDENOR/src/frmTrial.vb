@@ -45,7 +45,7 @@ Public Class frmTrial
         infoMT = FileVersionInfo.GetVersionInfo(Application.ExecutablePath)
         Me.Text = "Trial " & infoMT.FileVersion
 
-        Dim lang As String = Form1.Settings.ReadString("Settings", "Language", "")
+        Dim lang As String = frmMain.Settings.ReadString("Settings", "Language", "")
 
         If lang <> "" And lang.ToLower <> "english" Then
 

@@ -31,7 +31,7 @@ Public Class frmView
         ' Update paints the wait label now; otherwise it stays unpainted until this handler
         ' returns, because DoOpen blocks the UI thread.
         lblPleaseWait.Update()
-        Me.Text = String.Format(Language.GetText("File Viewer/Editor", "FileView"), OrgFilename)
+        Me.Text = String.Format(Language.GetText("FileView", "File Viewer/Editor - {0}"), OrgFilename)
         MazFileView.OpenFilename = Filename
         MazFileView.DisplayTitle = FileComment
         MazFileView.DisplayFooter = OrgFilename

@@ -181,9 +181,10 @@ static char *lookup(const char *app, const char *key, const char *file)
     ini f;
     const char *kb, *ke, *vb, *ve;
     char *v = NULL;
-    int end, i;
+    int end, s, i;
     load(&f, file);
-    i = find_key(&f, find_section(&f, app, &end), end, key);
+    s = find_section(&f, app, &end);
+    i = find_key(&f, s, end, key);
     if (i >= 0 && entry(f.l[i], &kb, &ke, &vb, &ve)) {
         if (ve - vb >= 2 && (*vb == '"' || *vb == '\'') && ve[-1] == *vb) { vb++; ve--; }
         v = strndup(vb, ve - vb);

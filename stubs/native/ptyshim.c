@@ -3,7 +3,7 @@
  * (ENOTTY) and Mono's SerialPort.Open fails when it sets DTR/RTS. When such an ioctl fails on a
  * terminal, this answers it from one stored set of lines per process, with CTS, DSR and CD on
  * (the machine at the other end of the socat pty pair is there). Other ioctls pass unchanged.
- * Build: gcc -shared -fPIC -o libptyshim.so ptyshim.c -ldl */
+ * Built by native.targets into ptyshim.so beside the program; run with LD_PRELOAD=<that path>. */
 #define _GNU_SOURCE
 #include <dlfcn.h>
 #include <errno.h>

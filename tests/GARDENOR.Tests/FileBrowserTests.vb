@@ -1,0 +1,181 @@
+Imports System.Linq
+Imports System.Reflection
+Imports GARDENOR
+
+''' <summary>The file list of the main window (issue 5): file commands through frmMain's handlers, then the listing rules.</summary>
+<Collection("MainForm")>
+Public Class FileBrowserTests
+    Implements IDisposable
+
+    Private ReadOnly root As String = TestEnv.NewFolder()
+    Private ReadOnly other As String = TestEnv.NewFolder()
+
+    Public Sub New()
+        TestEnv.ClearMachines()
+        File.WriteAllText(Path.Combine(root, "a.nc"), "%" & vbLf & "O0001 (A)" & vbLf & "%" & vbLf)
+        File.WriteAllText(Path.Combine(root, "b.txt"), "text")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        TestEnv.CloseMain()
+        TestEnv.ClearMachines()
+        Directory.Delete(root, True)
+        Directory.Delete(other, True)
+    End Sub
+
+    ''' <summary>The running main form showing root, "show all files" on.</summary>
+    Private Function Main() As frmMain
+        Dim m As frmMain = TestEnv.ShowMain()
+        m.EditorPanel.SetRoot(root)
+        Return m
+    End Function
+
+    Private Shared Sub Run(ByVal m As frmMain, ByVal handler As String, Optional ByVal e As Object = Nothing)
+        GetType(frmMain).GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m, {m, If(e, EventArgs.Empty)})
+    End Sub
+
+    Private Shared Function Listed(ByVal b As FileBrowser) As String()
+        Return b.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray()
+    End Function
+
+    ''' <summary>Runs act; answer runs once from the message loop that act waits in (a dialog's or a menu's).</summary>
+    Private Shared Sub Answering(ByVal answer As Action, ByVal act As Action)
+        Using t As New System.Windows.Forms.Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   t.Stop()
+                                   answer()
+                               End Sub
+            t.Start()
+            act()
+        End Using
+    End Sub
+
+    ''' <summary>The open dialog.</summary>
+    Private Shared Function Dialog() As Form
+        Return Application.OpenForms.Cast(Of Form).Last(Function(f) TypeOf f IsNot frmMain)
+    End Function
+
+    <Fact>
+    Public Sub OpenRunsSelectedFileWithItsProgram()
+        Dim script As String = Path.Combine(root, "run.sh")
+        File.WriteAllText(script, "#!/bin/sh" & vbLf & "touch """ & Path.Combine(other, "ran") & """" & vbLf)
+        Process.Start("chmod", "+x " & script).WaitForExit()
+        Dim m As frmMain = Main()
+        m.EditorPanel.SelectFile("run.sh")
+        Run(m, "OpenFileInDefaultApp")
+        Dim until As Date = Now.AddSeconds(10)
+        While Not File.Exists(Path.Combine(other, "ran")) AndAlso Now < until
+            Threading.Thread.Sleep(100)
+        End While
+        Assert.True(File.Exists(Path.Combine(other, "ran")))
+    End Sub
+
+    <Fact>
+    Public Sub DeleteRemovesSelectedFilesAndClearEmptiesList()
+        Dim m As frmMain = Main()
+        m.EditorPanel.SelectFile("a.nc")
+        Run(m, "DeleteSelectedFiles")
+        Assert.False(File.Exists(Path.Combine(root, "a.nc")))
+        Assert.Equal({"b.txt"}, Listed(m.EditorPanel))
+        Assert.False(m.btnRemoveFiles.Enabled)
+
+        m.EditorPanel.SelectFile("b.txt")
+        Run(m, "RefreshTreeClick")
+        Assert.Empty(Directory.GetFiles(root))
+        File.WriteAllText(Path.Combine(root, "c.nc"), "%")
+        m.EditorPanel.RefreshList()
+        Run(m, "ClearRecentList")
+        Assert.Empty(Listed(m.EditorPanel))
+    End Sub
+
+    <Fact>
+    Public Sub DeleteAndClearAreRefusedWhileArchiveIsOpen()
+        Dim m As frmMain = Main()
+        GetType(frmMain).GetField("IsArchiveOpen", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(m, True)
+        m.EditorPanel.SelectFile("a.nc")
+        Answering(Sub() Dialog().Close(), Sub() Run(m, "DeleteSelectedFiles"))
+        Answering(Sub() Dialog().Close(), Sub() Run(m, "ClearRecentList"))
+        Assert.True(File.Exists(Path.Combine(root, "a.nc")))
+        Assert.Equal({"a.nc", "b.txt"}, Listed(m.EditorPanel))
+    End Sub
+
+    <Fact>
+    Public Sub CopyAndCutPasteIntoListFolderAndTreeFolder()
+        Dim m As frmMain = Main()
+        m.EditorPanel.SelectFile("a.nc")
+        Run(m, "CopyFilesToClipboard")
+        Run(m, "PasteMenuOpening", New ComponentModel.CancelEventArgs())
+        Assert.True(m.GoToLineMenuItem.Enabled)
+        m.EditorPanel.SetRoot(other)
+        Run(m, "PasteFiles")
+        Assert.True(File.Exists(Path.Combine(other, "a.nc")))
+        Assert.Equal({"a.nc"}, Listed(m.EditorPanel))
+    End Sub
+
+    <Fact>
+    Public Sub DroppedFilesAreCopiedOrMovedAsTheMenuAnswers()
+        Dim m As frmMain = Main()
+        m.EditorPanel.SetRoot(other)
+        Dim drop = Sub(file As String, item As ToolStripItem)
+                       Dim e As New DragEventArgs(New DataObject(DataFormats.FileDrop, {Path.Combine(root, file)}), 0, 0, 0, DragDropEffects.All, DragDropEffects.None)
+                       Answering(Sub()
+                                     item.PerformClick()
+                                     m.EditorContextMenu.Close()
+                                 End Sub, Sub() Run(m, "ListDragDrop", e))
+                   End Sub
+        drop("a.nc", m.CopyHereMenuItem)
+        drop("b.txt", m.MoveHereMenuItem)
+        drop("a.nc", m.CancelDropMenuItem)
+        Assert.Equal({"a.nc", "b.txt"}, Listed(m.EditorPanel))
+        Assert.Equal({"a.nc"}, Directory.GetFiles(root).Select(Function(f) Path.GetFileName(f)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub NewFolderIsMadeUnderTreeFolderAndSelected()
+        Dim m As frmMain = Main()
+        m.GARDENORDirectoryTree1.RootItem = New ExpTreeLib.CShItem(root)
+        m.GARDENORDirectoryTree1.SelectPath = root
+        Answering(Sub()
+                      Dialog().Controls.OfType(Of TextBox).First().Text = "made"
+                      Dialog().AcceptButton.PerformClick()
+                  End Sub, Sub() Run(m, "CreateFolderClick"))
+        Assert.True(Directory.Exists(Path.Combine(root, "made")))
+        Assert.Equal(Path.Combine(root, "made"), m.GARDENORDirectoryTree1.SelectPath)
+    End Sub
+
+    <Fact>
+    Public Sub ShowAllGridAndAddressBoxAreSavedAndShown()
+        Dim m As frmMain = Main()
+        m.EditorPanel.FileType("nc")
+        m.WordWrapCheckBox.Checked = False
+        Run(m, "ToggleOptionChecked")
+        Assert.Equal({"a.nc"}, Listed(m.EditorPanel))
+        Assert.False(New cSettings(TestEnv.SettingsFile()).ReadBool("Settings", "ShowAllFiles", True))
+        Dim grid As Boolean = m.SaveAsMenuItem.Checked
+        Run(m, "ToggleOption")
+        Assert.Equal(Not grid, m.EditorPanel.ListView1.GridLines)
+
+        m.FilterTextBox.Text = other.Replace("/", "\")
+        File.WriteAllText(Path.Combine(other, "o.nc"), "%")
+        Run(m, "FilterKeyUp", New KeyEventArgs(Keys.O))
+        Assert.Equal({"a.nc"}, Listed(m.EditorPanel))
+        Run(m, "FilterKeyUp", New KeyEventArgs(Keys.Enter))
+        Assert.Equal({"o.nc"}, Listed(m.EditorPanel))
+        Assert.Equal(other, m.EditorPanel.GetCurrentPath())
+    End Sub
+
+    <Fact>
+    Public Sub CommandsFollowSelection()
+        Dim m As frmMain = Main()
+        Dim opening = Sub() Run(m, "ContextMenuOpening", New ComponentModel.CancelEventArgs())
+        opening()
+        Assert.False(m.FindMenuItem.Enabled)
+        m.EditorPanel.SelectFile("a.nc")
+        opening()
+        Assert.True(m.FindMenuItem.Enabled)
+        Assert.True(m.btnRemoveFiles.Enabled)
+        m.EditorPanel.RefreshFiles(False)
+        GetType(frmMain).GetMethod("RefreshCommandStates", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m, Nothing)
+        Assert.False(m.btnRemoveFiles.Enabled)
+    End Sub
+End Class
