@@ -29,11 +29,14 @@ Public NotInheritable Class ConnectionProfile
 
     ''' <summary>
     ''' The index of a machine among the .map files in the profile's folder (as frmSelectMazak lists
-    ''' them), -1 for none; protocol takes that machine's type.
+    ''' them), -1 for none; protocol takes that machine's type from its settings file, named as
+    ''' frmMain names the current machine's.
     ''' </summary>
     Public Sub setCurrentMachine(ByVal index As Integer)
         machine = index
-        If index >= 0 Then protocol = New cSettings(frmSelectMazak.Machines(profilename)(index)).Setting(StringTable.GetString(-584140448), LanguageSession.GetName(LanguageSession.TransferMode.None))
+        If index < 0 Then Return
+        Dim name As String = IO.Path.GetFileNameWithoutExtension(frmSelectMazak.Machines(profilename)(index))
+        protocol = New cSettings(profilename & StringTable.GetString(-584131729) & name & StringTable.GetString(-584163616)).Setting(StringTable.GetString(-584140448), LanguageSession.GetName(LanguageSession.TransferMode.None))
     End Sub
 
     Public Sub setExtension(ByVal ext As String)
@@ -42,17 +45,20 @@ Public NotInheritable Class ConnectionProfile
 
     ''' <summary>
     ''' Writes the source text program to the destination, its extension replaced by the program
-    ''' extension, in tape form; a new opening % line names the machine's type, as DetectMode reads
-    ''' it. Without a machine nothing is written.
+    ''' extension, in tape form; a bare opening % gets the machine's type after it, as DetectMode
+    ''' reads it. Without a machine, or when the source cannot be read, nothing is written.
     ''' </summary>
     Public Sub StartConvertAsciiToEsp()
         If machine < 0 Then Return
         Dim target As String = IO.Path.ChangeExtension(destfile, extension)
-        LanguageSession.FileRepair(sourcefile, target)
+        If Not LanguageSession.FileRepair(sourcefile, target) Then Return
         Dim mode As LanguageSession.TransferMode = LanguageSession.LookupLanguage(protocol)
-        Dim text As String = IO.File.ReadAllText(target, System.Text.Encoding.Default)
-        If mode <> LanguageSession.TransferMode.None AndAlso text.StartsWith("%" & vbCrLf) Then
-            IO.File.WriteAllText(target, "%" & LanguageSession.GetName(mode) & text.Substring(1), System.Text.Encoding.Default)
+        ' Edited as bytes, so the text keeps the encoding FileRepair wrote it in.
+        Dim bytes As New List(Of Byte)(IO.File.ReadAllBytes(target))
+        Dim at As Integer = bytes.IndexOf(CByte(AscW("%"c))) + 1
+        If mode <> LanguageSession.TransferMode.None AndAlso bytes(at) = 13 Then
+            bytes.InsertRange(at, System.Text.Encoding.ASCII.GetBytes(LanguageSession.GetName(mode)))
+            IO.File.WriteAllBytes(target, bytes.ToArray())
         End If
     End Sub
 End Class

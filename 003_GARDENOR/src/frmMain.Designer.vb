@@ -109,7 +109,7 @@ Partial Class frmMain
         Me.ribMain.Dock = System.Windows.Forms.DockStyle.Top
         Me.ribMain.Items.Add(Me.ribDocuments)
         Me.ribMain.Name = "ribMain"
-        Me.ribMain.Size = New System.Drawing.Size(1100, 120)
+        Me.ribMain.Size = New System.Drawing.Size(1100, 122)
         '
         'ribDocuments
         '
@@ -125,8 +125,8 @@ Partial Class frmMain
         '
         'bmain
         '
-        Me.bmain.AutoSize = True
         Me.bmain.Location = New System.Drawing.Point(0, 0)
+        Me.bmain.Size = New System.Drawing.Size(410, 46)
         Me.bmain.Items.AddRange(New DevComponents.DotNetBar.BaseItem() {Me.cmdSelectMachine, Me.cmdSetups, Me.cmdConfigure, Me.SecondaryButton, Me.btnSettings})
         Me.bmain.Name = "bmain"
         Me.bmain.Text = "Machine"
@@ -143,8 +143,8 @@ Partial Class frmMain
         '
         'bGeneral
         '
-        Me.bGeneral.AutoSize = True
         Me.bGeneral.Location = New System.Drawing.Point(410, 0)
+        Me.bGeneral.Size = New System.Drawing.Size(330, 46)
         Me.bGeneral.Items.AddRange(New DevComponents.DotNetBar.BaseItem() {Me.cOpenFileMain, Me.BtnInfo, Me.btnRemoveFiles, Me.btnRefresh})
         Me.bGeneral.Name = "bGeneral"
         Me.bGeneral.Text = "File"
@@ -159,8 +159,8 @@ Partial Class frmMain
         '
         'bNc
         '
-        Me.bNc.AutoSize = True
         Me.bNc.Location = New System.Drawing.Point(740, 0)
+        Me.bNc.Size = New System.Drawing.Size(340, 46)
         Me.bNc.Items.AddRange(New DevComponents.DotNetBar.BaseItem() {Me.ItemContainerNc2, Me.FilterTextBox})
         Me.bNc.Name = "bNc"
         Me.bNc.Text = "View"
@@ -171,8 +171,8 @@ Partial Class frmMain
         '
         'MainRibbonBar
         '
-        Me.MainRibbonBar.AutoSize = True
         Me.MainRibbonBar.Location = New System.Drawing.Point(0, 46)
+        Me.MainRibbonBar.Size = New System.Drawing.Size(410, 46)
         Me.MainRibbonBar.Items.AddRange(New DevComponents.DotNetBar.BaseItem() {Me.btnExportEditor, Me.btnExportFile, Me.btnImportFile, Me.btnExternalTool})
         Me.MainRibbonBar.Name = "MainRibbonBar"
         Me.MainRibbonBar.Text = "Editor"
@@ -187,8 +187,8 @@ Partial Class frmMain
         '
         'SecondaryRibbonBar
         '
-        Me.SecondaryRibbonBar.AutoSize = True
         Me.SecondaryRibbonBar.Location = New System.Drawing.Point(410, 46)
+        Me.SecondaryRibbonBar.Size = New System.Drawing.Size(410, 46)
         Me.SecondaryRibbonBar.Items.AddRange(New DevComponents.DotNetBar.BaseItem() {Me.PrintButton, Me.HelpButton, Me.btnHints, Me.btnWebsite, Me.btnExit})
         Me.SecondaryRibbonBar.Name = "SecondaryRibbonBar"
         Me.SecondaryRibbonBar.Text = "Program"
@@ -215,27 +215,27 @@ Partial Class frmMain
         Me.MainMenu.Name = "MainMenu"
         Me.FileMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SaveAsMenuItem, Me.CloseMenuItem})
         Me.FileMenu.Name = "FileMenu"
-        Me.FileMenu.Text = "File"
+        Me.FileMenu.Text = "&File"
         Me.SaveAsMenuItem.Name = "SaveAsMenuItem"
         Me.SaveAsMenuItem.Text = "Show grid"
         Me.CloseMenuItem.Name = "CloseMenuItem"
         Me.CloseMenuItem.Text = "Close"
         Me.ViewMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ViewMenuItem, Me.HintMenuItem})
         Me.ViewMenu.Name = "ViewMenu"
-        Me.ViewMenu.Text = "View"
+        Me.ViewMenu.Text = "&View"
         Me.ViewMenuItem.Name = "ViewMenuItem"
         Me.ViewMenuItem.Text = "Contents"
         Me.HintMenuItem.Name = "HintMenuItem"
         Me.HintMenuItem.Text = "Hide folder hint"
         Me.EditMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.HelpMenuItem, Me.AboutMenuItem, Me.PrintPreviewContextMenu})
         Me.EditMenu.Name = "EditMenu"
-        Me.EditMenu.Text = "Edit"
+        Me.EditMenu.Text = "&Edit"
         Me.HelpMenuItem.Name = "HelpMenuItem"
-        Me.HelpMenuItem.Text = "Properties"
+        Me.HelpMenuItem.Text = "&Properties"
         Me.AboutMenuItem.Name = "AboutMenuItem"
-        Me.AboutMenuItem.Text = "Delete"
+        Me.AboutMenuItem.Text = "&Delete"
         Me.PrintPreviewContextMenu.Name = "PrintPreviewContextMenu"
-        Me.PrintPreviewContextMenu.Text = "Clear list"
+        Me.PrintPreviewContextMenu.Text = "&Clear list"
         '
         'contMain
         '

@@ -247,25 +247,25 @@ Public Class frmSettings
 
             ' Keys must match those in SaveMachine. The defaults repeat designer values, such as
             ' the first port and first control entries.
-            objSettings.LoadSetting(Global.StringTable.Decode(-584140522), PortComboBox, Global.StringTable.Decode(-584134011))
-            objSettings.LoadSetting(Global.StringTable.Decode(-584140484), BaudComboBox, Global.StringTable.Decode(-584168005))
-            objSettings.LoadSetting(Global.StringTable.Decode(-584140448), ControlComboBox, Global.StringTable.Decode(-584133199))
-            objSettings.LoadSetting(Global.StringTable.Decode(-584170363), SendPathTextBox, Global.StringTable.Decode(-584158163))
-            objSettings.LoadSetting(Global.StringTable.Decode(-584157986), RecPathTextBox, Global.StringTable.Decode(-584158163))
-            objSettings.LoadSetting(Global.StringTable.Decode(-584170266), RootPathTextBox, Global.StringTable.Decode(-584158163))
-            objSettings.LoadSetting(Global.StringTable.Decode(-584164501), UseRevisionsCheckBox, True)
-            objSettings.LoadSetting(Global.StringTable.Decode(-584164513), LeadingZerosCheckBox, True)
-            objSettings.LoadSetting(Global.StringTable.Decode(-584158004), SortNumericCheckBox, True)
-            objSettings.LoadSetting(Global.StringTable.Decode(-584170331), FileExtensionTextBox, Global.StringTable.Decode(-584130944))
-            objSettings.LoadSetting(Global.StringTable.Decode(-584169647), FileExtensionsTextBox, Global.StringTable.Decode(-584157954))
+            objSettings.LoadSetting(Global.StringTable.Decode(-584140522), PortComboBox, Global.StringTable.Decode(-584140454), Global.StringTable.Decode(-584134011))
+            objSettings.LoadSetting(Global.StringTable.Decode(-584140484), BaudComboBox, Global.StringTable.Decode(-584140454), Global.StringTable.Decode(-584168005))
+            objSettings.LoadSetting(Global.StringTable.Decode(-584140448), ControlComboBox, Global.StringTable.Decode(-584140454), Global.StringTable.Decode(-584133199))
+            objSettings.LoadSetting(Global.StringTable.Decode(-584170363), SendPathTextBox, Global.StringTable.Decode(-584140454), Global.StringTable.Decode(-584158163))
+            objSettings.LoadSetting(Global.StringTable.Decode(-584157986), RecPathTextBox, Global.StringTable.Decode(-584140454), Global.StringTable.Decode(-584158163))
+            objSettings.LoadSetting(Global.StringTable.Decode(-584170266), RootPathTextBox, Global.StringTable.Decode(-584140454), Global.StringTable.Decode(-584158163))
+            objSettings.LoadSetting(Global.StringTable.Decode(-584164501), UseRevisionsCheckBox, Global.StringTable.Decode(-584140454), True)
+            objSettings.LoadSetting(Global.StringTable.Decode(-584164513), LeadingZerosCheckBox, Global.StringTable.Decode(-584140454), True)
+            objSettings.LoadSetting(Global.StringTable.Decode(-584158004), SortNumericCheckBox, Global.StringTable.Decode(-584140454), True)
+            objSettings.LoadSetting(Global.StringTable.Decode(-584170331), FileExtensionTextBox, Global.StringTable.Decode(-584140454), Global.StringTable.Decode(-584130944))
+            objSettings.LoadSetting(Global.StringTable.Decode(-584169647), FileExtensionsTextBox, Global.StringTable.Decode(-584140454), Global.StringTable.Decode(-584157954))
             ' The preview language defaults to the application's Language setting, then to the
             ' fixed first language entry.
-            objSettings.LoadSetting(Global.StringTable.Decode(-584143378), PreviewLanguageComboBox, frmMain.Settings.ReadString(Global.StringTable.Decode(-584140454), "Language", Global.StringTable.Decode(-584146625)))
-            objSettings.LoadSetting(Global.StringTable.Decode(-584169930), InchCheckBox, False)
-            objSettings.LoadSetting(Global.StringTable.Decode(-584158053), AdjustWidthRadioButton, True)
-            objSettings.LoadSetting(Global.StringTable.Decode(-584158078), UseFontRadioButton)
-            objSettings.LoadSetting(Global.StringTable.Decode(-584158035), PrintIndexCheckBox, True)
-            objSettings.LoadSetting(Global.StringTable.Decode(-584157346), PrintFontDialog)
+            objSettings.LoadSetting(Global.StringTable.Decode(-584143378), PreviewLanguageComboBox, Global.StringTable.Decode(-584140454), frmMain.Settings.ReadString(Global.StringTable.Decode(-584140454), "Language", Global.StringTable.Decode(-584146625)))
+            objSettings.LoadSetting(Global.StringTable.Decode(-584169930), InchCheckBox, Global.StringTable.Decode(-584140454), False)
+            objSettings.LoadSetting(Global.StringTable.Decode(-584158053), AdjustWidthRadioButton, Global.StringTable.Decode(-584140454), True)
+            objSettings.LoadSetting(Global.StringTable.Decode(-584158078), UseFontRadioButton, Global.StringTable.Decode(-584140454), String.Empty)
+            objSettings.LoadSetting(Global.StringTable.Decode(-584158035), PrintIndexCheckBox, Global.StringTable.Decode(-584140454), True)
+            objSettings.LoadSetting(Global.StringTable.Decode(-584157346), PrintFontDialog, Global.StringTable.Decode(-584140454), String.Empty)
             ' The CncNet machine is not part of SaveMachine. It is written only by btnSave_Click,
             ' so the save prompts on preset switch, New and Close leave it unsaved.
             objSettings.LoadSetting(Global.StringTable.Decode(-584163459), CncNetMachineComboBox, Global.StringTable.Decode(-584163512), String.Empty)

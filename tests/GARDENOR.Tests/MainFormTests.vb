@@ -116,10 +116,9 @@ Public Class MainFormTests
         Dim m As frmMain = TestEnv.ShowMain()
         Dim temp As String = Path.GetTempFileName()
         m.CleanupList.Add(temp)
-        m.WindowState = FormWindowState.Maximized
+        m.SetBounds(25, 35, 640, 480)
         TestEnv.CloseMain()
         Assert.False(File.Exists(temp))
-        Assert.True(New cSettings(TestEnv.SettingsFile()).ReadBool("-584170373", "-584170434", False))
-        Assert.NotEqual("", ReadSetting("-584170373", "-584170392"))
+        Assert.Equal({"25", "35", "640", "480", "0"}, {"-584170479", "-584170492", "-584170392", "-584170468", "-584170434"}.Select(Function(k) ReadSetting("-584170373", k)))
     End Sub
 End Class

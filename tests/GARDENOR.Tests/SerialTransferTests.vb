@@ -12,6 +12,7 @@ Public Class SerialTransferTests
 
     Private ReadOnly dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "stt" & Guid.NewGuid().ToString("N"))).FullName
     Private ReadOnly started As New List(Of Process)
+    Private messages As Integer = 0
     Private Const Prog As String = "%" & vbLf & "O1234 (SENT)" & vbLf & "N10 G00 X1.0 Y2.0" & vbLf & "N20 G01 X25.5 F200 (CUT)" & vbLf & "N30 M30" & vbLf & "%"
 
     Public Sub New()
@@ -61,40 +62,35 @@ Public Class SerialTransferTests
         Return Start("bash", Path.Combine(root, "stubs", "machine.sh") & " " & what & " " & file & " " & dir & "/ttyB")
     End Function
 
-    ''' <summary>Shows the form modally; at the given times does the action, and after 15 s
-    ''' closes whatever is still open with Abort (form or message box), so no test hangs.</summary>
-    Private Shared Function ShowBounded(ByVal form As Form, Optional ByVal action As Action = Nothing) As DialogResult
-        Dim act As New Timer With {.Interval = 1500}
-        Dim guard As New Timer With {.Interval = 15000}
-        AddHandler act.Tick, Sub()
-                                 act.Stop()
-                                 If action IsNot Nothing Then action()
-                             End Sub
-        AddHandler guard.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                       f.DialogResult = DialogResult.Abort
-                                   Next
-                               End Sub
-        act.Start()
-        guard.Start()
-        Try
-            Return form.ShowDialog()
-        Finally
-            act.Dispose()
-            guard.Dispose()
-        End Try
+    ''' <summary>Watches the forms while a test runs: closes and counts each message box at once,
+    ''' does the action after 1.5 s, and after 15 s closes with Abort whatever is still open, so no
+    ''' test hangs.</summary>
+    Private Function Watch(Optional ByVal action As Action = Nothing) As Timer
+        Dim t As New Timer With {.Interval = 300}
+        Dim ticks As Integer = 0
+        AddHandler t.Tick, Sub()
+                               ticks += 1
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                   If f.Modal AndAlso (ticks > 50 OrElse Not TypeOf f Is SerialTransferForm) Then messages += 1 : f.DialogResult = DialogResult.Abort
+                               Next
+                               If ticks = 5 AndAlso action IsNot Nothing Then action()
+                           End Sub
+        t.Start()
+        Return t
     End Function
 
     <Fact>
     Public Sub Send_MachineStoresTheProgram()
-        Dim form As New SerialTransferForm(Machine())
         Dim stored As String = Path.Combine(dir, "stored.nc")
-        Dim m As Process = Play("store", stored)
         Dim tape As String = Path.Combine(dir, "tape.nc")
         File.WriteAllText(tape, Prog & vbLf)
-        Assert.True(form.ConfigureConsumable(tape, Path.Combine(dir, "O1234.nc")))
-        Assert.Equal(DialogResult.OK, ShowBounded(form))
-        Assert.True(m.WaitForExit(5000))
+        Using Watch()
+            Dim form As New SerialTransferForm(Machine())
+            Dim m As Process = Play("store", stored)
+            Assert.True(form.ConfigureConsumable(tape, Path.Combine(dir, "O1234.nc")))
+            Assert.Equal(DialogResult.OK, form.ShowDialog())
+            Assert.True(m.WaitForExit(5000))
+        End Using
         Assert.Equal(Prog, File.ReadAllText(stored))
     End Sub
 
@@ -104,25 +100,30 @@ Public Class SerialTransferTests
     <InlineData("LEADER" & vbNullChar & vbNullChar & "%RMT_" & vbLf & "O0042 (RECEIVED)" & vbLf & "N10 G01 X5" & vbLf & "%" & vbLf & "M02" & vbLf, "%RMT_" & vbLf & "O0042 (RECEIVED)" & vbLf & "N10 G01 X5" & vbLf & "%", "0042")>
     <InlineData("%" & vbLf & "(NO NUMBER)" & vbLf & "N10 O5 G01 X5" & vbLf & "%", "%" & vbLf & "(NO NUMBER)" & vbLf & "N10 O5 G01 X5" & vbLf & "%", "")>
     Public Sub Receive_KeepsTheTapeAndNamesItByNumber(ByVal sent As String, ByVal kept As String, ByVal name As String)
-        Dim form As New SerialTransferForm(Machine())
         Dim temp As String = Path.Combine(dir, "temp.tmp")
         File.WriteAllText(Path.Combine(dir, "punch.nc"), sent)
-        Assert.True(form.Receive(temp, "Receive"))
-        Play("send", Path.Combine(dir, "punch.nc"))
-        Assert.Equal(DialogResult.OK, ShowBounded(form))
+        Using Watch()
+            Dim form As New SerialTransferForm(Machine())
+            Assert.True(form.Receive(temp, "Receive"))
+            Play("send", Path.Combine(dir, "punch.nc"))
+            Assert.Equal(DialogResult.OK, form.ShowDialog())
+            Assert.Equal(name, form.ReceivedFileName)
+        End Using
         Assert.Equal(kept, File.ReadAllText(temp))
-        Assert.Equal(name, form.ReceivedFileName)
     End Sub
 
     <Fact>
     Public Sub Receive_CancelKeepsNothing()
-        Dim form As New SerialTransferForm(Machine())
         Dim temp As String = Path.Combine(dir, "temp.tmp")
         File.WriteAllText(temp, String.Empty)
         File.WriteAllText(Path.Combine(dir, "half.nc"), "%" & vbLf & "O0007" & vbLf & "N10 G01 X")
-        Assert.True(form.Receive(temp, "Receive"))
-        Play("send", Path.Combine(dir, "half.nc"))
-        Assert.Equal(DialogResult.Cancel, ShowBounded(form, Sub() form.btnCancel.PerformClick()))
+        Dim form As SerialTransferForm = Nothing
+        Using Watch(Sub() form.btnCancel.PerformClick())
+            form = New SerialTransferForm(Machine())
+            Assert.True(form.Receive(temp, "Receive"))
+            Play("send", Path.Combine(dir, "half.nc"))
+            Assert.Equal(DialogResult.Cancel, form.ShowDialog())
+        End Using
         Assert.Equal(0L, New FileInfo(temp).Length)
     End Sub
 
@@ -131,16 +132,10 @@ Public Class SerialTransferTests
     <Fact>
     Public Sub PortThatCannotOpen_Aborts()
         Dim map As String = Machine(dir & "/none")
-        Dim messages As Integer = 0
-        Dim closer As New Timer With {.Interval = 300}
-        AddHandler closer.Tick, Sub()
-                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                        If Not TypeOf f Is SerialTransferForm Then messages += 1 : f.DialogResult = DialogResult.OK
-                                    Next
-                                End Sub
-        closer.Start()
-        Dim form As New SerialTransferForm(map)
-        closer.Dispose()
+        Dim form As SerialTransferForm
+        Using Watch()
+            form = New SerialTransferForm(map)
+        End Using
         Assert.Equal(1, messages)
         Assert.Equal(DialogResult.Abort, form.DialogResult)
         Assert.False(form.Receive(Path.Combine(dir, "temp.tmp"), "Receive"))

@@ -23,12 +23,12 @@ Public Module TestEnv
             "[-584140454]{0}-584170266={1}{0}-584170363={1}{0}-584170331={2}{0}-584169647={2}{0}", vbLf, root, extensions))
     End Sub
 
-    ''' <summary>Removes the machine and settings files of earlier runs.</summary>
+    ''' <summary>Removes the machine files and the settings files (beside the executable's folder) of earlier runs.</summary>
     Public Sub ClearMachines()
-        For Each f As String In Directory.GetFiles(frmMain.SettingsPath(), "*.map")
+        Dim dir As String = frmMain.SettingsPath()
+        For Each f As String In Directory.GetFiles(dir, "*.map").Concat(Directory.GetFiles(Path.GetDirectoryName(dir), Path.GetFileName(dir) & "-584131729*"))
             File.Delete(f)
         Next
-        If File.Exists(SettingsFile()) Then File.Delete(SettingsFile())
     End Sub
 
     ''' <summary>Shows the program's main form; the trial (started today) is answered with Try.</summary>

@@ -88,10 +88,11 @@ Public Class TransferTests
         End Try
     End Sub
 
-    ''' <summary>Machine files in the folder; each names its type under the key frmSettings uses.</summary>
+    ''' <summary>Machines listed in folder m (.map files); each settings file names the machine's type.</summary>
     Private Function Profile(ByVal ParamArray types() As String) As ConnectionProfile
         For i As Integer = 0 To types.Length - 1
-            Put("m/M" & i & ".map", "[General]" & vbLf & StringTable.GetString(-584140448) & "=" & types(i) & vbLf)
+            Put("m/M" & i & ".map", "[Paths]" & vbLf)
+            Put("m" & StringTable.GetString(-584131729) & "M" & i & StringTable.GetString(-584163616), "[General]" & vbLf & StringTable.GetString(-584140448) & "=" & types(i) & vbLf)
         Next
         Return New ConnectionProfile(Path.Combine(dir, "m"))
     End Function
@@ -186,14 +187,15 @@ Public Class TransferTests
     End Sub
 
     <Fact>
-    Public Sub Convert_ExtensionReplaced_TapeFormKept_NoMachineWritesNothing()
+    Public Sub Convert_ExtensionReplaced_TapeFormKept_NoMachineOrSourceWritesNothing()
         Dim p As ConnectionProfile = Profile("None", "RMT_")
         ' A program already in tape form keeps its own % line; a machine without a type adds a plain one.
         Dim tape As String = Put("tape.txt", "%VNC_" & vbLf & "O3" & vbLf & "%")
         Assert.Equal("%VNC_" & vbCrLf & "O3" & vbCrLf & "%" & vbCrLf, File.ReadAllText(Convert(p, tape, "a.mds", 1, ".nc")))
         Assert.Equal("%" & vbCrLf & "O1 (PART)" & vbCrLf & "G0 X1" & vbCrLf & "%" & vbCrLf, File.ReadAllText(Convert(p, Put("s.txt", Prog), "b", 0, ".nc")))
-        ' No machine chosen (the selection was cancelled): nothing is written.
+        ' No machine chosen (the selection was cancelled), or a source that cannot be read: nothing is written.
         Assert.False(File.Exists(Convert(p, Put("s.txt", Prog), "c", -1, ".nc")))
+        Assert.False(File.Exists(Convert(p, Path.Combine(dir, "missing.txt"), "d", 1, ".nc")))
     End Sub
 
     <Fact>

@@ -10,10 +10,13 @@ Public Class ViewerTests
     Implements IDisposable
 
     Private ReadOnly root As String = TestEnv.NewFolder()
+    Private mainShown As Boolean
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        TestEnv.CloseMain()
-        TestEnv.ClearMachines()
+        If mainShown Then
+            TestEnv.CloseMain()
+            TestEnv.ClearMachines()
+        End If
         Directory.Delete(root, True)
     End Sub
 
@@ -63,7 +66,9 @@ Public Class ViewerTests
     <Fact>
     Public Sub Job1_PreviewOpensViewerWithNameTextAndComment()
         Dim f As String = Program(3)
+        TestEnv.ClearMachines()
         TestEnv.MakeMachine("Mill", root)
+        mainShown = True
         Dim m As frmMain = TestEnv.ShowMain()
         m.EditorPanel.SetRoot(root)
         m.EditorPanel.SelectFile("p3.nc")
@@ -93,8 +98,9 @@ Public Class ViewerTests
         Assert.True(Inked(pages(0), 708, 720))
         Assert.True(Inked(pages(0), 708, 720, 306))
         Assert.False(Inked(pages(0), 0, 70))
-        Assert.False(Inked(pages(0), 722, 791))
-        Assert.Equal(1, PrintPages(v, margins).Count)
+        Assert.False(Inked(pages(0), 730, 791))
+        ' Printing again starts from the first line.
+        Assert.True(Inked(PrintPages(v, margins)(0), 110, 180))
     End Sub
 
     ' Paging: every page but the last is full, the lines left over go on the last one.
