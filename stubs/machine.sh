@@ -10,7 +10,10 @@
 what=$1 file=$2 tty=${3:-/tmp/gardenor-ttyB}
 exec 3<>"$tty" && stty raw -echo <&3 || exit 1
 case $what in
-  store) IFS= read -r -d % -u 3 _ && IFS= read -r -d % -u 3 body && printf '%%%s%%' "$body" > "$file" ;;
+  store) # read through a pipe: on a terminal, bash's read would turn CR into LF
+    exec 4< <(exec cat <&3)
+    IFS= read -r -d % -u 4 _ && IFS= read -r -d % -u 4 body && printf '%%%s%%' "$body" > "$file"
+    kill $! ;;
   send) cat "$file" >&3 && sleep 1 ;;
   *) echo "usage: $0 store|send FILE [TTY]" >&2; exit 2 ;;
 esac

@@ -183,6 +183,8 @@ Public Class frmInfo
         If System.IO.File.Exists(_Filename) = False And TempFileName <> String.Empty Then
             _Filename = TempFileName
         End If
+        ' A saved file is read under its own name, whatever its extension.
+        If TempFileName = String.Empty Then _Filename = OrgFileName
         FileCommentBox.Text = FileComment(_Filename)
 
         ' The list is parsed from a repaired copy, so the source file is not rewritten.

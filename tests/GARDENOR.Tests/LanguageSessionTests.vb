@@ -58,7 +58,7 @@ Public Class LanguageSessionTests
     ' Job 2: frmInfo shows the comment and items; a rename, a move and a new comment are saved.
     <Fact>
     Public Sub Job2_FilePropertiesShowAndSaveChanges()
-        Dim info As frmInfo = InfoFor(Put("P1.mds", Prog))
+        Dim info As frmInfo = InfoFor(Put("P1.sio", Prog))
         Assert.Equal("OLD NAME", info.FileCommentBox.Text)
         Assert.Equal(2, info.DetailsList.Items.Count)
         info.FormShown(info, EventArgs.Empty)
@@ -68,8 +68,8 @@ Public Class LanguageSessionTests
         info.FileNameBox.Text = "P2"
         info.FileCommentBox.Text = "NEW NAME"
         info.SaveChanges(info, EventArgs.Empty)
-        Assert.False(File.Exists(Path.Combine(dir, "P1.mds")))
-        Assert.Equal("NEW NAME", LanguageSession.FileComment(Path.Combine(other, "P2.mds")))
+        Assert.False(File.Exists(Path.Combine(dir, "P1.sio")))
+        Assert.Equal("NEW NAME", LanguageSession.FileComment(Path.Combine(other, "P2.sio")))
         Assert.True(info.HasChanged)
     End Sub
 
