@@ -40,6 +40,9 @@ Public NotInheritable Class LanguageSession
         tlTemplate
     End Enum
 
+    ' Program files are written without a byte order mark, which a machine would read as part of
+    ' the program (Mono's FileEncoding writes one).
+    Private Shared ReadOnly FileEncoding As Encoding = New UTF8Encoding(False)
     Private Shared ReadOnly CommentRule As New Regex("\(([^)]*)\)?")
     Private Shared ReadOnly WordRule As New Regex("^[A-Za-z][-+.0-9]*")
 
@@ -70,7 +73,7 @@ Public NotInheritable Class LanguageSession
     ''' </summary>
     Public Shared Function DetectMode(ByVal file As String) As TransferMode
         If Not IO.File.Exists(file) Then Return TransferMode.None
-        Dim first As String = IO.File.ReadLines(file, Encoding.Default).Select(Function(l) l.Trim()).FirstOrDefault(Function(l) l <> String.Empty)
+        Dim first As String = IO.File.ReadLines(file, FileEncoding).Select(Function(l) l.Trim()).FirstOrDefault(Function(l) l <> String.Empty)
         If first Is Nothing Then Return TransferMode.None
         If Not first.StartsWith("%") Then Return TransferMode.Text
         Dim mode As TransferMode = LookupLanguage(first.Substring(1))
@@ -99,7 +102,7 @@ Public NotInheritable Class LanguageSession
     ''' block or adds it to the block, and keeps the rest of the file as it was.
     ''' </summary>
     Public Shared Sub FileComment(ByVal file As String, ByVal comment As String)
-        Dim lines As List(Of String) = SplitLines(IO.File.ReadAllText(file, Encoding.Default))
+        Dim lines As List(Of String) = SplitLines(IO.File.ReadAllText(file, FileEncoding))
         Dim blocks As List(Of Integer) = BlockLines(lines)
         comment = Left(comment, 32)
         If blocks.Count = 0 Then
@@ -119,7 +122,7 @@ Public NotInheritable Class LanguageSession
             End If
             lines(blocks(0)) = body & line.Substring(line.TrimEnd(ChrW(13), ChrW(10)).Length)
         End If
-        IO.File.WriteAllText(file, String.Join(String.Empty, lines), Encoding.Default)
+        IO.File.WriteAllText(file, String.Join(String.Empty, lines), FileEncoding)
     End Sub
 
     ''' <summary>
@@ -129,12 +132,12 @@ Public NotInheritable Class LanguageSession
     ''' </summary>
     Public Shared Function FileRepair(ByVal source As String, ByVal target As String) As Boolean
         Try
-            Dim text As String = IO.File.ReadAllText(source, Encoding.Default).Trim(ChrW(13), ChrW(10))
+            Dim text As String = IO.File.ReadAllText(source, FileEncoding).Trim(ChrW(13), ChrW(10))
             Dim lines As New List(Of String)
             If text <> String.Empty Then lines.AddRange(Regex.Split(text, "\r\n|\n|\r"))
             If lines.Count = 0 OrElse Not lines(0).StartsWith("%") Then lines.Insert(0, "%")
             If lines.Count = 1 OrElse Not lines(lines.Count - 1).StartsWith("%") Then lines.Add("%")
-            IO.File.WriteAllText(target, String.Join(vbCrLf, lines) & vbCrLf, Encoding.Default)
+            IO.File.WriteAllText(target, String.Join(vbCrLf, lines) & vbCrLf, FileEncoding)
             Return True
         Catch ex As Exception
             Return False
@@ -197,7 +200,7 @@ Public NotInheritable Class LanguageSession
     End Function
 
     Private Shared Function ReadText(ByVal file As String) As String
-        Return If(IO.File.Exists(file), IO.File.ReadAllText(file, Encoding.Default), String.Empty)
+        Return If(IO.File.Exists(file), IO.File.ReadAllText(file, FileEncoding), String.Empty)
     End Function
 
     ''' <summary>The lines of a text, each with its own line end.</summary>

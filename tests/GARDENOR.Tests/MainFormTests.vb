@@ -121,4 +121,43 @@ Public Class MainFormTests
         Assert.False(File.Exists(temp))
         Assert.Equal({"25", "35", "640", "480", "0"}, {"-584170479", "-584170492", "-584170392", "-584170468", "-584170434"}.Select(Function(k) ReadSetting("-584170373", k)))
     End Sub
+
+    ''' <summary>
+    ''' The real program started with a file (its own process, on this display): with the file
+    ''' selected in its folder, Edit > Delete deletes that file and no other.
+    ''' </summary>
+    <Fact>
+    Public Sub FileOnCommandLineOpensItsFolderWithTheFileSelected()
+        Dim exeDir As String = Path.GetDirectoryName(GetType(frmMain).Assembly.Location)
+        Dim given As String = Path.Combine(root, "sub", "c.nc")
+        Directory.CreateDirectory(Path.GetDirectoryName(given))
+        File.WriteAllText(given, "%" & vbLf & "%" & vbLf)
+        File.Copy(given, Path.Combine(root, "sub", "d.nc"))
+        TestEnv.ClearMachines(exeDir)
+        TestEnv.MakeMachine("Mill", root, dir:=exeDir)
+        TestEnv.StartTrial()
+        Dim xdo = Sub(args As String) Process.Start("xdotool", args).WaitForExit()
+        Dim start As New ProcessStartInfo("mono", String.Format("""{0}"" ""{1}""", Path.Combine(exeDir, "GARDENOR.exe"), given)) With {.UseShellExecute = False}
+        start.EnvironmentVariables("MONO_IOMAP") = "all"
+        Dim program As Process = Process.Start(start)
+        Try
+            xdo("search --sync --name ^Trial windowfocus --sync")
+            xdo("key Return")
+            xdo("search --sync --name ^-584170450 windowfocus --sync")
+            Threading.Thread.Sleep(1000)
+            xdo("key alt+e")
+            Threading.Thread.Sleep(500)
+            xdo("key d")
+            For i As Integer = 1 To 50
+                If Not File.Exists(given) Then Exit For
+                Threading.Thread.Sleep(200)
+            Next
+            Assert.False(File.Exists(given))
+            Assert.True(File.Exists(Path.Combine(root, "sub", "d.nc")))
+        Finally
+            program.Kill()
+            program.WaitForExit()
+            TestEnv.ClearMachines(exeDir)
+        End Try
+    End Sub
 End Class

@@ -17,25 +17,31 @@ Public Module TestEnv
     End Function
 
     ''' <summary>A machine listed in the combo (.map beside the executable) whose settings file names its root folder and extensions.</summary>
-    Public Sub MakeMachine(ByVal name As String, ByVal root As String, Optional ByVal extensions As String = "*.nc")
-        File.WriteAllText(Path.Combine(frmMain.SettingsPath(), name & ".map"), "[Paths]" & vbLf)
-        File.WriteAllText(frmMain.SettingsPath() & "-584131729" & name & "-584163616", String.Format(
+    Public Sub MakeMachine(ByVal name As String, ByVal root As String, Optional ByVal extensions As String = "*.nc", Optional ByVal dir As String = Nothing)
+        dir = If(dir, frmMain.SettingsPath())
+        File.WriteAllText(Path.Combine(dir, name & ".map"), "[Paths]" & vbLf)
+        File.WriteAllText(dir & "-584131729" & name & "-584163616", String.Format(
             "[-584140454]{0}-584170266={1}{0}-584170363={1}{0}-584170331={2}{0}-584169647={2}{0}", vbLf, root, extensions))
     End Sub
 
     ''' <summary>Removes the machine files and the settings files (beside the executable's folder) of earlier runs.</summary>
-    Public Sub ClearMachines()
-        Dim dir As String = frmMain.SettingsPath()
+    Public Sub ClearMachines(Optional ByVal dir As String = Nothing)
+        dir = If(dir, frmMain.SettingsPath())
         For Each f As String In Directory.GetFiles(dir, "*.map").Concat(Directory.GetFiles(Path.GetDirectoryName(dir), Path.GetFileName(dir) & "-584131729*"))
             File.Delete(f)
         Next
     End Sub
 
-    ''' <summary>Shows the program's main form; the trial (started today) is answered with Try.</summary>
-    Public Function ShowMain() As frmMain
+    ''' <summary>The trial started today, so demo mode goes on.</summary>
+    Public Sub StartTrial()
         Dim trialDate As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "mttrt")
         Directory.CreateDirectory(Path.GetDirectoryName(trialDate))
         File.WriteAllBytes(trialDate, BitConverter.GetBytes(Now.ToOADate()))
+    End Sub
+
+    ''' <summary>Shows the program's main form; the trial (started today) is answered with Try.</summary>
+    Public Function ShowMain() As frmMain
+        StartTrial()
         Using t As New System.Windows.Forms.Timer With {.Interval = 50}
             AddHandler t.Tick, Sub()
                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
