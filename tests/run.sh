@@ -3,6 +3,8 @@
 # over the projects and exits non-zero when a test failed or a project did not run.
 cd "$(dirname "$0")/.."
 export MONO_IOMAP=all
+# The serial tests open a pty through the modem-control shim (stubs/native/ptyshim.c).
+export LD_PRELOAD=$PWD/tests/GARDENOR.Tests/bin/Debug/net48/ptyshim.so
 log=$(mktemp)
 status=0
 for p in tests/GARDENOR.Lib.Tests tests/GARDENOR.Tests; do

@@ -384,6 +384,8 @@ Partial Class frmMain
         AddHandler Me.lvwPreviewPages.MouseDoubleClick, AddressOf Me.ShowFileInfoOnMouse
         AddHandler Me.FilterTextBox.KeyUp, AddressOf Me.FilterKeyUp
         AddHandler Me.WordWrapCheckBox.Click, AddressOf Me.ToggleOptionChecked
+        AddHandler Me.ShowRulerCheckBox.Click, AddressOf Me.ToggleSplitPanel
+        AddHandler Me.ShowGridCheckBox.Click, AddressOf Me.ToggleOption
         AddHandler Me.contMain.Opening, AddressOf Me.ContextMenuOpening
         AddHandler Me.TabContextMenu.Opening, AddressOf Me.PasteMenuOpening
         AddHandler Me.EditorContextMenu.Closing, AddressOf Me.MenuClosing

@@ -30,7 +30,7 @@ Public Class FileBrowserTests
         Return m
     End Function
 
-    Private Shared Sub Run(ByVal m As frmMain, ByVal handler As String, Optional ByVal e As Object = Nothing)
+    Friend Shared Sub Run(ByVal m As frmMain, ByVal handler As String, Optional ByVal e As Object = Nothing)
         GetType(frmMain).GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m, {m, If(e, EventArgs.Empty)})
     End Sub
 
@@ -39,7 +39,7 @@ Public Class FileBrowserTests
     End Function
 
     ''' <summary>Runs act; answer runs once from the message loop that act waits in (a dialog's or a menu's).</summary>
-    Private Shared Sub Answering(ByVal answer As Action, ByVal act As Action)
+    Friend Shared Sub Answering(ByVal answer As Action, ByVal act As Action)
         Using t As New System.Windows.Forms.Timer With {.Interval = 100}
             AddHandler t.Tick, Sub()
                                    t.Stop()
@@ -51,7 +51,7 @@ Public Class FileBrowserTests
     End Sub
 
     ''' <summary>The open dialog.</summary>
-    Private Shared Function Dialog() As Form
+    Friend Shared Function Dialog() As Form
         Return Application.OpenForms.Cast(Of Form).Last(Function(f) TypeOf f IsNot frmMain)
     End Function
 

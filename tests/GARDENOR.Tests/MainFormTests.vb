@@ -135,10 +135,11 @@ Public Class MainFormTests
         File.Copy(given, Path.Combine(root, "sub", "d.nc"))
         TestEnv.ClearMachines(exeDir)
         TestEnv.MakeMachine("Mill", root, dir:=exeDir)
-        TestEnv.StartTrial()
         Dim xdo = Sub(args As String) Process.Start("xdotool", args).WaitForExit()
         Dim start As New ProcessStartInfo("mono", String.Format("""{0}"" ""{1}""", Path.Combine(exeDir, "GARDENOR.exe"), given)) With {.UseShellExecute = False}
         start.EnvironmentVariables("MONO_IOMAP") = "all"
+        start.EnvironmentVariables("HOME") = root ' a first start: the trial begins with 30 days
+        start.EnvironmentVariables.Remove("XDG_CONFIG_HOME")
         Dim program As Process = Process.Start(start)
         Try
             xdo("search --sync --name ^Trial windowfocus --sync")

@@ -13,7 +13,6 @@ Public Class SerialTransferTests
     Private ReadOnly dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "stt" & Guid.NewGuid().ToString("N"))).FullName
     Private ReadOnly started As New List(Of Process)
     Private messages As Integer = 0
-    Private Const Prog As String = "%" & vbLf & "O1234 (SENT)" & vbLf & "N10 G00 X1.0 Y2.0" & vbLf & "N20 G01 X25.5 F200 (CUT)" & vbLf & "N30 M30" & vbLf & "%"
 
     Public Sub New()
         ' The form reads its language from frmMain.Settings (set when the main form loads); a
@@ -36,17 +35,17 @@ Public Class SerialTransferTests
         Return p
     End Function
 
-    ''' <summary>Writes a machine file (keys are the hidden strings the form reads) and returns its
-    ''' path; its port is the given one or, started here, the program's end of a pty pair whose
-    ''' machine's end is dir/ttyB.</summary>
-    Private Function Machine(Optional ByVal port As String = Nothing) As String
+    ''' <summary>Writes the machine file (dir/Mill.map unless given; keys are the hidden strings the
+    ''' form reads) and returns its path; its port is the given one or, started here, the
+    ''' program's end of a pty pair whose machine's end is dir/ttyB.</summary>
+    Private Function Machine(Optional ByVal map As String = Nothing, Optional ByVal port As String = Nothing) As String
         Assert.True(port IsNot Nothing OrElse ("" & Environment.GetEnvironmentVariable("LD_PRELOAD")).Contains("ptyshim"), "Mono's SerialPort opens a pty only with LD_PRELOAD=<output folder>/ptyshim.so")
         If port Is Nothing Then Start("socat", "pty,raw,echo=0,link=" & dir & "/ttyA pty,raw,echo=0,link=" & dir & "/ttyB")
         Dim until As DateTime = DateTime.Now.AddSeconds(5)
         While port Is Nothing AndAlso Not (File.Exists(dir & "/ttyA") AndAlso File.Exists(dir & "/ttyB")) AndAlso DateTime.Now < until
             Threading.Thread.Sleep(50)
         End While
-        Dim map As String = Path.Combine(dir, "Mill.map")
+        map = If(map, Path.Combine(dir, "Mill.map"))
         Dim s As New cSettings(map)
         s.WriteString(StringTable.Decode(-584140454), StringTable.Decode(-584140522), If(port, dir & "/ttyA"))
         s.WriteInteger(StringTable.Decode(-584140454), StringTable.Decode(-584140484), 9600)
@@ -79,19 +78,33 @@ Public Class SerialTransferTests
         Return t
     End Function
 
+    ''' <summary>The main window's Send command in demo mode: it sends the fixed sample under the
+    ''' machine's root folder, in tape form, and the machine holds the same program.</summary>
     <Fact>
-    Public Sub Send_MachineStoresTheProgram()
+    Public Sub SendCommand_MachineStoresTheProgram()
+        Dim root As String = Directory.CreateDirectory(Path.Combine(dir, "root", "avery")).Parent.FullName
+        File.WriteAllText(Path.Combine(root, "avery", "env9493.bmp"), "%RMT_" & vbLf & "O1234 (SENT)" & vbLf & "N10 G00 X1.0" & vbLf & "%" & vbLf)
         Dim stored As String = Path.Combine(dir, "stored.nc")
-        Dim tape As String = Path.Combine(dir, "tape.nc")
-        File.WriteAllText(tape, Prog & vbLf)
-        Using Watch()
-            Dim form As New SerialTransferForm(Machine())
-            Dim m As Process = Play("store", stored)
-            Assert.True(form.ConfigureConsumable(tape, Path.Combine(dir, "O1234.nc")))
-            Assert.Equal(DialogResult.OK, form.ShowDialog())
-            Assert.True(m.WaitForExit(5000))
-        End Using
-        Assert.Equal(Prog, File.ReadAllText(stored))
+        TestEnv.ClearMachines()
+        TestEnv.MakeMachine("Mill", root)
+        Machine(Path.Combine(frmMain.SettingsPath(), "Mill.map"))
+        Dim machineFile As New cSettings(frmMain.SettingsPath() & "-584131729Mill-584163616")
+        machineFile.WriteString("Machine", "Language", "RMT_")
+        Try
+            Dim m As frmMain = TestEnv.ShowMain()
+            m.cboCurrentMachine.SelectedItem = "Mill"
+            Using Watch()
+                Dim mach As Process = Play("store", stored)
+                m.OpenButton.PerformClick()
+                Assert.True(mach.WaitForExit(5000))
+            End Using
+        Finally
+            TestEnv.CloseMain()
+            TestEnv.ClearMachines()
+            File.Delete(machineFile.Path)
+        End Try
+        Assert.Equal(1, messages)
+        Assert.Equal("%RMT_" & vbCrLf & "O1234 (SENT)" & vbCrLf & "N10 G00 X1.0" & vbCrLf & "%", File.ReadAllText(stored))
     End Sub
 
     ''' <summary>Kept: the first % to the closing %, leader and 0x00 bytes before it and what
@@ -131,7 +144,7 @@ Public Class SerialTransferTests
     ''' send nor a receive can be readied.</summary>
     <Fact>
     Public Sub PortThatCannotOpen_Aborts()
-        Dim map As String = Machine(dir & "/none")
+        Dim map As String = Machine(, dir & "/none")
         Dim form As SerialTransferForm
         Using Watch()
             form = New SerialTransferForm(map)
