@@ -131,7 +131,7 @@ Partial Public NotInheritable Class FileBrowser
 
     ''' <summary>
     ''' Stores the folder without listing it. Both separators are accepted, as frmMain joins paths
-    ''' with "".
+    ''' with "\".
     ''' </summary>
     Public Sub SetFolder(ByVal folder As String)
         _folder = folder.Replace("\"c, IO.Path.DirectorySeparatorChar)
@@ -393,15 +393,15 @@ Partial Public NotInheritable Class FileBrowser
     End Function
 
     ''' <summary>
-    ''' Names are put in number order when the current machine's numeric sort setting is on.
+    ''' Sorts by the last clicked column, by name at first. Names are put in number order when the
+    ''' current machine's numeric sort setting is on.
     ''' </summary>
     Private Sub SortList()
         Dim main As frmMain = TryCast(Me.FindForm(), frmMain)
         Dim numeric As Boolean = True
         If main IsNot Nothing AndAlso main.CurrentMachine IsNot Nothing Then numeric = main.CurrentMachine.ReadBool(StringTable.GetString(-584140454), StringTable.GetString(-584158004), True)
-        Dim column As Integer = 0
-        If headerclickedevent IsNot Nothing Then column = headerclickedevent.Index
-        ListView1.ListViewItemSorter = New ColumnSorter(column, sortorder, numeric)
+        If headerclickedevent Is Nothing Then headerclickedevent = ListView1.Columns(0)
+        ListView1.ListViewItemSorter = New ColumnSorter(headerclickedevent.Index, sortorder, numeric)
     End Sub
 
     Private Sub ListView1_ColumnClick(ByVal sender As Object, ByVal e As ColumnClickEventArgs) Handles ListView1.ColumnClick

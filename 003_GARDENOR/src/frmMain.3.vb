@@ -244,9 +244,13 @@ Partial Public Class frmMain
         byteArray3 = byteArray4
         stream3 = New MemoryStream()
         stream3.Write(byteArray3, 0, byteArray3.Length)
+        ' Rewound, as Mono hands the paste handlers this same stream.
+        stream3.Position = 0
         fileList3 = New StringCollection()
         fileList3.AddRange(EditorPanel.GetSelectedFilenames())
         dataObject3.SetFileDropList(fileList3)
+        ' Mono keeps the file drop as the StringCollection; the paste handlers read a String().
+        dataObject3.SetData(DataFormats.FileDrop, EditorPanel.GetSelectedFilenames())
         dataObject3.SetData("Preferred DropEffect", stream3)
         My.Computer.Clipboard.SetDataObject(dataObject3)
     End Sub
@@ -261,9 +265,13 @@ Partial Public Class frmMain
         byteArray2 = byteArray1
         stream2 = New MemoryStream()
         stream2.Write(byteArray2, 0, byteArray2.Length)
+        ' Rewound, as Mono hands the paste handlers this same stream.
+        stream2.Position = 0
         fileList2 = New StringCollection()
         fileList2.AddRange(EditorPanel.GetSelectedFilenames())
         dataObject2.SetFileDropList(fileList2)
+        ' Mono keeps the file drop as the StringCollection; the paste handlers read a String().
+        dataObject2.SetData(DataFormats.FileDrop, EditorPanel.GetSelectedFilenames())
         dataObject2.SetData("Preferred DropEffect", stream2)
         My.Computer.Clipboard.SetDataObject(dataObject2)
 

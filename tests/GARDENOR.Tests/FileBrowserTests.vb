@@ -102,14 +102,25 @@ Public Class FileBrowserTests
     <Fact>
     Public Sub CopyAndCutPasteIntoListFolderAndTreeFolder()
         Dim m As frmMain = Main()
+        Clipboard.Clear()
+        Run(m, "PasteMenuOpening", New ComponentModel.CancelEventArgs())
+        Assert.False(m.GoToLineMenuItem.Enabled)
         m.EditorPanel.SelectFile("a.nc")
         Run(m, "CopyFilesToClipboard")
+        m.EditorPanel.SetRoot(other)
+        Run(m, "PasteFiles")
+        Assert.Equal({"a.nc"}, Listed(m.EditorPanel))
+        Assert.Equal("a.nc", m.EditorPanel.SelectedItem().Text)
+
+        m.EditorPanel.SetRoot(root)
+        m.EditorPanel.SelectFile("b.txt")
+        Run(m, "CutFilesToClipboard")
         Run(m, "PasteMenuOpening", New ComponentModel.CancelEventArgs())
         Assert.True(m.GoToLineMenuItem.Enabled)
         m.EditorPanel.SetRoot(other)
-        Run(m, "PasteFiles")
-        Assert.True(File.Exists(Path.Combine(other, "a.nc")))
-        Assert.Equal({"a.nc"}, Listed(m.EditorPanel))
+        Run(m, "PasteFilesIntoFolder")
+        Assert.Equal({"a.nc", "b.txt"}, Listed(m.EditorPanel))
+        Assert.Equal({"a.nc"}, Directory.GetFiles(root).Select(Function(f) Path.GetFileName(f)).ToArray())
     End Sub
 
     <Fact>
@@ -121,7 +132,7 @@ Public Class FileBrowserTests
                        Answering(Sub()
                                      item.PerformClick()
                                      m.EditorContextMenu.Close()
-                                 End Sub, Sub() Run(m, "ListDragDrop", e))
+                                 End Sub, Sub() GetType(Control).GetMethod("OnDragDrop", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m.EditorPanel.ListView1, {e}))
                    End Sub
         drop("a.nc", m.CopyHereMenuItem)
         drop("b.txt", m.MoveHereMenuItem)
@@ -177,5 +188,77 @@ Public Class FileBrowserTests
         m.EditorPanel.RefreshFiles(False)
         GetType(frmMain).GetMethod("RefreshCommandStates", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m, Nothing)
         Assert.False(m.btnRemoveFiles.Enabled)
+    End Sub
+
+    ''' <summary>A browser (its window made, as Mono's list sorts and selects only then) on a folder of the given files, smaller and a day newer in that order.</summary>
+    Private Function Browser(ByVal ParamArray names As String()) As FileBrowser
+        Dim b As New FileBrowser()
+        For i As Integer = 0 To names.Length - 1
+            File.WriteAllText(Path.Combine(other, names(i)), New String("x"c, names.Length - i))
+            File.SetLastWriteTime(Path.Combine(other, names(i)), #1/1/2020#.AddDays(i))
+        Next
+        b.CreateControl()
+        b.SetRoot(other.Replace("/", "\") & "\")
+        Return b
+    End Function
+
+    Private Shared Sub ClickColumn(ByVal b As FileBrowser, ByVal column As Integer)
+        GetType(ListView).GetMethod("OnColumnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(b.ListView1, {New ColumnClickEventArgs(column)})
+    End Sub
+
+    <Fact>
+    Public Sub ListsMachineExtensionsInAnyWritingOrEveryFileWhenShowAllIsOn()
+        Dim b As FileBrowser = Browser("P1.NC", "p2.nc", "x.eia", "n.txt", "p.ncx", "readme")
+        b.FileType(".nc")
+        b.Configure("eia; *.t?t")
+        b.FileType(False)
+        Assert.Equal({"n.txt", "P1.NC", "p2.nc", "x.eia"}, Listed(b).OrderBy(Function(n) n.ToLower()).ToArray())
+        b.SetShowAllFiles(True)
+        Assert.Equal(6, Listed(b).Length)
+        Assert.Equal(other, b.GetCurrentPath())
+        Assert.Equal({"6", "NC", "Text"}, {b.ListView1.Items(0).SubItems(1).Text, b.ListView1.Items(0).SubItems(2).Text, b.ListView1.Items(0).SubItems(3).Text})
+    End Sub
+
+    <Fact>
+    Public Sub NumberNamesSortInNumberOrderUnlessMachineSaysOtherwise()
+        Dim b As FileBrowser = Browser("100.nc", "abc.nc", "9.nc", "10.nc")
+        Assert.Equal({"9.nc", "10.nc", "100.nc", "abc.nc"}, Listed(b))
+        ClickColumn(b, 0)
+        Assert.Equal({"abc.nc", "100.nc", "10.nc", "9.nc"}, Listed(b))
+
+        Dim m As frmMain = Main()
+        File.WriteAllText(Path.Combine(root, "m.ini"), "[-584140454]" & vbLf & "-584158004=0" & vbLf)
+        m.CurrentMachine = New cSettings(Path.Combine(root, "m.ini"))
+        m.EditorPanel.SetRoot(other)
+        Assert.Equal({"10.nc", "100.nc", "9.nc", "abc.nc"}, Listed(m.EditorPanel))
+    End Sub
+
+    <Fact>
+    Public Sub SizeAndDateColumnsSortByValueBothWays()
+        Dim b As FileBrowser = Browser("c.nc", "a.nc", "b.nc", "d.nc", "e.nc", "f.nc", "g.nc", "h.nc", "i.nc", "j.nc", "k.nc")
+        ClickColumn(b, 4)
+        Assert.Equal("c.nc", Listed(b)(0))
+        Assert.Equal("k.nc", Listed(b)(10))
+        ClickColumn(b, 4)
+        Assert.Equal("k.nc", Listed(b)(0))
+        ClickColumn(b, 1)
+        Assert.Equal({"k.nc", "j.nc"}, Listed(b).Take(2).ToArray())
+        Assert.Equal("c.nc", Listed(b)(10))
+    End Sub
+
+    <Fact>
+    Public Sub SelectionSurvivesRefreshListButNotReload()
+        Dim b As FileBrowser = Browser("a.nc", "b.nc")
+        b.SelectFile(other & "\B.NC")
+        Assert.Equal(Path.Combine(other, "b.nc"), b.SelectedFile())
+        File.WriteAllText(Path.Combine(other, "n.nc"), "")
+        b.SelectFile("n.nc")
+        Assert.Null(b.SelectedItem())
+        b.RefreshList()
+        Assert.Equal({Path.Combine(other, "n.nc")}, b.SelectedFiles())
+        b.RefreshFiles(False)
+        Assert.Equal(0, b.SelectedCount())
+        Assert.Equal("", b.SelectedFile())
+        Assert.Equal("None", b.FileType())
     End Sub
 End Class

@@ -94,6 +94,10 @@ Public Class WindowsTests
     Public Sub MissingFolderIsCreatedOnlyWhenAccepted()
         Dim f As frmSettings = OpenSettings()
         Dim folder As String = Path.Combine(temp, "new", "send")
+        ' The other folder boxes exist and hold no focus, so the message box raises no second check.
+        f.RecPathTextBox.Text = temp
+        f.RootPathTextBox.Text = temp
+        f.MachinesComboBox.Select()
         f.SendPathTextBox.Text = folder
         FileBrowserTests.Answering(Sub() Press("No"), Sub() f.ValidateFolder(f.SendPathTextBox, New CancelEventArgs()))
         Assert.False(Directory.Exists(folder))
@@ -140,22 +144,24 @@ Public Class WindowsTests
                                        t.btnTry.PerformClick()
                                    End Sub, Sub() m.Show())
         Assert.Equal("Days left: 30", days)
+        Assert.True(File.Exists(trialDate))
         Assert.IsNotType(Of frmTrial)(answer)
         Assert.True(stillOpen)
         Assert.True(m.Visible AndAlso m.Demo)
         TestEnv.CloseMain()
 
+        ' 31 days on, Try ends the program (Application.Exit closes every window).
         File.WriteAllBytes(trialDate, BitConverter.GetBytes(Now.AddDays(-31).ToOADate()))
-        m = Global.GARDENOR.My.MyProject.Forms.frmMain
+        Global.GARDENOR.My.MyProject.Forms.frmMain.Settings = New cSettings(Path.Combine(temp, "app.ini"))
+        Dim ended As New frmTrial, other As New Form
+        other.Show()
         FileBrowserTests.Answering(Sub()
-                                       Dim t As frmTrial = Application.OpenForms.OfType(Of frmTrial).Single()
-                                       days = t.txtDaysLeft.Text
-                                       t.btnTry.PerformClick()
-                                   End Sub, Sub() m.Show())
-        Application.DoEvents()
+                                       days = ended.txtDaysLeft.Text
+                                       ended.btnTry.PerformClick()
+                                   End Sub, Sub() ended.ShowDialog())
         Assert.Equal("Days left: 0", days)
-        Assert.True(m.IsDisposed)
-        Assert.Empty(Application.OpenForms.Cast(Of Form))
+        Assert.Equal(DialogResult.Cancel, ended.DialogResult)
+        Assert.True(other.IsDisposed)
     End Sub
 
     <Fact>
