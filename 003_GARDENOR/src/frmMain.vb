@@ -459,10 +459,11 @@ Partial Public Class frmMain
   End Enum
 
   ' Section and keys of the list options, the machine's program extension key with its default,
-  ' and the filter text of the program save dialogs.
-  Private Const SEC_SETTINGS As String = "Settings"
+  ' and the filter text of the program save dialogs. "Show all files" is kept under the section and
+  ' key that LoadMainForm restores it from.
+  Private Shared ReadOnly SEC_SETTINGS As String = StringTable.GetString(-584140454)
   Private Const KEY_SHOW_DIRS As String = "ShowDirs"
-  Private Const KEY_SHOW_ALL_FILES As String = "ShowAllFiles"
+  Private Shared ReadOnly KEY_SHOW_ALL_FILES As String = StringTable.GetString(-584170419)
   Private Const PROGRAM_TYPE As String = "ProgramType"
   Private Const ProgExt As String = ".sio"
   Private Const DescString As String = "Program files"

@@ -161,7 +161,7 @@ Public Class FileBrowserTests
         m.WordWrapCheckBox.Checked = False
         Run(m, "ToggleOptionChecked")
         Assert.Equal({"a.nc"}, Listed(m.EditorPanel))
-        Assert.False(New cSettings(TestEnv.SettingsFile()).ReadBool("Settings", "ShowAllFiles", True))
+        Assert.False(New cSettings(TestEnv.SettingsFile()).ReadBool("-584140454", "-584170419", True))
         Dim grid As Boolean = m.SaveAsMenuItem.Checked
         Run(m, "ToggleOption")
         Assert.Equal(Not grid, m.EditorPanel.ListView1.GridLines)
