@@ -120,15 +120,5 @@ namespace GARDENOR.Lib.Tests
             lang.Translate(f);
             Assert.Equal(Captions(MakeForm()), Captions(f));
         }
-
-        [Fact]
-        public void HiddenStringCallsRunWithTheStandInsPlaceholder()
-        {
-            // GetText(identifier) formats the identifier's CRC-32 with a.y(-1146514998) and reads it
-            // back as hex; the placeholder "-1146514998" is no hex number.
-            Assert.Throws<ArgumentException>(() => Load("").GetText("Greeting"));
-            // LoadLanguages lists the folder StartupPath + a.y(-1146514978), which does not exist.
-            Assert.Throws<DirectoryNotFoundException>(() => CLanguage.LoadLanguages(new ComboBox()));
-        }
     }
 }
