@@ -341,9 +341,10 @@ Partial Public NotInheritable Class FileBrowser
         ListView1.Items.Clear()
         Try
             If _folder <> String.Empty Then
+                Dim patterns() As String = ListedPatterns()
                 For Each file As String In IO.Directory.GetFiles(_folder)
                     Dim info As New IO.FileInfo(file)
-                    If showfiletypes OrElse IsListed(info.Name) Then
+                    If showfiletypes OrElse patterns.Any(Function(pattern) info.Name.ToLower() Like pattern) Then
                         Dim item As ListViewItem = ListView1.Items.Add(info.Name)
                         item.SubItems.Add(info.Length.ToString())
                         item.SubItems.Add(info.Extension.TrimStart("."c).ToUpper())
@@ -380,12 +381,16 @@ Partial Public NotInheritable Class FileBrowser
         Me.RefreshFiles(False)
     End Sub
 
-    Private Function IsListed(ByVal name As String) As Boolean
+    ''' <summary>
+    ''' The lower-case patterns of the machine's extensions, made once for a listing.
+    ''' </summary>
+    Private Function ListedPatterns() As String()
+        Dim patterns As New List(Of String)
         For Each pattern As String In (_filter & ";" & _extensions).Split(New Char() {";"c, ","c, " "c, "|"c}, StringSplitOptions.RemoveEmptyEntries)
             If Not pattern.Contains("*") AndAlso Not pattern.Contains("?") Then pattern = "*." & pattern.TrimStart("."c)
-            If name.ToLower() Like pattern.ToLower() Then Return True
+            patterns.Add(pattern.ToLower())
         Next
-        Return False
+        Return patterns.ToArray()
     End Function
 
     Private Shared Function NameOfPath(ByVal path As String) As String
