@@ -139,7 +139,7 @@ namespace DevComponents.DotNetBar
 
         protected override Control CreateView()
         {
-            Button b = new Button { AutoSize = true, AutoSizeMode = AutoSizeMode.GrowAndShrink, Margin = new Padding(1), TextImageRelation = TextImageRelation.ImageBeforeText };
+            Button b = new ItemButton { AutoSize = true, AutoSizeMode = AutoSizeMode.GrowAndShrink, Margin = new Padding(1), TextImageRelation = TextImageRelation.ImageBeforeText };
             b.Click += delegate { RaiseClick(); };
             return b;
         }
@@ -147,6 +147,12 @@ namespace DevComponents.DotNetBar
         {
             base.UpdateView(v);
             ((Button)v).Image = image;
+        }
+
+        // A ribbon item is drawn by its bar and takes no focus: a click leaves the focus where it is.
+        class ItemButton : Button
+        {
+            public ItemButton() { SetStyle(ControlStyles.Selectable, false); }
         }
     }
 

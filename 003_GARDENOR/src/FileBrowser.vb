@@ -128,22 +128,26 @@ Partial Public NotInheritable Class FileBrowser
     ' Extensions listed besides the machine's program extension held in _filter.
     Private _extensions As String = String.Empty
     Private sortorder As SortOrder = SortOrder.Ascending
+    ' A folder typed in the address box, listed by the next refresh.
+    Private _typedfolder As String
 
     ''' <summary>
     ''' Stores the folder without listing it. Both separators are accepted, as frmMain joins paths
     ''' with "\".
     ''' </summary>
     Public Sub SetFolder(ByVal folder As String)
+        _typedfolder = Nothing
         _folder = folder.Replace("\"c, IO.Path.DirectorySeparatorChar)
         Dim trimmed As String = _folder.TrimEnd(IO.Path.DirectorySeparatorChar)
         If trimmed <> String.Empty AndAlso Not trimmed.EndsWith(":") Then _folder = trimmed
     End Sub
 
     ''' <summary>
-    ''' The address box passes the typed folder on every key; it is listed by the next refresh.
+    ''' The address box passes the typed folder on every key; it is listed by the next refresh, and
+    ''' until then the file commands go on naming the files of the folder that is shown.
     ''' </summary>
     Public Sub SetSelectPath(ByVal folder As String)
-        Me.SetFolder(folder)
+        _typedfolder = folder
     End Sub
 
     Public Sub SetRoot(ByVal folder As String)
@@ -324,6 +328,7 @@ Partial Public NotInheritable Class FileBrowser
     ''' is on), sorted by the last clicked column. Without keepselection nothing stays selected.
     ''' </summary>
     Public Sub RefreshFiles(ByVal keepselection As Boolean)
+        If _typedfolder IsNot Nothing Then Me.SetFolder(_typedfolder)
         Dim keep As New List(Of String)
         If keepselection Then
             For Each item As ListViewItem In ListView1.SelectedItems

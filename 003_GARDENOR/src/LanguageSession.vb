@@ -147,7 +147,8 @@ Public NotInheritable Class LanguageSession
     ''' <summary>
     ''' The items of a program: its blocks that carry a comment, as the block's address letter (named
     ''' by the language text of the mode, when there is one), its first word, the rest of the block
-    ''' and the comment. The four arrays come back the same length, empty when there are none.
+    ''' and the comment. The four arrays come back the same length; with no items they keep one empty
+    ''' element, as the callers size them (AnalyzeFile writes index 0 of a .bmp program).
     ''' </summary>
     Public Sub SearchFiles(ByVal file As String, ByVal mode As TransferMode, ByRef types As String(), ByRef titles As String(), ByRef values As String(), ByRef comments As String())
         Dim t As New List(Of String), ti As New List(Of String), v As New List(Of String), c As New List(Of String)
@@ -163,6 +164,7 @@ Public NotInheritable Class LanguageSession
                 c.Add(m.Groups(1).Value)
             End If
         Next
+        If t.Count = 0 Then t.Add("") : ti.Add("") : v.Add("") : c.Add("")
         types = t.ToArray() : titles = ti.ToArray() : values = v.ToArray() : comments = c.ToArray()
     End Sub
 

@@ -334,7 +334,7 @@ Public Class frmInfo
 
             If MoveFolderDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
-                Dim SearchPath As String = Path.GetDirectoryName(MoveFolderDialog.SelectedPath & FileNameBox.Text)
+                Dim SearchPath As String = Path.GetDirectoryName(Path.Combine(MoveFolderDialog.SelectedPath, FileNameBox.Text))
 
                 If Path.GetDirectoryName(OrgFileName).ToLower <> SearchPath.ToLower Then
                     ' A non-empty value is what makes Save move the file, and choosing the current

@@ -88,6 +88,47 @@ Public Class FileBrowserTests
         Assert.Empty(Listed(m.EditorPanel))
     End Sub
 
+    ''' <summary>A real mouse click on the ribbon's Delete button while the list has the focus.</summary>
+    <Fact>
+    Public Sub RibbonDeleteButtonDeletesSelectedFile()
+        Dim m As frmMain = Main()
+        m.EditorPanel.ListView1.Focus()
+        m.EditorPanel.SelectFile("a.nc")
+        Application.DoEvents()
+        Dim button As Control = m.bGeneral.Controls.Find("btnRemoveFiles", True).First()
+        Dim p As Drawing.Point = button.PointToScreen(New Drawing.Point(button.Width \ 2, button.Height \ 2))
+        Process.Start("xdotool", String.Format("mousemove {0} {1} click 1", p.X, p.Y)).WaitForExit()
+        Dim until As Date = Now.AddSeconds(5)
+        While File.Exists(Path.Combine(root, "a.nc")) AndAlso Now < until
+            Application.DoEvents()
+        End While
+        Assert.False(File.Exists(Path.Combine(root, "a.nc")))
+    End Sub
+
+    ''' <summary>A folder typed in the address box without Enter changes nothing that file commands act on.</summary>
+    <Fact>
+    Public Sub TypedAddressIsListedOnlyByNextRefresh()
+        File.WriteAllText(Path.Combine(other, "a.nc"), "%")
+        Dim m As frmMain = Main()
+        m.FilterTextBox.Text = other
+        Run(m, "FilterKeyUp", New KeyEventArgs(Keys.O))
+        m.EditorPanel.SelectFile("a.nc")
+        Run(m, "DeleteSelectedFiles")
+        Assert.False(File.Exists(Path.Combine(root, "a.nc")))
+        Assert.True(File.Exists(Path.Combine(other, "a.nc")))
+        Assert.Equal({"a.nc"}, Listed(m.EditorPanel))
+    End Sub
+
+    <Fact>
+    Public Sub PasteIntoFilesOwnFolderIsRefusedAndKeepsFile()
+        Dim m As frmMain = Main()
+        m.EditorPanel.SelectFile("a.nc")
+        Run(m, "CopyFilesToClipboard")
+        Dim e As TargetInvocationException = Assert.Throws(Of TargetInvocationException)(Sub() Run(m, "PasteFilesIntoFolder"))
+        Assert.IsType(Of IOException)(e.InnerException)
+        Assert.Equal("%" & vbLf & "O0001 (A)" & vbLf & "%" & vbLf, File.ReadAllText(Path.Combine(root, "a.nc")))
+    End Sub
+
     <Fact>
     Public Sub DeleteAndClearAreRefusedWhileArchiveIsOpen()
         Dim m As frmMain = Main()

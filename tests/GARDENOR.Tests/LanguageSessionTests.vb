@@ -52,7 +52,22 @@ Public Class LanguageSessionTests
         Assert.Equal({"O1234", "N10"}, m.lvwPreviewPages.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
         Assert.Equal("RAPID", m.lvwPreviewPages.Items(1).SubItems(3).Text)
         m.EditorPanel.SelectFile("b.nc")
-        Assert.Equal(0, m.lvwPreviewPages.Items.Count)
+        Assert.Equal("", m.lvwPreviewPages.Items.Cast(Of ListViewItem).Single().Text)
+    End Sub
+
+    ' A .bmp program without comments: its contents list shows the program's first block.
+    <Fact>
+    Public Sub SelectingBmpProgramWithoutCommentsShowsItsFirstBlock()
+        Put("env.bmp", "%" & vbLf & "O0100" & vbLf & "N10 G00 X1.0" & vbLf & "%" & vbLf)
+        TestEnv.ClearMachines()
+        TestEnv.MakeMachine("Mill", dir, "*.bmp")
+        File.WriteAllText(TestEnv.SettingsFile(), "[-584140454]" & vbLf & "-584170419=0" & vbLf)
+        main = TestEnv.ShowMain()
+        main.cboCurrentMachine.SelectedItem = "Mill"
+        Application.DoEvents()
+        main.ViewMenuItem.Checked = True
+        main.EditorPanel.SelectFile("env.bmp")
+        Assert.Equal("O0100", main.lvwPreviewPages.Items.Cast(Of ListViewItem).Single().SubItems(1).Text)
     End Sub
 
     ' Job 2: frmInfo shows the comment and items; a rename, a move and a new comment are saved.
@@ -71,6 +86,19 @@ Public Class LanguageSessionTests
         Assert.False(File.Exists(Path.Combine(dir, "P1.sio")))
         Assert.Equal("NEW NAME", LanguageSession.FileComment(Path.Combine(other, "P2.sio")))
         Assert.True(info.HasChanged)
+    End Sub
+
+    ' The move button: a subfolder of the file's folder chosen in its dialog is where Save moves the file.
+    <Fact>
+    Public Sub MoveIntoSubfolderIsSaved()
+        Dim info As frmInfo = InfoFor(Put("P4.sio", Prog))
+        Dim subFolder As String = Directory.CreateDirectory(Path.Combine(dir, "sub")).FullName
+        FileBrowserTests.Answering(Sub()
+                                       info.MoveFolderDialog.SelectedPath = subFolder
+                                       GetType(FolderBrowserDialog).GetMethod("OnClickOKButton", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(info.MoveFolderDialog, {Nothing, EventArgs.Empty})
+                                   End Sub, Sub() info.MoveFolder(info, EventArgs.Empty))
+        info.SaveChanges(info, EventArgs.Empty)
+        Assert.True(File.Exists(Path.Combine(subFolder, "P4.sio")))
     End Sub
 
     ' Job 3: the preview opens the viewer on the repaired copy, which goes on the cleanup list.
@@ -117,7 +145,7 @@ Public Class LanguageSessionTests
     End Sub
 
     <Fact>
-    Public Sub Items_AreCommentedBlocks_EmptyWithoutComments()
+    Public Sub Items_AreCommentedBlocks_OneEmptyWithoutComments()
         Dim s As New LanguageSession
         Dim a(0), b(0), c(0), d(0) As String
         s.SearchFiles(Put("i.mds", Prog & "N30 (AFTER END)" & vbLf), M.Plain, a, b, c, d)
@@ -126,7 +154,7 @@ Public Class LanguageSessionTests
         Assert.Equal({"", "G00 X1.0"}, c)
         Assert.Equal({"OLD NAME", "RAPID"}, d)
         s.SearchFiles(Put("j.mds", "%" & vbLf & "O1" & vbLf & "G0" & vbLf & "%"), M.Plain, a, b, c, d)
-        Assert.Equal(0, a.Length + b.Length + c.Length + d.Length)
+        Assert.Equal({"", "", "", ""}, {a.Single(), b.Single(), c.Single(), d.Single()})
     End Sub
 
     <Fact>

@@ -14,7 +14,11 @@ Namespace My
                 FileIO.FileSystem.DeleteFile(file, showUI, recycle, onUserCancel)
             End Sub
 
+            ''' <summary>
+            ''' A file copied onto itself is refused, as the real member does; Mono's would empty it.
+            ''' </summary>
             Public Sub CopyFile(ByVal source As String, ByVal destination As String, ByVal showUI As FileIO.UIOption, ByVal onUserCancel As FileIO.UICancelOption)
+                If IO.Path.GetFullPath(source.Replace("\"c, IO.Path.DirectorySeparatorChar)) = IO.Path.GetFullPath(destination.Replace("\"c, IO.Path.DirectorySeparatorChar)) Then Throw New IO.IOException("The source and destination are the same file.")
                 FileIO.FileSystem.CopyFile(source, destination, showUI, onUserCancel)
             End Sub
 
