@@ -13,51 +13,51 @@ namespace GARDENOR
     {
         [DllImport("kernel32.dll", SetLastError = true, CharSet = CharSet.Unicode)]
         private static extern int GetPrivateProfileStringW(
-            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpApplicationName,
-            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpKeyName,
-            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpDefault,
+            string lpApplicationName,
+            string lpKeyName,
+            string lpDefault,
             StringBuilder lpReturnedString,
             int nSize,
-            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpFileName);
+            string lpFileName);
         [DllImport("kernel32.dll", SetLastError = true, CharSet = CharSet.Unicode)]
         private static extern int WritePrivateProfileStringW(
-            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpApplicationName,
-            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpKeyName,
-            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpString,
-            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpFileName);
+            string lpApplicationName,
+            string lpKeyName,
+            string lpString,
+            string lpFileName);
 
         [DllImport("kernel32.dll", SetLastError = true, CharSet = CharSet.Unicode)]
         private static extern int GetPrivateProfileIntW(
-            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpApplicationName,
-            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpKeyName,
+            string lpApplicationName,
+            string lpKeyName,
             int nDefault,
-            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpFileName);
+            string lpFileName);
 
         [DllImport("kernel32.dll", SetLastError = true, CharSet = CharSet.Unicode)]
         private static extern int WritePrivateProfileStringW(
             int lpApplicationName,
             int lpKeyName,
             int lpString,
-            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpFileName);
+            string lpFileName);
 
         [DllImport("kernel32.dll", SetLastError = true, CharSet = CharSet.Unicode)]
         private static extern int WritePrivateProfileSectionW(
-            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpApplicationName,
+            string lpApplicationName,
             int lpString,
-            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpFileName);
+            string lpFileName);
 
         [DllImport("kernel32.dll", SetLastError = true, CharSet = CharSet.Unicode)]
         private static extern int GetPrivateProfileSectionNamesW(
             nint lpReturnedString,
             int nSize,
-            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpFileName);
+            string lpFileName);
 
         [DllImport("kernel32.dll", SetLastError = true, CharSet = CharSet.Unicode)]
         private static extern int GetPrivateProfileSectionW(
-            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpAppName,
+            string lpAppName,
             nint lpReturnedString,
             int nSize,
-            [MarshalAs(UnmanagedType.VBByRefStr)] ref string lpFileName);
+            string lpFileName);
 
 
         private string strFilename;
@@ -96,7 +96,7 @@ namespace GARDENOR
             // Allocate the necessary memory
             SectAlloc = Marshal.AllocHGlobal(65534);
             // Get the sections
-            Ret = GetPrivateProfileSectionNamesW(SectAlloc, 32767, ref strFilename);
+            Ret = GetPrivateProfileSectionNamesW(SectAlloc, 32767, strFilename);
             // Are there any sections?
             if (Ret == 0)
             {
@@ -162,7 +162,7 @@ namespace GARDENOR
 
             string strValue = "";
 
-            retVal = GetPrivateProfileStringW(ref Section, ref Key, ref Default, Buffer, Buffer.Capacity, ref strFilename);
+            retVal = GetPrivateProfileStringW(Section, Key, Default, Buffer, Buffer.Capacity, strFilename);
             if (retVal > 0)
             {
                 strValue = Strings.Left(Buffer.ToString(), retVal);
@@ -173,17 +173,17 @@ namespace GARDENOR
 
         public int GetInteger(string Section, string Key, int Default)
         {
-            return GetPrivateProfileIntW(ref Section, ref Key, Default, ref strFilename);
+            return GetPrivateProfileIntW(Section, Key, Default, strFilename);
         }
 
         public bool GetBoolean(string Section, string Key, bool Default)
         {
-            return !(GetPrivateProfileIntW(ref Section, ref Key, -(Default ? 1 : 0), ref strFilename) == 0);
+            return !(GetPrivateProfileIntW(Section, Key, -(Default ? 1 : 0), strFilename) == 0);
         }
 
         public void WriteString(string Section, string Key, string Value)
         {
-            WritePrivateProfileStringW(ref Section, ref Key, ref Value, ref strFilename);
+            WritePrivateProfileStringW(Section, Key, Value, strFilename);
             Flush();
         }
 
@@ -201,12 +201,12 @@ namespace GARDENOR
 
         private void Flush()
         {
-            WritePrivateProfileStringW(0, 0, 0, ref strFilename);
+            WritePrivateProfileStringW(0, 0, 0, strFilename);
         }
 
         public void EraseSection(string Section)
         {
-            WritePrivateProfileSectionW(ref Section, Conversions.ToInteger(null), ref strFilename);
+            WritePrivateProfileSectionW(Section, Conversions.ToInteger(null), strFilename);
         }
 
         public string[,] GetSection(string Section)
@@ -224,7 +224,7 @@ namespace GARDENOR
             // Allocate the necessary memory
             SectAlloc = Marshal.AllocHGlobal(65534);
             // Get the section entries
-            Ret = GetPrivateProfileSectionW(ref Section, SectAlloc, 32767, ref strFilename);
+            Ret = GetPrivateProfileSectionW(Section, SectAlloc, 32767, strFilename);
 
             // Copy the information from unmanaged to managed memory
             int SectCounter = 0;

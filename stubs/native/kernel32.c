@@ -3,8 +3,9 @@
    WritePrivateProfileSectionW, GetPrivateProfileSectionNamesW, GetPrivateProfileSectionW),
    working on real ini files: plain UTF-8 text, one "[section]" or "key=value" per line.
    Built by native.targets into kernel32.so, mapped by 002's App.config (dllmap i:kernel32.dll).
-   Under Mono the VBByRefStr strings arrive as NUL-terminated UTF-8 char* (not edited here), the
-   StringBuilder and IntPtr buffers are UTF-16 with sizes in characters, an int 0 arrives as NULL.
+   Under Mono the strings arrive as the W functions take them, NUL-terminated UTF-16 (uint16_t*,
+   a null string as NULL; read here as UTF-8), the StringBuilder and IntPtr buffers are UTF-16
+   with sizes in characters, an int 0 arrives as NULL.
    As on Windows: default when missing, NULL key deletes, NULL section/key lists names,
    sections and keys compared without case, values trimmed; a path's '\' is read as '/'. */
 #include <stdio.h>
@@ -15,14 +16,34 @@
 
 typedef struct { char **l; int n; } ini;
 
-static char *fix_path(const char *f)
+/* A NUL-terminated UTF-16 string as malloc'ed UTF-8; NULL stays NULL. */
+static char *u8(const uint16_t *w)
 {
-    char *p = strdup(f), *c;
+    size_t n = 0;
+    char *p, *o;
+    if (!w) return NULL;
+    while (w[n]) n++;
+    p = o = malloc(3 * n + 1);
+    for (; *w; w++) {
+        uint32_t c = *w;
+        int k;
+        if (c >= 0xD800 && c < 0xDC00 && w[1] >= 0xDC00 && w[1] < 0xE000) c = 0x10000 + ((c - 0xD800) << 10) + (*++w - 0xDC00);
+        k = c < 0x80 ? 0 : c < 0x800 ? 1 : c < 0x10000 ? 2 : 3;
+        *o++ = (char)(k ? (0xF0 << (3 - k)) | (c >> 6 * k) : c);
+        while (k--) *o++ = (char)(0x80 | ((c >> 6 * k) & 0x3F));
+    }
+    *o = 0;
+    return p;
+}
+
+static char *fix_path(const uint16_t *f)
+{
+    char *p = u8(f), *c;
     for (c = p; *c; c++) if (*c == '\\') *c = '/';
     return p;
 }
 
-static void load(ini *f, const char *file)
+static void load(ini *f, const uint16_t *file)
 {
     char *p = fix_path(file), *buf = NULL, *s, *e, *end;
     FILE *fp = fopen(p, "rb");
@@ -47,7 +68,7 @@ static void load(ini *f, const char *file)
     free(buf);
 }
 
-static void save_free(ini *f, const char *file, int save)
+static void save_free(ini *f, const uint16_t *file, int save)
 {
     char *p = fix_path(file);
     FILE *fp = save ? fopen(p, "wb") : NULL;
@@ -152,7 +173,7 @@ static int put(uint16_t *buf, int room, int *pos, const char *b, const char *e)
 
 /* Lists section names (app NULL), a section's keys (values 0) or its "key=value" lines as a
    double-NUL-terminated list; returns its length without the last NUL (size - 2 when cut). */
-static int list(const char *app, int values, uint16_t *buf, int size, const char *file)
+static int list(const uint16_t *app, int values, uint16_t *buf, int size, const uint16_t *file)
 {
     static const char eq[] = "=";
     ini f;
@@ -160,7 +181,7 @@ static int list(const char *app, int values, uint16_t *buf, int size, const char
     int i, s = -1, end = 0, pos = 0, ok = 1;
     if (!buf || size < 2) return 0;
     load(&f, file);
-    if (app) s = find_section(&f, app, &end);
+    if (app) { char *a = u8(app); s = find_section(&f, a, &end); free(a); }
     for (i = app ? s + 1 : 0; ok && (app ? s >= 0 && i < end : i < f.n); i++) {
         if (!app ? header(f.l[i], &kb, &ke) : entry(f.l[i], &kb, &ke, &vb, &ve)) {
             ok = put(buf, size - 1, &pos, kb, ke);
@@ -176,15 +197,16 @@ static int list(const char *app, int values, uint16_t *buf, int size, const char
 }
 
 /* The value of app/key (malloc'ed UTF-8, trimmed, quotes taken off), NULL when missing. */
-static char *lookup(const char *app, const char *key, const char *file)
+static char *lookup(const uint16_t *app, const uint16_t *key, const uint16_t *file)
 {
     ini f;
     const char *kb, *ke, *vb, *ve;
-    char *v = NULL;
+    char *v = NULL, *a = u8(app), *k = u8(key);
     int end, s, i;
     load(&f, file);
-    s = find_section(&f, app, &end);
-    i = find_key(&f, s, end, key);
+    s = find_section(&f, a, &end);
+    i = find_key(&f, s, end, k);
+    free(a); free(k);
     if (i >= 0 && entry(f.l[i], &kb, &ke, &vb, &ve)) {
         if (ve - vb >= 2 && (*vb == '"' || *vb == '\'') && ve[-1] == *vb) { vb++; ve--; }
         v = strndup(vb, ve - vb);
@@ -193,25 +215,26 @@ static char *lookup(const char *app, const char *key, const char *file)
     return v;
 }
 
-int GetPrivateProfileStringW(const char *app, const char *key, const char *def, uint16_t *buf, int size, const char *file)
+int GetPrivateProfileStringW(const uint16_t *app, const uint16_t *key, const uint16_t *def, uint16_t *buf, int size, const uint16_t *file)
 {
-    char *v;
+    char *v, *d;
     const char *b, *e;
     int pos = 0;
     if (!app || !key) return list(app, 0, buf, size, file);
     if (!buf || size < 1) return 0;
     v = lookup(app, key, file);
-    b = v ? v : def ? def : "";
+    d = u8(def);
+    b = v ? v : d ? d : "";
     e = b + strlen(b);
     if (!v) while (e > b && e[-1] == ' ') e--;
     put(buf, size, &pos, b, e);
     if (pos == size) pos--;
     buf[pos] = 0;
-    free(v);
+    free(v); free(d);
     return pos;
 }
 
-int GetPrivateProfileIntW(const char *app, const char *key, int def, const char *file)
+int GetPrivateProfileIntW(const uint16_t *app, const uint16_t *key, int def, const uint16_t *file)
 {
     char *v = lookup(app, key, file), *s = v;
     long r = 0;
@@ -225,7 +248,7 @@ int GetPrivateProfileIntW(const char *app, const char *key, int def, const char 
     return (int)(neg ? -r : r);
 }
 
-int WritePrivateProfileStringW(const char *app, const char *key, const char *str, const char *file)
+static int write_string(const char *app, const char *key, const char *str, const uint16_t *file)
 {
     ini f;
     char *line;
@@ -256,19 +279,27 @@ int WritePrivateProfileStringW(const char *app, const char *key, const char *str
     return 1;
 }
 
+int WritePrivateProfileStringW(const uint16_t *app, const uint16_t *key, const uint16_t *str, const uint16_t *file)
+{
+    char *a = u8(app), *k = u8(key), *v = u8(str);
+    int r = write_string(a, k, v, file);
+    free(a); free(k); free(v);
+    return r;
+}
+
 /* cIni passes NULL as the section's new contents: the section is deleted. */
-int WritePrivateProfileSectionW(const char *app, const char *str, const char *file)
+int WritePrivateProfileSectionW(const uint16_t *app, const uint16_t *str, const uint16_t *file)
 {
     (void)str;
     return WritePrivateProfileStringW(app, NULL, NULL, file);
 }
 
-int GetPrivateProfileSectionNamesW(uint16_t *buf, int size, const char *file)
+int GetPrivateProfileSectionNamesW(uint16_t *buf, int size, const uint16_t *file)
 {
     return list(NULL, 0, buf, size, file);
 }
 
-int GetPrivateProfileSectionW(const char *app, uint16_t *buf, int size, const char *file)
+int GetPrivateProfileSectionW(const uint16_t *app, uint16_t *buf, int size, const uint16_t *file)
 {
     return list(app, 1, buf, size, file);
 }

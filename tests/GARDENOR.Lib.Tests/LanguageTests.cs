@@ -120,5 +120,17 @@ namespace GARDENOR.Lib.Tests
             lang.Translate(f);
             Assert.Equal(Captions(MakeForm()), Captions(f));
         }
+
+        [Fact]
+        public void WritesATemplateOfAFormWithAMenuItemWithoutToolTip()
+        {
+            var lang = Load("");
+            var f = new Form { Name = "frmMenu", Text = "Menu" };
+            var ms = new MenuStrip { Name = "ms" };
+            ms.Items.Add(new ToolStripMenuItem { Name = "mnuFile", Text = "File" });
+            f.Controls.Add(ms);
+            lang.MakeTemplate(f);
+            Assert.Equal("[frmMenu]\nfrmMenu=Menu\nmnuFile=File\n", File.ReadAllText(FileIn("de.lng")));
+        }
     }
 }

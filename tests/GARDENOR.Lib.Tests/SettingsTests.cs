@@ -77,6 +77,19 @@ namespace GARDENOR.Lib.Tests
         }
 
         [Fact]
+        public void WritesAndReadsNonAsciiTextInAProfileWhosePathHasItAndANullValueDeletes()
+        {
+            Directory.CreateDirectory(FileIn("Máquinas"));
+            var ini = new cIni(FileIn("Máquinas/mill.ini"));
+            ini.WriteString("S", "Greeting", "Grüße");
+            ini.WriteString("S", "Other", "x");
+            Assert.Equal("Grüße", ini.GetString("s", "greeting", ""));
+            Assert.Equal("Grüße", ini.GetString("S", "Missing", "Grüße"));
+            ini.WriteString("S", "Other", null);
+            Assert.Equal("[S]\nGreeting=Grüße\n", File.ReadAllText(FileIn("Máquinas/mill.ini")));
+        }
+
+        [Fact]
         public void LoadsAndSavesSettingsIntoAndFromControls()
         {
             var s = new cSettings(FileIn("controls.ini"));
