@@ -129,7 +129,7 @@ namespace GARDENOR
             }
 
             // No need to return Nothing if the split line contains no sections
-            SectArray = new string[SectionCount + 1];
+            SectArray = new string[SectionCount];
             SectionCount = 0;
 
             string[] SectLines = SectBuilder.ToString().Split(Convert.ToChar(0));
@@ -254,7 +254,7 @@ namespace GARDENOR
                     entryCount += 1;
                 }
 
-                string[,] keyArray = new string[entryCount + 1, 2];
+                string[,] keyArray = new string[entryCount, 2];
                 entryCount = 0;
 
 

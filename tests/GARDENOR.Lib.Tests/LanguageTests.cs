@@ -132,5 +132,13 @@ namespace GARDENOR.Lib.Tests
             lang.MakeTemplate(f);
             Assert.Equal("[frmMenu]\nfrmMenu=Menu\nmnuFile=File\n", File.ReadAllText(FileIn("de.lng")));
         }
+
+        [Fact]
+        public void StringTableGetTextGivesTheDefaultForAMissingId()
+        {
+            var table = Load("[" + TextSection + "]\nOk=Gut\n").GetTexts();
+            Assert.Equal("Gut", CLanguage.GetText("ok", "x", table));
+            Assert.Equal("Fehlt", CLanguage.GetText("Missing", "Fehlt", table));
+        }
     }
 }

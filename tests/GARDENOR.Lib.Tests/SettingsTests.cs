@@ -1,7 +1,6 @@
 using System;
 using System.Drawing;
 using System.IO;
-using System.Linq;
 using System.Windows.Forms;
 using Xunit;
 
@@ -70,7 +69,7 @@ namespace GARDENOR.Lib.Tests
             s.WriteString("Ports", "Port", "/dev/ttyS0");
             s.WriteInteger("Ports", "Baud", 4800);
 
-            Assert.Equal(new[] { "General", "Ports" }, s.ReadSections().Where(x => x != null));
+            Assert.Equal(new[] { "General", "Ports" }, s.ReadSections());
             string[,] keys = s.ReadSection("ports");
             Assert.Equal(new[] { "Port", "/dev/ttyS0", "Baud", "4800" }, new[] { keys[0, 0], keys[0, 1], keys[1, 0], keys[1, 1] });
             Assert.Null(s.ReadSection("Missing"));
