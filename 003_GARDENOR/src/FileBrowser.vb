@@ -43,10 +43,10 @@ Partial Public NotInheritable Class FileBrowser
         Dim Reserved0 As Integer
         Dim Reserved1 As Integer
         <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.ByValTStr, _
-       SizeConst:=520)> _
+       SizeConst:=260)> _
         Public FileName As String
         <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.ByValTStr, _
-       SizeConst:=28)> _
+       SizeConst:=14)> _
         Public AlternateFileName As String
     End Structure
 

@@ -36,7 +36,7 @@ Public Class frmHelp
 
         With structNodeInfo
             .Depth = 0
-            .Address = "http://" & strHelpFile & "/" & strZipFile
+            .Address = strHelpFile & "/" & strZipFile
             .Caption = String.Empty
         End With
 
@@ -58,17 +58,19 @@ Public Class frmHelp
     ''' </summary>
     Public Shared Function DownloadString(ByVal address As String) As String
 
-        Dim client As New WebClient()
+        Using client As New WebClient()
 
-        client.Encoding = System.Text.Encoding.UTF8
+            client.Encoding = System.Text.Encoding.UTF8
 
-        ' Download data.
+            ' Download data.
 
-        Dim reply As String = client.DownloadString(address)
+            Dim reply As String = client.DownloadString(address)
 
-        ' Return results.
+            ' Return results.
 
-        Return reply
+            Return reply
+
+        End Using
 
     End Function
 
@@ -139,7 +141,7 @@ Public Class frmHelp
 
             Dim STR_ID_OPEN As String = """ TOCBOOK="""
 
-            Dim STR_ID_CLOSE As String = "TOCLEVEL="""
+            Dim STR_ID_CLOSE As String = """"
 
             Dim STR_HREF_CLOSE As String = """>"
 
@@ -173,8 +175,7 @@ Public Class frmHelp
 
                         strData = strData.Substring(nHrefStart + STR_ID_OPEN.Length)
 
-                        ' The close marker is the same string as the level marker, so the ID runs
-                        ' up to the next TOCLEVEL=" in the data.
+                        ' The ID runs up to the quote that closes it.
                         Dim nHrefEnd As Integer = strData.IndexOf(STR_ID_CLOSE)
 
                         If nHrefEnd >= 0 Then

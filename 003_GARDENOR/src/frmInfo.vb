@@ -122,7 +122,7 @@ Public Class frmInfo
                 Select Case FileCheck(OrgFileName)
                     Case LicenseStatus.TypeMazak, LicenseStatus.TypeZip, LicenseStatus.TypeMazakZip, LicenseStatus.TypeMfile
 
-                        If MsgBox(objLang.GetText("MazakCommentChange", "Esta a punto de realizar cambios en un archivo comprimido ¿Deseas continuar?"), MsgBoxStyle.Information) = MsgBoxResult.Ok Then
+                        If MsgBox(objLang.GetText("MazakCommentChange", "Esta a punto de realizar cambios en un archivo comprimido ¿Deseas continuar?"), MsgBoxStyle.Information Or MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
 
                             ' Any earlier backup with the same name is overwritten.
                             File.Copy(OrgFileName, OrgFileName & ".bak", True)
@@ -133,6 +133,9 @@ Public Class frmInfo
                                 MsgBox(objLang.GetText("FixFail", "Error al reparar el archivo"))
                             End If
 
+                        Else
+                            ' Cancel keeps the dialog open and the file's comment as it was.
+                            Exit Sub
                         End If
 
                 End Select
@@ -205,6 +208,7 @@ Public Class frmInfo
 
 
         cParser.SearchFiles(tmpFile, MType, itemTypes, itemTitles, itemValues, itemComments)
+        System.IO.File.Delete(tmpFile)
 
         DetailsList.Items.Clear()
         For i As Integer = 0 To itemTypes.Length - 1

@@ -267,6 +267,7 @@ Partial Public Class frmMain
         If toolProcess.ExitCode = 1 Then
             Try
                 startInfo.Arguments = String.Empty
+                toolProcess.Dispose()
                 toolProcess = Process.Start(startInfo)
                 Me.Close()
             Catch ex As Exception
@@ -319,6 +320,7 @@ Partial Public Class frmMain
         Try
             fileProcess = Process.Start(EditorPanel.SelectedFile())
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
     Private Sub ShowFileProperties(ByVal sender As Object, ByVal e As EventArgs)
@@ -407,9 +409,10 @@ Partial Public Class frmMain
         If btnRemoveFiles.Focused Then Exit Sub
         btnRemoveFiles.Enabled = False
         HelpMenuItem.Enabled = False
-        AboutMenuItem.Enabled = True
+        ' Delete and Print stay with a selected file, which they act on wherever the focus is.
+        AboutMenuItem.Enabled = EditorPanel.SelectedItem() IsNot Nothing
         statusbardocuments.Enabled = False
-        btnPrintFile.Enabled = True
+        btnPrintFile.Enabled = EditorPanel.SelectedItem() IsNot Nothing
     End Sub
     Private Sub HandlePopupOpening(ByVal sender As Object, ByVal e As PopupEventArgs)
 
@@ -475,10 +478,13 @@ Partial Public Class frmMain
 
         Next
         If Not Settings Is Nothing Then
-            Settings.WriteInteger(StringTable.GetString(-584170373), StringTable.GetString(-584170479), Me.Left)
-            Settings.WriteInteger(StringTable.GetString(-584170373), StringTable.GetString(-584170492), Me.Top)
-            Settings.WriteInteger(StringTable.GetString(-584170373), StringTable.GetString(-584170392), Me.Width)
-            Settings.WriteInteger(StringTable.GetString(-584170373), StringTable.GetString(-584170468), Me.Height)
+            ' A maximized window keeps the normal position and size saved before.
+            If WindowState = FormWindowState.Normal Then
+                Settings.WriteInteger(StringTable.GetString(-584170373), StringTable.GetString(-584170479), Me.Left)
+                Settings.WriteInteger(StringTable.GetString(-584170373), StringTable.GetString(-584170492), Me.Top)
+                Settings.WriteInteger(StringTable.GetString(-584170373), StringTable.GetString(-584170392), Me.Width)
+                Settings.WriteInteger(StringTable.GetString(-584170373), StringTable.GetString(-584170468), Me.Height)
+            End If
             ' Position, size and the maximized flag are saved under the same keys LoadMainForm
             ' reads back.
             Settings.WriteBool(StringTable.GetString(-584170373), StringTable.GetString(-584170434), WindowState = FormWindowState.Maximized)

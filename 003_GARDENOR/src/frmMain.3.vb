@@ -29,7 +29,7 @@ Partial Public Class frmMain
                 GARDENORDirectoryTree1.RefreshTree()
                 GARDENORDirectoryTree1.SelectPath = dirpath & "\" & MDIname
             Catch ex As Exception
-                MsgBox(ex, MsgBoxStyle.Exclamation)
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             End Try
         End If
     End Sub
@@ -286,11 +286,12 @@ Partial Public Class frmMain
             If (dataObject1.GetDataPresent(DataFormats.FileDrop) = True) Then
                 Dim dir As String = EditorPanel.GetCurrentPath() & "\"
                 _dropAction = DropAction.Copy
-                Dim byteArray1 As Byte() = New Byte(3) {}
+                Dim byteArray1 As Byte() = {5, 0, 0, 0}
                 ' Only the first of the four bytes is read; any value other than the two written
-                ' by the copy and cut handlers ends the paste.
+                ' by the copy and cut handlers ends the paste. A file list without a drop effect is
+                ' copied.
                 Dim strm2 As MemoryStream = DirectCast(My.Computer.Clipboard.GetData("Preferred DropEffect"), MemoryStream)
-                strm2.Read(byteArray1, 0, byteArray1.Length)
+                If strm2 IsNot Nothing Then strm2.Read(byteArray1, 0, byteArray1.Length)
                 Select Case byteArray1(0)
                     Case 2
                         _dropAction = DropAction.Move
@@ -358,9 +359,9 @@ Partial Public Class frmMain
             If (dataObject1.GetDataPresent(DataFormats.FileDrop) = True) Then
                 Dim dir As String = EditorPanel.GetCurrentPath() & "\"
                 _dropAction = DropAction.Copy
-                Dim byteArray1 As Byte() = New Byte(3) {}
+                Dim byteArray1 As Byte() = {5, 0, 0, 0}
                 Dim strm2 As MemoryStream = DirectCast(My.Computer.Clipboard.GetData("Preferred DropEffect"), MemoryStream)
-                strm2.Read(byteArray1, 0, byteArray1.Length)
+                If strm2 IsNot Nothing Then strm2.Read(byteArray1, 0, byteArray1.Length)
                 Select Case byteArray1(0)
                     Case 2
                         _dropAction = DropAction.Move

@@ -33,9 +33,8 @@ Partial Public Class frmMain
 
   Private Function SelectComboItem(ByRef cboControl As ComboBox, ByVal sItem As String) As Boolean
     For Each Item As String In cboControl.Items
-      ' The first item that starts with sItem wins, e.g. "Mill" selects "Mill2" when that item
-      ' comes before "Mill".
-      If Mid$(Item, 1, Len(sItem)) = sItem Then
+      ' Only the item of that exact name is selected, so "Mill" never selects "Mill2".
+      If Item = sItem Then
         cboControl.SelectedItem = Item
         Return True
       End If
@@ -184,8 +183,8 @@ Partial Public Class frmMain
         FileTools.LoadLanguage(Language.GetLanguageFile())
       End If
       FileTools.SearchFiles(cTempFile, mode, sID, sConsumable, sMapID, sAreaDescription)
-      ' The comparison is case-sensitive, so only a lowercase ".bmp" extension takes this path.
-      If IO.Path.GetExtension(sMachine) = ".bmp" Then
+      ' The extension is compared without case, so ".BMP" takes this path too.
+      If IO.Path.GetExtension(sMachine).ToLower = ".bmp" Then
         sConsumable(0) = LanguageSession.ReadBMPStr(cTempFile)
       End If
       lvwPreviewPages.Items.Clear()
@@ -255,6 +254,8 @@ Partial Public Class frmMain
             ' Answering Yes continues with a label type that failed verification; only No stops
             ' here.
             If MsgBox(Language.GetText("cSystem", "UpgradeStatement"), MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question) = MsgBoxResult.No Then
+              CleanupList.Add(tempfile)
+              frmSetups.Dispose()
               Exit Sub
             End If
           End If
@@ -268,6 +269,7 @@ Partial Public Class frmMain
           Catch ex As Exception
             CleanupList.Add(tempfile)
           End Try
+          frmSetups.Dispose()
       End Select
     End If
 
@@ -285,6 +287,7 @@ Partial Public Class frmMain
         If sFoldername <> String.Empty Then EditorPanel.SetRoot(sFoldername)
         EditorPanel.Filename = IO.Path.GetFileName(frmSetups.FileName)
       End If
+      frmSetups.Dispose()
     Else
       If IsArchiveOpen = True Then
         MsgBox(Language.GetText("frmMain", "ConsumableModeDeletion"), MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly)
@@ -379,7 +382,6 @@ Partial Public Class frmMain
       Catch ex As Exception
         CleanupList.Add(tempfile)
       End Try
-      ' Disposed only in this branch; the dialog above is left as it is.
       frmSetups.Dispose()
     End If
 

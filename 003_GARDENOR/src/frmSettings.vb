@@ -59,6 +59,7 @@ Public Class frmSettings
         Else
             blnCancel = False
         End If
+        e.Cancel = blnCancel
     End Sub
 
     ''' <summary>
@@ -142,7 +143,7 @@ Public Class frmSettings
         Try
             aryFiles = System.IO.Directory.GetFiles(System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath), "*.ext")
             For Each strFile In aryFiles
-                PreviewLanguageComboBox.Items.Add(Mid(System.IO.Path.GetExtension(strFile), 2, 1).ToUpper & Mid(System.IO.Path.GetExtension(strFile), 3))
+                PreviewLanguageComboBox.Items.Add(Mid(System.IO.Path.GetFileNameWithoutExtension(strFile), 1, 1).ToUpper & Mid(System.IO.Path.GetFileNameWithoutExtension(strFile), 2))
             Next
         Catch ex As Exception
         End Try
@@ -220,15 +221,16 @@ Public Class frmSettings
     Private Sub cmbMachines_SelectedIndexChanged(sender As Object, e As EventArgs) Handles MachinesComboBox.SelectedIndexChanged
         If blnChanged Then
             If intSelectedPresetIndex <> (-1) Then
-                If MsgBox(objLanguage.GetText("SaveChanges.Text", "Save changes to '{0}'?"), MsgBoxStyle.YesNo, objLanguage.GetText("MsgBoxCaption.Text", "Save changes")) = MsgBoxResult.Yes Then
+                If MsgBox(String.Format(objLanguage.GetText("SaveChanges.Text", "Save changes to '{0}'?"), MachinesComboBox.Items(intSelectedPresetIndex)), MsgBoxStyle.YesNo, objLanguage.GetText("MsgBoxCaption.Text", "Save changes")) = MsgBoxResult.Yes Then
                     ' By now the combo already shows the new selection, so the previous preset is
                     ' taken from intSelectedPresetIndex rather than from Text.
                     SaveMachine(MachinesComboBox.Items(intSelectedPresetIndex))
                 End If
 
             End If
-            intSelectedPresetIndex = MachinesComboBox.SelectedIndex
         End If
+        ' Every selection is remembered, so the prompt above saves the preset that was edited.
+        intSelectedPresetIndex = MachinesComboBox.SelectedIndex
 
         If MachinesComboBox.Text <> String.Empty Then
 
@@ -274,7 +276,7 @@ Public Class frmSettings
             blnChanged = False
             SaveButton.Enabled = False
         End If
-        MainTabControl.Enabled = True
+        MainTabControl.Enabled = MachinesComboBox.Text <> String.Empty
         blnChanged = False
         SaveButton.Enabled = False
     End Sub
@@ -283,8 +285,10 @@ Public Class frmSettings
         Dim strNewPreset As String
 
         strNewPreset = InputBox(objLanguage.GetText("NewMachine.Text", "Enter Name"), objLanguage.GetText("NewMachine.Title", "Create new Machine"))
+        ' Cancel leaves the form as it is.
+        If strNewPreset = String.Empty Then Exit Sub
         If blnChanged Then
-            If MsgBox(objLanguage.GetText("SaveChanges.Text", "Save changes to '{0}'?"), MsgBoxStyle.YesNo, objLanguage.GetText("MsgBoxCaption.Text", "Save changes")) = MsgBoxResult.Yes Then
+            If MsgBox(String.Format(objLanguage.GetText("SaveChanges.Text", "Save changes to '{0}'?"), MachinesComboBox.Text), MsgBoxStyle.YesNo, objLanguage.GetText("MsgBoxCaption.Text", "Save changes")) = MsgBoxResult.Yes Then
                 ' Text still shows the old preset here, because the list is refilled only
                 ' afterwards.
                 SaveMachine(MachinesComboBox.Text)
@@ -348,7 +352,7 @@ Public Class frmSettings
     ''' </summary>
     Private Sub btnClose_Click(sender As Object, e As EventArgs) Handles CloseButton.Click
         If blnChanged Then
-            If MsgBox(objLanguage.GetText("SaveChanges.Text", "Save changes to '{0}'?"), MsgBoxStyle.YesNo Or MsgBoxStyle.Question) = MsgBoxResult.Yes Then
+            If MsgBox(String.Format(objLanguage.GetText("SaveChanges.Text", "Save changes to '{0}'?"), MachinesComboBox.Text), MsgBoxStyle.YesNo Or MsgBoxStyle.Question) = MsgBoxResult.Yes Then
                 SaveMachine(MachinesComboBox.Text)
             End If
         End If
@@ -373,35 +377,38 @@ Public Class frmSettings
     End Sub
 
     Private Sub btnSearchSendFolder_Click(sender As Object, e As EventArgs) Handles SendBrowseButton.Click
-        Dim objFindFolder = New FolderBrowserDialog()
-        objFindFolder.Description = objLanguage.GetText(Global.StringTable.Decode(-584157263), Global.StringTable.Decode(-584157608))
-        objFindFolder.SelectedPath = SendPathTextBox.Text
+        Using objFindFolder As New FolderBrowserDialog()
+            objFindFolder.Description = objLanguage.GetText(Global.StringTable.Decode(-584157263), Global.StringTable.Decode(-584157608))
+            objFindFolder.SelectedPath = SendPathTextBox.Text
 
-        If objFindFolder.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            SendPathTextBox.Text = objFindFolder.SelectedPath
-        End If
+            If objFindFolder.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                SendPathTextBox.Text = objFindFolder.SelectedPath
+            End If
+        End Using
 
     End Sub
 
     Private Sub btnSearchRecFolder_Click(sender As Object, e As EventArgs) Handles RecBrowseButton.Click
-        Dim objFindFolder = New FolderBrowserDialog()
-        objFindFolder.Description = objLanguage.GetText(Global.StringTable.Decode(-584157216), Global.StringTable.Decode(-584157298))
-        objFindFolder.SelectedPath = RecPathTextBox.Text
+        Using objFindFolder As New FolderBrowserDialog()
+            objFindFolder.Description = objLanguage.GetText(Global.StringTable.Decode(-584157216), Global.StringTable.Decode(-584157298))
+            objFindFolder.SelectedPath = RecPathTextBox.Text
 
-        If objFindFolder.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            RecPathTextBox.Text = objFindFolder.SelectedPath
-        End If
+            If objFindFolder.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                RecPathTextBox.Text = objFindFolder.SelectedPath
+            End If
+        End Using
 
     End Sub
 
     Private Sub btnSearchRootFolder_Click(sender As Object, e As EventArgs) Handles RootBrowseButton.Click
-        Dim objFindFolder = New FolderBrowserDialog()
-        objFindFolder.Description = objLanguage.GetText(Global.StringTable.Decode(-584157236), Global.StringTable.Decode(-584157189))
-        objFindFolder.SelectedPath = RootPathTextBox.Text
+        Using objFindFolder As New FolderBrowserDialog()
+            objFindFolder.Description = objLanguage.GetText(Global.StringTable.Decode(-584157236), Global.StringTable.Decode(-584157189))
+            objFindFolder.SelectedPath = RootPathTextBox.Text
 
-        If objFindFolder.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            RootPathTextBox.Text = objFindFolder.SelectedPath
-        End If
+            If objFindFolder.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                RootPathTextBox.Text = objFindFolder.SelectedPath
+            End If
+        End Using
 
     End Sub
 

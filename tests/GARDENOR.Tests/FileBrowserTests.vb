@@ -162,6 +162,13 @@ Public Class FileBrowserTests
         Run(m, "PasteFilesIntoFolder")
         Assert.Equal({"a.nc", "b.txt"}, Listed(m.EditorPanel))
         Assert.Equal({"a.nc"}, Directory.GetFiles(root).Select(Function(f) Path.GetFileName(f)).ToArray())
+
+        ' Another program's file list, with no drop effect, is copied.
+        File.WriteAllText(Path.Combine(root, "c.nc"), "%")
+        Clipboard.SetDataObject(New DataObject(DataFormats.FileDrop, {Path.Combine(root, "c.nc")}))
+        Run(m, "PasteFiles")
+        Assert.Equal({"a.nc", "b.txt", "c.nc"}, Listed(m.EditorPanel))
+        Assert.True(File.Exists(Path.Combine(root, "c.nc")))
     End Sub
 
     <Fact>
@@ -193,6 +200,25 @@ Public Class FileBrowserTests
                   End Sub, Sub() Run(m, "CreateFolderClick"))
         Assert.True(Directory.Exists(Path.Combine(root, "made")))
         Assert.Equal(Path.Combine(root, "made"), m.GARDENORDirectoryTree1.SelectPath)
+
+        ' A folder that cannot be made (a file has the name) is reported in a message box.
+        m.GARDENORDirectoryTree1.SelectPath = root
+        Dim reported As Boolean = False
+        Using t As New System.Windows.Forms.Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   Dim d As Form = Application.OpenForms.Cast(Of Form).Last(Function(f) f.Visible)
+                                   If d.Controls.OfType(Of TextBox).Any() Then
+                                       d.Controls.OfType(Of TextBox).First().Text = "a.nc"
+                                       d.AcceptButton.PerformClick()
+                                   ElseIf d IsNot m Then
+                                       reported = True
+                                       d.Close()
+                                   End If
+                               End Sub
+            t.Start()
+            Run(m, "CreateFolderClick")
+        End Using
+        Assert.True(reported)
     End Sub
 
     <Fact>

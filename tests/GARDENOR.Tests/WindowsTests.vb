@@ -12,7 +12,7 @@ Public Class WindowsTests
     Private ReadOnly config As String = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
 
     ''' <summary>Files the tests put beside the executable (the hidden-string stand-in's placeholders in the names).</summary>
-    Private Shared ReadOnly Made As String() = {"Mill.map", "Deutsch.lng", "-584131729Mill.map", "-584131729Router.map", "-584170294"}
+    Private Shared ReadOnly Made As String() = {"Mill.map", "Lathe.map", "Deutsch.lng", "german.ext", "-584131729Mill.map", "-584131729Lathe.map", "-584131729Router.map", "-584170294"}
 
     Public Sub New()
         TestEnv.ClearMachines()
@@ -58,7 +58,9 @@ Public Class WindowsTests
     <Fact>
     Public Sub PresetSettingsAreSavedAndShownAgainAndNewWritesPresetFile()
         File.WriteAllText(Path.Combine(frmMain.SettingsPath(), "Deutsch.lng"), "")
+        File.WriteAllText(Path.Combine(frmMain.SettingsPath(), "german.ext"), "")
         Dim f As frmSettings = OpenSettings()
+        Assert.Equal({"German"}, f.PreviewLanguageComboBox.Items.Cast(Of String))
         f.PortComboBox.SelectedIndex = f.PortComboBox.Items.Count - 1
         f.BaudComboBox.SelectedIndex = 2
         f.ControlComboBox.SelectedIndex = 3
@@ -88,6 +90,18 @@ Public Class WindowsTests
         Assert.Equal("[Paths]", File.ReadAllText(Beside("-584131729Router.map")))
         Assert.DoesNotContain("Router", f.MachinesComboBox.Items.Cast(Of String))
         f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub SwitchingPresetsSavesEditsIntoTheEditedPreset()
+        File.WriteAllText(Path.Combine(frmMain.SettingsPath(), "Lathe.map"), "[Paths]")
+        Dim f As frmSettings = OpenSettings()
+        f.MachinesComboBox.SelectedItem = "Lathe"
+        f.FileExtensionTextBox.Text = "eia"
+        FileBrowserTests.Answering(Sub() Press("Yes"), Sub() f.MachinesComboBox.SelectedItem = "Mill")
+        Assert.Equal("eia", New cSettings(Beside("-584131729Lathe.map")).ReadString("-584140454", "-584170331"))
+        Assert.False(File.Exists(Beside("-584131729Mill.map")))
+        f.Dispose()
     End Sub
 
     <Fact>
