@@ -48,7 +48,7 @@ namespace GARDENOR.cLanguage
         /// </summary>
         public bool Loaded
         {
-            get { return !String.IsNullOrEmpty(cs.Path); }
+            get { return cs != null && !String.IsNullOrEmpty(cs.Path); }
         }
         public bool LanguageFile(string sFilename)
         {
@@ -79,8 +79,10 @@ namespace GARDENOR.cLanguage
                 {
                     ToolStripMenuItem t = (ToolStripMenuItem)o;
                     if (cs != null) cs.LoadCaptionEx(t.Name, t, root.Name, t.Text);
+                    if (t.HasDropDownItems)
+                        Translate(t.DropDownItems, root);
                 }
-                else if (o.GetType() == typeof(ToolStripDropDownItem))
+                else if (o is ToolStripDropDownItem)
                 {
                     ToolStripDropDownItem t = (ToolStripDropDownItem)o;
                     if (cs != null) cs.LoadCaptionEx(t.Name, t, root.Name, t.Text);
@@ -117,8 +119,8 @@ namespace GARDENOR.cLanguage
             }
             if (obj.GetType() == typeof(Menu.MenuItemCollection))
             {
-                MenuItem cm = (MenuItem)obj;
-                if (cs != null) cs.LoadCaptionEx(cm.Name, obj, root.Name, cm.Name);
+                foreach (MenuItem mi in (Menu.MenuItemCollection)obj)
+                    Translate(mi, root);
             }
             return true;
         }
@@ -148,7 +150,7 @@ namespace GARDENOR.cLanguage
         }
         public bool Translate(MenuItem obj, Control root)
         {
-            if (obj.GetType() == typeof(Menu.MenuItemCollection))
+            if (obj.GetType() == typeof(MenuItem))
             {
                 MenuItem cm = obj;
                 if (cs != null) cs.LoadCaptionEx(cm.Name, obj, root.Name, cm.Name);
@@ -169,16 +171,17 @@ namespace GARDENOR.cLanguage
         }
         public bool Translate(ButtonItem control, ItemContainer root)
         {
-            cs.LoadCaptionEx(control.Name, control, root.Name, control.Text);
+            if (cs != null) cs.LoadCaptionEx(control.Name, control, root.Name, control.Text);
             return true;
         }
         public bool Translate(Control obj, Control root)
         {
+            if (cs == null) return true;
             if (obj.GetType() == typeof(ExpandablePanel))
             {
                 cs.LoadCaptionEx(obj.Name, obj, root.Name, ((ExpandablePanel)obj).TitleText);
                 if (ClickEdit)
-                    obj.DoubleClick += DoubleClickHandler;
+                    AttachDoubleClick(obj);
             }
             else if (obj.GetType() == typeof(TabControlPanel))
             {
@@ -192,7 +195,7 @@ namespace GARDENOR.cLanguage
             {
                 cs.LoadCaptionEx(obj.Name, obj, root.Name, obj.Text);
                 if (ClickEdit)
-                    obj.DoubleClick += DoubleClickHandler;
+                    AttachDoubleClick(obj);
             }
             foreach (Control c in obj.Controls)
             {
@@ -214,14 +217,14 @@ namespace GARDENOR.cLanguage
                     {
                         cs.LoadCaptionEx(c.Name, c, root.Name, c.Text);
                         if (ClickEdit)
-                            c.DoubleClick += DoubleClickHandler;
+                            AttachDoubleClick(c);
                     }
                 }
               if ((c.HasChildren) && (c != obj))
                 {
                     Translate(c, root);
                     if (ClickEdit)
-                        c.DoubleClick += DoubleClickHandler;
+                        AttachDoubleClick(c);
                 }
                 if (c.GetType() == typeof(TabControlPanel))
                 {
@@ -249,9 +252,9 @@ namespace GARDENOR.cLanguage
                     MenuStrip ms = (MenuStrip)c;
                     foreach (ToolStripItem tsi in ms.Items)
                     {
-                        ToolStripMenuItem tsmi = (ToolStripMenuItem)tsi;
+                        ToolStripMenuItem tsmi = tsi as ToolStripMenuItem;
                         if (cs != null) cs.LoadCaptionEx(tsi.Name, tsi, root.Name, tsi.Text);
-                        Translate(tsmi.DropDownItems, root);
+                        if (tsmi != null) Translate(tsmi.DropDownItems, root);
                     }
                 }
                 if (c.GetType() == typeof(RibbonBar))
@@ -327,6 +330,11 @@ namespace GARDENOR.cLanguage
             return true;
 
         }
+        void AttachDoubleClick(Control c)
+        {
+            c.DoubleClick -= DoubleClickHandler;
+            c.DoubleClick += DoubleClickHandler;
+        }
         void DoubleClickHandler(object sender, EventArgs e)
         {
             Control c = (Control)sender;
@@ -359,6 +367,7 @@ namespace GARDENOR.cLanguage
         }
         public bool Translate(BaseItem obj, Control root)
         {
+          if (cs == null) return true;
           cs.LoadCaptionEx(obj.Name, obj, root.Name, obj.Text);
             foreach (BaseItem sbi in obj.SubItems)
             {
@@ -389,11 +398,13 @@ namespace GARDENOR.cLanguage
                         cs.SaveCaption(t.Name, t, root.Name);
                         cs.WriteString(root.Name, t.Name + a.y(-1146514553), t.ToolTipText);
                     }
+                    if (t.HasDropDownItems)
+                        MakeTemplate(t.DropDownItems, root);
                 }
-                else if (o.GetType() == typeof(ToolStripDropDownItem))
+                else if (o is ToolStripDropDownItem)
                 {
                     ToolStripDropDownItem t = (ToolStripDropDownItem)o;
-                    if (cs != null) cs.SaveCaption(t.Name, t, root.Text);
+                    if (cs != null) cs.SaveCaption(t.Name, t, root.Name);
                     if (t.HasDropDownItems)
                         MakeTemplate(t.DropDownItems, root);
                 }
@@ -422,7 +433,10 @@ namespace GARDENOR.cLanguage
                         if (cs != null) cs.SaveCaption(bt.Name, bt, root.Name);
                         MakeTemplate(bt, root);
                     }
+                    continue;
                 }
+                if (cs != null) cs.SaveCaption(sbi.Name, sbi, root.Name);
+                MakeTemplate(sbi, root);
             } return true;
         }
         public bool MakeTemplate(ItemContainer obj, Control root)
@@ -500,13 +514,13 @@ namespace GARDENOR.cLanguage
                     MenuStrip ms = (MenuStrip)c;
                     foreach (ToolStripItem tsi in ms.Items)
                     {
-                        ToolStripMenuItem tsmi = (ToolStripMenuItem)tsi;
+                        ToolStripMenuItem tsmi = tsi as ToolStripMenuItem;
                         if (cs != null)
                         {
                             cs.SaveCaption(tsi.Name, tsi, root.Name);
                             cs.WriteString(root.Name, tsi.Name + a.y(-1146514553), tsi.ToolTipText);
                         }
-                        MakeTemplate(tsmi.DropDownItems, root);
+                        if (tsmi != null) MakeTemplate(tsmi.DropDownItems, root);
                     }
                     continue;
                 }
@@ -828,10 +842,7 @@ namespace GARDENOR.cLanguage
         {
             foreach (BaseItem bt in rb.Items)
             {
-                if (bt.GetType() == typeof(ItemContainer))
-                {
-                    TranslateTooltips(bt, superTooltip1);
-                }
+                TranslateTooltips(bt, superTooltip1);
             }
         }
         public void TranslateTooltips(ItemContainer ic, SuperTooltip superTooltip1)

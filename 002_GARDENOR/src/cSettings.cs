@@ -269,7 +269,7 @@ namespace GARDENOR
         // Load a setting from the ini file into a control (Section = General, Default as bool)
         public bool LoadSetting(string sSetting, object oControl, bool bDefault)
         {
-            return LoadSetting(sSetting, RuntimeHelpers.GetObjectValue(oControl), "General", Conversions.ToString(bDefault));
+            return LoadSetting(sSetting, RuntimeHelpers.GetObjectValue(oControl), "General", bDefault);
         }
 
         // Load a setting from the ini file into a control

@@ -1,6 +1,9 @@
 using System;
 using System.Collections.Generic;
+using System.ComponentModel;
 using System.IO;
+using System.Linq;
+using System.Reflection;
 using System.Windows.Forms;
 using DevComponents.DotNetBar;
 using GARDENOR.cLanguage;
@@ -131,6 +134,72 @@ namespace GARDENOR.Lib.Tests
             f.Controls.Add(ms);
             lang.MakeTemplate(f);
             Assert.Equal("[frmMenu]\nfrmMenu=Menu\nmnuFile=File\n", File.ReadAllText(FileIn("de.lng")));
+        }
+
+        [Fact]
+        public void TranslatesAndTemplatesMenuItemsAtEveryDepth()
+        {
+            var f = new Form { Name = "frmMenu", Text = "Menu" };
+            var last = new ToolStripMenuItem { Name = "mnuLast", Text = "Last" };
+            var file = new ToolStripMenuItem { Name = "mnuFile", Text = "File" };
+            file.DropDownItems.Add(new ToolStripMenuItem("Recent", null, last) { Name = "mnuRecent" });
+            var find = new ToolStripTextBox { Name = "txtFind", Text = "Find" };
+            var ms = new MenuStrip { Name = "ms" };
+            ms.Items.AddRange(new ToolStripItem[] { file, new ToolStripSeparator { Name = "sep" }, find });
+            f.Controls.Add(ms);
+            var drop = new ToolStripDropDownButton { Name = "ddb", Text = "Drop" };
+            drop.DropDownItems.Add(new ToolStripMenuItem { Name = "mnuDrop", Text = "Dropped" });
+            var items = new ToolStrip { Name = "ts" }.Items;
+            items.Add(drop);
+
+            var lang = Load("");
+            lang.MakeTemplate(f);
+            lang.MakeTemplate(items, f);
+            var e = Entries(lang, "frmMenu");
+            Assert.Equal(new[] { "Last", "Find", "Drop", "Dropped" }, new[] { e["mnuLast"], e["txtFind"], e["ddb"], e["mnuDrop"] });
+
+            lang = Load("[frmMenu]\nmnuLast=Letzte\ntxtFind=Suche\nddb=Runter\nmnuDrop=Gefallen\n");
+            lang.Translate(f);
+            lang.Translate(items, f);
+            lang.Translate(new ContextMenu(new[] { new MenuItem("Open") }), f);
+            Assert.Equal(new[] { "Letzte", "Suche", "Runter", "Gefallen" }, new[] { last.Text, find.Text, drop.Text, drop.DropDownItems[0].Text });
+        }
+
+        [Fact]
+        public void TranslatingWithoutALanguageFileChangesNothing()
+        {
+            var lang = new CLanguage();
+            Assert.False(lang.Loaded);
+            var f = MakeForm();
+            lang.Translate(f);
+            Assert.Equal(Captions(MakeForm()), Captions(f));
+            var ic = new ItemContainer { Name = "ic" };
+            ic.SubItems.Add(new ButtonItem { Name = "b", Text = "B" });
+            lang.Translate(ic);
+            lang.Translate(ic.SubItems[0], f);
+            Assert.Equal("B", ic.SubItems[0].Text);
+        }
+
+        static int DoubleClickHandlers(Control c)
+        {
+            // The key of Control's DoubleClick event in its event list (EventDoubleClick, under Mono DoubleClickEvent).
+            object key = typeof(Control).GetFields(BindingFlags.NonPublic | BindingFlags.Static)
+                .Single(fi => fi.Name == "EventDoubleClick" || fi.Name == "DoubleClickEvent").GetValue(null);
+            var events = (EventHandlerList)typeof(Component).GetProperty("Events", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(c);
+            return events[key] == null ? 0 : events[key].GetInvocationList().Length;
+        }
+
+        [Fact]
+        public void ClickEditAttachesTheEditPromptOnceToEachControl()
+        {
+            var lang = Load("");
+            lang.ClickEdit = true;
+            var f = MakeForm();
+            Control c(string n) { return f.Controls.Find(n, true)[0]; }
+            c("exp").Controls.Add(new Label { Name = "expLbl" });
+            lang.Translate(f);
+            lang.Translate(f);
+            Assert.Equal(new[] { 1, 1, 1, 1, 1 }, new[] { f, c("grp"), c("lbl"), c("btn"), c("exp") }.Select(DoubleClickHandlers));
         }
 
         [Fact]

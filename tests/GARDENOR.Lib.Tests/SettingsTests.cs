@@ -120,6 +120,11 @@ namespace GARDENOR.Lib.Tests
             Assert.Equal(saved.Font.Name, font.Font.Name);
             Assert.Equal(12, font.Font.Size);
 
+            s.SaveSetting("Fancy", new DevComponents.DotNetBar.Controls.CheckBoxX { Checked = true });
+            var fancy = new DevComponents.DotNetBar.Controls.CheckBoxX();
+            s.LoadSetting("Fancy", fancy, false);                              // the bool-default overload
+            Assert.True(fancy.Checked);
+
             s.WriteString("General", "Port", "COM9");                          // not in the list: the text
             s.LoadSetting("Port", combo2, "General", "");
             Assert.Equal("COM9", combo2.Text);
