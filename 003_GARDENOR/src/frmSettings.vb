@@ -59,7 +59,6 @@ Public Class frmSettings
         Else
             blnCancel = False
         End If
-        e.Cancel = blnCancel
     End Sub
 
     ''' <summary>
