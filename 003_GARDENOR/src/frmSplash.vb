@@ -2,7 +2,7 @@ Public Class frmSplash
 
     Dim Translator As New cLanguage.CLanguage
 
-    Private Sub Form3_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+    Private Sub frmSplash_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         Dim grafik As Graphics = e.Graphics
         ' Width and height minus one keep the right and bottom lines inside the form; a
         ' 467-pixel-wide form ends at x = 466.
@@ -10,10 +10,7 @@ Public Class frmSplash
         grafik.DrawRectangle(System.Drawing.Pens.Black, border)
     End Sub
 
-    ''' <summary>
-    ''' Despite its name, this handles the timer tick, so the form also closes when the timer fires.
-    ''' </summary>
-    Private Sub Form3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SplashTimer.Tick
+    Private Sub SplashTimer_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles SplashTimer.Tick
         Me.Close()
     End Sub
 
@@ -28,7 +25,6 @@ Public Class frmSplash
         Dim Settings As New cSettings(frmMain.SettingsPath & "\" & _
                                 System.IO.Path.GetFileNameWithoutExtension(System.Windows.Forms.Application.ExecutablePath) & ".config")
 
-        Translator = New cLanguage.CLanguage()
         Dim sLanguage As String = Settings.ReadString("GARDENOR", "Language", String.Empty)
 
         ' An empty setting or "english(default)" in any letter case keeps the designer texts
