@@ -4,7 +4,7 @@ Imports System.Net
 Public Class frmHelp
 
     Dim strHelpLang As String = String.Empty
-    Dim strHelpFile As String = String.Empty
+    Dim strHelpHost As String = String.Empty
     Dim strWWWFile As String = String.Empty
     Dim strZipFile As String = "help_abi.zip"
 
@@ -19,12 +19,12 @@ Public Class frmHelp
     End Structure
 
     Private Sub frmHelp_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim strBasePath As String = System.IO.Path.GetDirectoryName(Application.ExecutablePath)
+        Dim strUrl As String
 
-        ' strHelpFile is used as the host part of every URL built on this form.
+        ' strHelpHost is the host part of every URL built on this form.
         If strHelpLang = String.Empty Or strHelpLang.ToLower = "default" Then
             strHelpLang = "wwwmax.et"
-            strHelpFile = "maz.htm"
+            strHelpHost = "maz.htm"
         End If
 
         tvHelpItems.PathSeparator = "!"
@@ -36,7 +36,7 @@ Public Class frmHelp
 
         With structNodeInfo
             .Depth = 0
-            .Address = strHelpFile & "/" & strZipFile
+            .Address = strHelpHost & "/" & strZipFile
             .Caption = String.Empty
         End With
 
@@ -47,9 +47,9 @@ Public Class frmHelp
         node.ExpandAll()
 
         If Not String.IsNullOrEmpty(strWWWFile) Then
-            strBasePath = "http://" & strHelpFile & "/" & strWWWFile
+            strUrl = "http://" & strHelpHost & "/" & strWWWFile
 
-            webBrowser1.Navigate(New Uri(strBasePath))
+            webBrowser1.Navigate(New Uri(strUrl))
         End If
     End Sub
 
@@ -74,7 +74,7 @@ Public Class frmHelp
 
     End Function
 
-    Private Function CreateTreeViewNode(ByVal nLevel As Integer, ByVal strCaption As String, ByVal strFileName As String, ByVal aParentNode As TreeNode) As TreeNode
+    Private Function CreateTreeViewNode(ByVal nLevel As Integer, ByVal strCaption As String, ByVal strAddress As String, ByVal aParentNode As TreeNode) As TreeNode
 
         Dim nodeRet As TreeNode
 
@@ -97,16 +97,14 @@ Public Class frmHelp
             End While
 
             ' Tekstielemendi tekst
-            Dim strText As String = strCaption
-
-            Dim nextNode As TreeNode = node.Nodes.Add(strText)
+            Dim nextNode As TreeNode = node.Nodes.Add(strCaption)
             nextNode.ImageIndex = 1
             nextNode.SelectedImageIndex = 2
 
             ' Tekstielemendi info
             Dim structNodeInfo As NodeInfo
 
-            structNodeInfo.Address = strFileName
+            structNodeInfo.Address = strAddress
             structNodeInfo.Depth = nLevel
             structNodeInfo.Caption = String.Empty
 
@@ -125,7 +123,7 @@ Public Class frmHelp
 
     Private Sub LoadTree(ByVal aNode As TreeNode)
 
-        Dim strData As String = DownloadString("http://" & strHelpFile & "/" & strZipFile)
+        Dim strData As String = DownloadString("http://" & strHelpHost & "/" & strZipFile)
 
         Dim bStatus As Boolean = True
 
@@ -149,7 +147,7 @@ Public Class frmHelp
 
             Dim nLevelStart As Integer
             Dim nLevel As Integer = -1
-            Dim strHref As String = String.Empty
+            Dim strCaption As String = String.Empty
 
             Dim strID As String = String.Empty
 
@@ -159,30 +157,30 @@ Public Class frmHelp
 
                 strData = strData.Substring(nLevelStart + STR_TITEM_OPEN.Length)
 
-                Dim nIDStart As Integer = strData.IndexOf(STR_LEVEL_OPEN)
+                Dim nLevelEnd As Integer = strData.IndexOf(STR_LEVEL_OPEN)
 
-                If nIDStart >= 0 Then
+                If nLevelEnd >= 0 Then
 
                     ' The depth is the text between "<TOCTHEME" and the level marker. It must
                     ' parse as an integer, or Convert.ToInt32 throws out of the Load handler.
-                    nLevel = Convert.ToInt32(strData.Substring(0, nIDStart))
+                    nLevel = Convert.ToInt32(strData.Substring(0, nLevelEnd))
 
-                    strData = strData.Substring(nIDStart + STR_LEVEL_OPEN.Length)
+                    strData = strData.Substring(nLevelEnd + STR_LEVEL_OPEN.Length)
 
-                    Dim nHrefStart As Integer = strData.IndexOf(STR_ID_OPEN)
+                    Dim nIDStart As Integer = strData.IndexOf(STR_ID_OPEN)
 
-                    If nHrefStart >= 0 Then
+                    If nIDStart >= 0 Then
 
-                        strData = strData.Substring(nHrefStart + STR_ID_OPEN.Length)
+                        strData = strData.Substring(nIDStart + STR_ID_OPEN.Length)
 
                         ' The ID runs up to the quote that closes it.
-                        Dim nHrefEnd As Integer = strData.IndexOf(STR_ID_CLOSE)
+                        Dim nIDEnd As Integer = strData.IndexOf(STR_ID_CLOSE)
 
-                        If nHrefEnd >= 0 Then
+                        If nIDEnd >= 0 Then
 
-                            strID = strData.Substring(0, nHrefEnd)
+                            strID = strData.Substring(0, nIDEnd)
 
-                            strData = strData.Substring(nHrefEnd + STR_ID_CLOSE.Length)
+                            strData = strData.Substring(nIDEnd + STR_ID_CLOSE.Length)
 
                             Dim nTextStart As Integer = strData.IndexOf(STR_HREF_CLOSE)
 
@@ -194,7 +192,7 @@ Public Class frmHelp
 
                                 If nTextEnd >= 0 Then
 
-                                    strHref = strData.Substring(0, nTextEnd)
+                                    strCaption = strData.Substring(0, nTextEnd)
                                     strData = strData.Substring(nTextEnd + STR_TITEM_CLOSE.Length)
 
                                     bStatus = True
@@ -202,7 +200,7 @@ Public Class frmHelp
                                     ' Each new node is the starting point for the next climb. Once
                                     ' a call returns Nothing, every later call fails too, and the
                                     ' rest of the table is dropped.
-                                    aNode = CreateTreeViewNode(nLevel, strHref, strID, aNode)
+                                    aNode = CreateTreeViewNode(nLevel, strCaption, strID, aNode)
 
                                 End If
 
