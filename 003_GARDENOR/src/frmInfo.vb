@@ -1,6 +1,4 @@
-Imports GARDENOR.cLanguage.CLanguage
 Imports System.IO
-Imports LanguageSession
 
 Public Class frmInfo
 #Region " Parametros "
@@ -241,9 +239,9 @@ Public Class frmInfo
 
         Dim LangFile As String = frmMain.Settings.ReadString("Setting", "Language", String.Empty)
 
-        ' This reads as (LangFile = String.Empty) = False, so translation runs only for a
-        ' non-empty setting other than spanish.ini, as the built-in texts are Spanish.
-        If LangFile = String.Empty = False And LangFile.ToLower <> "spanish.ini" Then
+        ' Translation runs only for a non-empty setting other than spanish.ini, as the built-in
+        ' texts are Spanish.
+        If LangFile <> String.Empty And LangFile.ToLower <> "spanish.ini" Then
 
 
             ' The setting names a folder beside the executable, e.g. "English" gives "<exe
@@ -338,9 +336,9 @@ Public Class frmInfo
 
             If MoveFolderDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
-                Dim SearchPath As String = Path.GetDirectoryName(Path.Combine(MoveFolderDialog.SelectedPath, FileNameBox.Text))
+                Dim NewFolder As String = Path.GetDirectoryName(Path.Combine(MoveFolderDialog.SelectedPath, FileNameBox.Text))
 
-                If Path.GetDirectoryName(OrgFileName).ToLower <> SearchPath.ToLower Then
+                If Path.GetDirectoryName(OrgFileName).ToLower <> NewFolder.ToLower Then
                     ' A non-empty value is what makes Save move the file, and choosing the current
                     ' folder (compared without case) leaves it empty.
                     _CurrentLocation = MoveFolderDialog.SelectedPath
