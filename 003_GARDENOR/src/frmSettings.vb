@@ -11,8 +11,8 @@ Public Class frmSettings
     ''' <summary>
     ''' Must be set before the form loads, because only Load reads it.
     ''' </summary>
-    Public WriteOnly Property SelectedMachine() As Object
-        Set(ByVal value As Object)
+    Public WriteOnly Property SelectedMachine() As String
+        Set(ByVal value As String)
             strSelectedMachine = value
         End Set
     End Property
@@ -39,11 +39,9 @@ Public Class frmSettings
     ''' empty path never exists, so it also prompts, and creating it fails.
     ''' </summary>
     Public Sub ValidateFolder(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles SendPathTextBox.Validating, RecPathTextBox.Validating, RootPathTextBox.Validating
-        Dim blnCancel As Boolean
         Dim objResult As MsgBoxResult
         Dim strFolder As String = CType(sender, TextBox).Text
 
-        blnCancel = False
         If Not System.IO.Directory.Exists(strFolder) Then
             objResult = MsgBox(objLanguage.GetText(Global.StringTable.Decode(-584157837), Global.StringTable.Decode(-584157927)), MsgBoxStyle.YesNo Or MsgBoxStyle.Question)
             If objResult = MsgBoxResult.Yes Then
@@ -51,13 +49,8 @@ Public Class frmSettings
                     System.IO.Directory.CreateDirectory(strFolder)
                 Catch ex As Exception
                     MsgBox(objLanguage.GetText(Global.StringTable.Decode(-584157905), Global.StringTable.Decode(-584157747)), MsgBoxStyle.Critical)
-                    blnCancel = True
                 End Try
-            Else
-                blnCancel = True
             End If
-        Else
-            blnCancel = False
         End If
     End Sub
 
@@ -88,7 +81,7 @@ Public Class frmSettings
         If (strCurrLang <> String.Empty) And (strCurrLang.ToLower <> "none") Then
 
 
-            objLanguage.LanguageFile((System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath)) & Global.StringTable.Decode(-584131729) & strCurrLang & ".lng")
+            objLanguage.LanguageFile(System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath) & Global.StringTable.Decode(-584131729) & strCurrLang & ".lng")
             objLanguage.Translate(Me)
         End If
 
@@ -193,8 +186,7 @@ Public Class frmSettings
 
         ComboBox.Items.Clear()
 
-        Dim newObj As New PresetEntry
-        ComboBox.Items.Add(newObj)
+        ComboBox.Items.Add(New PresetEntry)
 
         If System.IO.Path.GetFileName(Path).ToLower <> "cncnet.ini" Then
             ' For example, "C:\cnc" becomes "C:\cnc\cncnet.ini".
@@ -219,7 +211,7 @@ Public Class frmSettings
 
     Private Sub cmbMachines_SelectedIndexChanged(sender As Object, e As EventArgs) Handles MachinesComboBox.SelectedIndexChanged
         If blnChanged Then
-            If intSelectedPresetIndex <> (-1) Then
+            If intSelectedPresetIndex <> -1 Then
                 If MsgBox(String.Format(objLanguage.GetText("SaveChanges.Text", "Save changes to '{0}'?"), MachinesComboBox.Items(intSelectedPresetIndex)), MsgBoxStyle.YesNo, objLanguage.GetText("MsgBoxCaption.Text", "Save changes")) = MsgBoxResult.Yes Then
                     ' By now the combo already shows the new selection, so the previous preset is
                     ' taken from intSelectedPresetIndex rather than from Text.
