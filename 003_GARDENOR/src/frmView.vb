@@ -14,13 +14,12 @@ Public Class frmView
     ''' them.
     ''' </summary>
     Private Sub frmView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim l As String = frmMain.Settings.ReadString("Global", "Language", String.Empty)
+        Dim sLanguage As String = frmMain.Settings.ReadString("Global", "Language", String.Empty)
         ' An empty or English language setting skips translation and keeps the designer's English
         ' texts.
-        If l <> String.Empty And l.ToLower <> "english" Then
-            Language.LanguageFile(Path.GetDirectoryName(Application.ExecutablePath) & "\Languages\" & l & ".xml")
+        If sLanguage <> String.Empty And sLanguage.ToLower <> "english" Then
+            Language.LanguageFile(Path.GetDirectoryName(Application.ExecutablePath) & "\Languages\" & sLanguage & ".xml")
             Language.Translate(Me)
-            l = frmMain.Settings.ReadString("Global", "PrintLanguage", String.Empty)
         End If
         MazFileView.ViewLanguage = PreviewLanguage
         MazFileView.ViewInch = Inch
