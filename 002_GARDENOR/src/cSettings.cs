@@ -219,7 +219,6 @@ namespace GARDENOR
         // Load a setting from the ini file into a control
         public bool LoadSetting(string sSetting, object oControl, string sSection, bool sDefault)
         {
-            bool LoadSetting = default;
             try
             {
                 // We check (in order) vor VB6-like values, .NET-like values
@@ -250,7 +249,7 @@ namespace GARDENOR
             {
             }
 
-            return LoadSetting;
+            return false;
         }
 
         // Load a setting from the ini file into a control (Section = General, no default)
@@ -275,10 +274,9 @@ namespace GARDENOR
         // Load a setting from the ini file into a control
         public bool LoadSetting(string sSetting, object oControl, string sSection, string sDefault)
         {
-            bool LoadSetting = default;
             if (Information.IsArray(RuntimeHelpers.GetObjectValue(oControl)))
             {
-                return LoadSetting;
+                return false;
             }
 
             try
@@ -370,7 +368,7 @@ namespace GARDENOR
             {
             }
 
-            return LoadSetting;
+            return false;
         }
 
         // Save a setting from a control to the ini file
@@ -431,15 +429,12 @@ namespace GARDENOR
                 WriteInteger(sSection, sSetting + ".Size", checked((int)Math.Round(((FontDialog)oControl).Font.Size)));
             }
 
-            bool SaveSetting = default;
-            return SaveSetting;
+            return false;
         }
 
         // Load a caption from the ini file into a control
         public bool LoadCaption(string sSetting, object oControl, string sSection = "General", string sDefault = "")
         {
-            bool LoadCaption = default;
-
             // TreeView
             if (oControl is TreeView)
             {
@@ -512,13 +507,12 @@ namespace GARDENOR
                 }
             }
 
-            return LoadCaption;
+            return false;
         }
 
         // Load a caption from the ini file into a control, DotNetBar items and panels included
         public bool LoadCaptionEx(string sSetting, object oControl, string sSection, string sDefault)
         {
-            bool LoadCaptionEx = default;
             switch (oControl)
             {
                 // @ BaseItem (text)
@@ -556,7 +550,7 @@ namespace GARDENOR
                     }
             }
 
-            return LoadCaptionEx;
+            return false;
         }
 
         // Save a caption from a control to the ini file (the mirror of LoadCaptionEx)
@@ -616,8 +610,7 @@ namespace GARDENOR
                 SaveSetting(sSetting, RuntimeHelpers.GetObjectValue(oControl), sSection);
             }
 
-            bool SaveCaption = default;
-            return SaveCaption;
+            return false;
         }
 
         public static bool SelectInCombo(ref ComboBox c, string s)
