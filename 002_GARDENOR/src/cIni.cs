@@ -121,7 +121,7 @@ namespace GARDENOR
             SectionCount = 0;
             SectionArrayList = new ArrayList();
 
-            string[] Lines = SectBuilder.ToString().Split(Convert.ToChar(0));
+            string[] Lines = SectBuilder.ToString().Split('\0');
             foreach (string Line in Lines)
             {
                 var _Item = Line;
@@ -132,7 +132,7 @@ namespace GARDENOR
             SectArray = new string[SectionCount];
             SectionCount = 0;
 
-            string[] SectLines = SectBuilder.ToString().Split(Convert.ToChar(0));
+            string[] SectLines = SectBuilder.ToString().Split('\0');
             foreach (string Line in SectLines)
             {
                 var sect = Line;
@@ -178,7 +178,7 @@ namespace GARDENOR
 
         public bool GetBoolean(string Section, string Key, bool Default)
         {
-            return !(GetPrivateProfileIntW(Section, Key, -(Default ? 1 : 0), strFilename) == 0);
+            return !(GetPrivateProfileIntW(Section, Key, Default ? -1 : 0, strFilename) == 0);
         }
 
         public void WriteString(string Section, string Key, string Value)
@@ -189,13 +189,13 @@ namespace GARDENOR
 
         public void WriteInteger(string Section, string Key, int Value)
         {
-            WriteString(Section, Key, Conversions.ToString(Value));
+            WriteString(Section, Key, Value.ToString());
             Flush();
         }
 
         public void WriteBoolean(string Section, string Key, bool Value)
         {
-            WriteString(Section, Key, Conversions.ToString(-(Value ? 1 : 0)));
+            WriteString(Section, Key, (Value ? -1 : 0).ToString());
             Flush();
         }
 
@@ -206,7 +206,7 @@ namespace GARDENOR
 
         public void EraseSection(string Section)
         {
-            WritePrivateProfileSectionW(Section, Conversions.ToInteger(null), strFilename);
+            WritePrivateProfileSectionW(Section, 0, strFilename);
         }
 
         public string[,] GetSection(string Section)
@@ -247,7 +247,7 @@ namespace GARDENOR
                 keyArrayList = new ArrayList();
 
                 // Count the number of lines
-                string[] keyLines = SectBuilder.ToString().Split(Convert.ToChar(0));
+                string[] keyLines = SectBuilder.ToString().Split('\0');
                 foreach (string keyLine in keyLines)
                 {
                     string _Item = keyLine;
@@ -259,7 +259,7 @@ namespace GARDENOR
 
 
                 // Assign the entries in the Lines array to the 2D array
-                string[] Lines = SectBuilder.ToString().Split(Convert.ToChar(0));
+                string[] Lines = SectBuilder.ToString().Split('\0');
                 foreach (string line in Lines)
                 {
                     equalSignPos = line.IndexOf("=");

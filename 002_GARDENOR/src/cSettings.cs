@@ -180,7 +180,7 @@ namespace GARDENOR
                 case SettingsType.Ini:
                     {
                         var ini = new cIni(mPath);
-                        return ini.GetInteger(sSection, sParameter, -(bDefault ? 1 : 0)) != 0;
+                        return ini.GetInteger(sSection, sParameter, bDefault ? -1 : 0) != 0;
                     }
 
                 default:
@@ -255,26 +255,26 @@ namespace GARDENOR
         // Load a setting from the ini file into a control (Section = General, no default)
         public bool LoadSetting(string sSetting, object oControl)
         {
-            return LoadSetting(sSetting, RuntimeHelpers.GetObjectValue(oControl), "General", "");
+            return LoadSetting(sSetting, oControl, "General", "");
         }
 
         // Load a setting from the ini file into a control (Section = General)
         public bool LoadSetting(string sSetting, object oControl, string sDefault)
         {
-            return LoadSetting(sSetting, RuntimeHelpers.GetObjectValue(oControl), "General", sDefault);
+            return LoadSetting(sSetting, oControl, "General", sDefault);
         }
 
 
         // Load a setting from the ini file into a control (Section = General, Default as bool)
         public bool LoadSetting(string sSetting, object oControl, bool bDefault)
         {
-            return LoadSetting(sSetting, RuntimeHelpers.GetObjectValue(oControl), "General", bDefault);
+            return LoadSetting(sSetting, oControl, "General", bDefault);
         }
 
         // Load a setting from the ini file into a control
         public bool LoadSetting(string sSetting, object oControl, string sSection, string sDefault)
         {
-            if (Information.IsArray(RuntimeHelpers.GetObjectValue(oControl)))
+            if (oControl is Array)
             {
                 return false;
             }
@@ -374,7 +374,7 @@ namespace GARDENOR
         // Save a setting from a control to the ini file
         public bool SaveSetting(string sSetting, object oControl, string sSection = "General")
         {
-            if (Information.IsArray(RuntimeHelpers.GetObjectValue(oControl)))
+            if (oControl is Array)
             {
                 // Arrays are skipped
             }
@@ -426,7 +426,7 @@ namespace GARDENOR
             else if (oControl is FontDialog)
             {
                 WriteString(sSection, sSetting + ".Name", ((FontDialog)oControl).Font.Name);
-                WriteInteger(sSection, sSetting + ".Size", checked((int)Math.Round(((FontDialog)oControl).Font.Size)));
+                WriteInteger(sSection, sSetting + ".Size", (int)Math.Round(((FontDialog)oControl).Font.Size));
             }
 
             return false;
@@ -440,14 +440,14 @@ namespace GARDENOR
             {
                 // TreeView is different than others - there are node items (for each subnode)
                 foreach (TreeNode mNode in ((TreeView)oControl).Nodes)
-                    mNode.Text = ReadString(sSection, sSetting + ".Item." + Conversions.ToString(mNode.Index), mNode.Text);
+                    mNode.Text = ReadString(sSection, sSetting + ".Item." + mNode.Index, mNode.Text);
             }
             // ListView
             else if (oControl is ListView)
             {
                 // ListView is different than others - there are column items (for headers)
                 foreach (ColumnHeader mColumn in ((ListView)oControl).Columns)
-                    mColumn.Text = ReadString(sSection, sSetting + ".Header" + Conversions.ToString(mColumn.Index), mColumn.Text);
+                    mColumn.Text = ReadString(sSection, sSetting + ".Header" + mColumn.Index, mColumn.Text);
             }
             // @ ComboBox (items + text)
             else if (oControl is ComboBox)
@@ -455,7 +455,7 @@ namespace GARDENOR
                 ((ComboBox)oControl).Text = ReadString(sSection, sSetting, sDefault);
                 int Lim = ((ComboBox)oControl).Items.Count - 1;
                 for (int i = 0, loopTo = Lim; i <= loopTo; i++)
-                    ((ComboBox)oControl).Items[i] = ReadString(sSection, sSetting + ".Item." + Conversions.ToString(i), ((ComboBox)oControl).Items[i].ToString());
+                    ((ComboBox)oControl).Items[i] = ReadString(sSection, sSetting + ".Item." + i, ((ComboBox)oControl).Items[i].ToString());
             }
             // UI (items)
             else
@@ -501,7 +501,7 @@ namespace GARDENOR
                     default:
                         {
                             // Otherwise, let the variant version do the job
-                            LoadSetting(sSetting, RuntimeHelpers.GetObjectValue(oControl), sSection, sDefault);
+                            LoadSetting(sSetting, oControl, sSection, sDefault);
                             break;
                         }
                 }
@@ -545,7 +545,7 @@ namespace GARDENOR
 
                 default:
                     {
-                        LoadCaption(sSetting, RuntimeHelpers.GetObjectValue(oControl), sSection, sDefault);
+                        LoadCaption(sSetting, oControl, sSection, sDefault);
                         break;
                     }
             }
@@ -580,20 +580,20 @@ namespace GARDENOR
             else if (oControl is TreeView)
             {
                 foreach (TreeNode mNode in ((TreeView)oControl).Nodes)
-                    WriteString(sSection, sSetting + ".Item." + Conversions.ToString(mNode.Index), mNode.Text);
+                    WriteString(sSection, sSetting + ".Item." + mNode.Index, mNode.Text);
             }
             // ListView (column headers)
             else if (oControl is ListView)
             {
                 foreach (ColumnHeader mColumn in ((ListView)oControl).Columns)
-                    WriteString(sSection, sSetting + ".Header" + Conversions.ToString(mColumn.Index), mColumn.Text);
+                    WriteString(sSection, sSetting + ".Header" + mColumn.Index, mColumn.Text);
             }
             // @ ComboBox (items + text)
             else if (oControl is ComboBox)
             {
                 WriteString(sSection, sSetting, ((ComboBox)oControl).Text);
                 for (int i = 0, loopTo = ((ComboBox)oControl).Items.Count - 1; i <= loopTo; i++)
-                    WriteString(sSection, sSetting + ".Item." + Conversions.ToString(i), ((ComboBox)oControl).Items[i].ToString());
+                    WriteString(sSection, sSetting + ".Item." + i, ((ComboBox)oControl).Items[i].ToString());
             }
             // @ ToolStripItem, GroupBox, CheckBox, RadioButton, Panel (caption)
             else if (oControl is ToolStripItem)
@@ -607,7 +607,7 @@ namespace GARDENOR
             // Otherwise, let the variant version do the job
             else
             {
-                SaveSetting(sSetting, RuntimeHelpers.GetObjectValue(oControl), sSection);
+                SaveSetting(sSetting, oControl, sSection);
             }
 
             return false;
@@ -617,10 +617,9 @@ namespace GARDENOR
         {
             foreach (object Item in c.Items)
             {
-                var mValue = RuntimeHelpers.GetObjectValue(Item);
-                if (mValue.ToString().ToUpper() == s.ToUpper())
+                if (Item.ToString().ToUpper() == s.ToUpper())
                 {
-                    c.SelectedItem = RuntimeHelpers.GetObjectValue(mValue);
+                    c.SelectedItem = Item;
                     return true; // The item was found; select it and get out.
                 }
             }
