@@ -80,8 +80,6 @@ namespace GARDENOR
         // Returns an array of Strings representing the various sections present in an ini file
         public string[] GetSections()
         {
-            _ = new string[3];
-            ArrayList SectionArrayList;
             int SectionCount;
             nint SectAlloc;
             int Ret;
@@ -91,7 +89,6 @@ namespace GARDENOR
             // Unicode = 131070
 
             var SectBuilder = new StringBuilder(32767);
-            var mNemc = new NameValueCollection();
 
             // Allocate the necessary memory
             SectAlloc = Marshal.AllocHGlobal(65534);
@@ -105,9 +102,7 @@ namespace GARDENOR
             }
 
             // Copy the information from unmanaged to managed memory
-            int SectCounter = 0;
-            int LoopTo = Ret - 1;
-            for (int i = SectCounter; i <= LoopTo; i++)
+            for (int i = 0; i < Ret; i++)
                 SectBuilder.Append((char)Marshal.ReadInt16(SectAlloc, i * 2));
             Marshal.FreeHGlobal(SectAlloc);
 
@@ -117,14 +112,11 @@ namespace GARDENOR
             // Remove the last NULL character from the
             // output and split the items along the NULLs.
             SectBuilder.Remove(SectBuilder.Length - 1, 1);
-            SectionArrayList = default;
             SectionCount = 0;
-            SectionArrayList = new ArrayList();
 
             string[] Lines = SectBuilder.ToString().Split('\0');
             foreach (string Line in Lines)
             {
-                var _Item = Line;
                 SectionCount += 1;
             }
 
@@ -135,10 +127,9 @@ namespace GARDENOR
             string[] SectLines = SectBuilder.ToString().Split('\0');
             foreach (string Line in SectLines)
             {
-                var sect = Line;
-                if (!string.IsNullOrEmpty(sect))
+                if (!string.IsNullOrEmpty(Line))
                 {
-                    SectArray[SectionCount] = sect;
+                    SectArray[SectionCount] = Line;
                     SectionCount += 1;
                 }
             }
@@ -211,7 +202,6 @@ namespace GARDENOR
 
         public string[,] GetSection(string Section)
         {
-            _ = new string[3];
             nint SectAlloc;
             int Ret;
 
@@ -219,7 +209,6 @@ namespace GARDENOR
             // Unicode = 131070
 
             var SectBuilder = new StringBuilder(32767);
-            var mNemc = new NameValueCollection();
 
             // Allocate the necessary memory
             SectAlloc = Marshal.AllocHGlobal(65534);
@@ -227,9 +216,7 @@ namespace GARDENOR
             Ret = GetPrivateProfileSectionW(Section, SectAlloc, 32767, strFilename);
 
             // Copy the information from unmanaged to managed memory
-            int SectCounter = 0;
-            int LoopTo = Ret - 1;
-            for (int i = SectCounter; i <= LoopTo; i++)
+            for (int i = 0; i < Ret; i++)
                 SectBuilder.Append((char)Marshal.ReadInt16(SectAlloc, i * 2));
             Marshal.FreeHGlobal(SectAlloc);
 
@@ -241,16 +228,13 @@ namespace GARDENOR
             if (SectBuilder.Length > 0)
             {
                 SectBuilder.Remove(SectBuilder.Length - 1, 1);
-                var keyArrayList = default(ArrayList);
                 int equalSignPos;
                 int entryCount = 0;
-                keyArrayList = new ArrayList();
 
                 // Count the number of lines
                 string[] keyLines = SectBuilder.ToString().Split('\0');
                 foreach (string keyLine in keyLines)
                 {
-                    string _Item = keyLine;
                     entryCount += 1;
                 }
 

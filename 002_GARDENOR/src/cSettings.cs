@@ -454,7 +454,7 @@ namespace GARDENOR
             {
                 ((ComboBox)oControl).Text = ReadString(sSection, sSetting, sDefault);
                 int Lim = ((ComboBox)oControl).Items.Count - 1;
-                for (int i = 0, loopTo = Lim; i <= loopTo; i++)
+                for (int i = 0; i <= Lim; i++)
                     ((ComboBox)oControl).Items[i] = ReadString(sSection, sSetting + ".Item." + i, ((ComboBox)oControl).Items[i].ToString());
             }
             // UI (items)
@@ -592,7 +592,7 @@ namespace GARDENOR
             else if (oControl is ComboBox)
             {
                 WriteString(sSection, sSetting, ((ComboBox)oControl).Text);
-                for (int i = 0, loopTo = ((ComboBox)oControl).Items.Count - 1; i <= loopTo; i++)
+                for (int i = 0; i < ((ComboBox)oControl).Items.Count; i++)
                     WriteString(sSection, sSetting + ".Item." + i, ((ComboBox)oControl).Items[i].ToString());
             }
             // @ ToolStripItem, GroupBox, CheckBox, RadioButton, Panel (caption)
