@@ -16,7 +16,7 @@ namespace GARDENOR
         // Settings file
         private string mPath;
         // Type of settings
-        private SettingsType mType = 0;
+        private SettingsType mType = SettingsType.Ini;
         private bool _unicode;
 
         // Types of settings
@@ -104,14 +104,14 @@ namespace GARDENOR
         }
 
         // Write an integer
-        public bool WriteInteger(string sSection, string sParameter, int sValue)
+        public bool WriteInteger(string sSection, string sParameter, int iValue)
         {
             switch (mType)
             {
                 case SettingsType.Ini:
                     {
                         var ini = new cIni(mPath);
-                        ini.WriteInteger(sSection, sParameter, sValue);
+                        ini.WriteInteger(sSection, sParameter, iValue);
                         break;
                     }
             }
@@ -120,14 +120,14 @@ namespace GARDENOR
         }
 
         // Write a bool
-        public bool WriteBool(string sSection, string sParameter, bool sValue)
+        public bool WriteBool(string sSection, string sParameter, bool bValue)
         {
             switch (mType)
             {
                 case SettingsType.Ini:
                     {
                         var ini = new cIni(mPath);
-                        ini.WriteBoolean(sSection, sParameter, sValue);
+                        ini.WriteBoolean(sSection, sParameter, bValue);
                         break;
                     }
             }
@@ -217,7 +217,7 @@ namespace GARDENOR
         }
 
         // Load a setting from the ini file into a control
-        public bool LoadSetting(string sSetting, object oControl, string sSection, bool sDefault)
+        public bool LoadSetting(string sSetting, object oControl, string sSection, bool bDefault)
         {
             try
             {
@@ -227,20 +227,20 @@ namespace GARDENOR
                     // Checkbox
                     case CheckBox:
                         {
-                            ((CheckBox)oControl).Checked = ReadBool(sSection, sSetting, sDefault);
+                            ((CheckBox)oControl).Checked = ReadBool(sSection, sSetting, bDefault);
                             break;
                         }
 
                     case DevComponents.DotNetBar.Controls.CheckBoxX:
                         {
-                            ((DevComponents.DotNetBar.Controls.CheckBoxX)oControl).Checked = ReadBool(sSection, sSetting, sDefault);
+                            ((DevComponents.DotNetBar.Controls.CheckBoxX)oControl).Checked = ReadBool(sSection, sSetting, bDefault);
                             break;
                         }
 
                     // RadioButton
                     case RadioButton:
                         {
-                            ((RadioButton)oControl).Checked = ReadBool(sSection, sSetting, sDefault);
+                            ((RadioButton)oControl).Checked = ReadBool(sSection, sSetting, bDefault);
                             break;
                         }
                 }
