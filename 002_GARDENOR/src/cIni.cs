@@ -61,11 +61,11 @@ namespace GARDENOR
 
 
         private string strFilename;
-        public bool UniCode;
+        public bool Unicode;
 
         public cIni(string Filename)
         {
-            UniCode = true;
+            Unicode = true;
             strFilename = Filename;
         }
 

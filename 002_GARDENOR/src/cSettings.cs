@@ -143,7 +143,7 @@ namespace GARDENOR
                 case SettingsType.Ini:
                     {
                         var ini = new cIni(mPath);
-                        ini.UniCode = Unicode;
+                        ini.Unicode = Unicode;
                         return ini.GetString(sSection, sParameter, sDefault);
                     }
 
