@@ -15,7 +15,6 @@ namespace GARDENOR.cLanguage
     {
         cSettings cs;
         bool bUnicode = false;
-        Encoding encode = System.Text.Encoding.Default;
         public bool ClickEdit = false;
         public bool AddIfMissing = false;
 				
@@ -100,8 +99,7 @@ namespace GARDENOR.cLanguage
           foreach (FieldInfo field in fields)
           {
             string strType = field.FieldType.Name;
-            string s = strType;
-            if (strType != null && s == a.y(-1146514512))
+            if (strType != null && strType == a.y(-1146514512))
             {
                 ContextMenuStrip cms = (ContextMenuStrip)field.GetValue(obj);
                 Translate(cms.Items, obj);
@@ -128,16 +126,14 @@ namespace GARDENOR.cLanguage
         {
             if (obj.GetType() == typeof(ContextMenu))
             {
-                ContextMenu cm = (ContextMenu)obj;
-                Translate(cm.MenuItems, root);
-                if (cs != null) cs.LoadCaptionEx(cm.Name, obj, root.Name, cm.Name);
+                Translate(obj.MenuItems, root);
+                if (cs != null) cs.LoadCaptionEx(obj.Name, obj, root.Name, obj.Name);
             }
             return true;
         }
         public bool Translate(ContextMenuStrip obj, Control root)
         {
-            ContextMenuStrip cms = obj;
-            foreach (ToolStripItem tsi in cms.Items)
+            foreach (ToolStripItem tsi in obj.Items)
             {
                 if (tsi.GetType() == typeof(ToolStripMenuItem))
                 {
@@ -152,8 +148,7 @@ namespace GARDENOR.cLanguage
         {
             if (obj.GetType() == typeof(MenuItem))
             {
-                MenuItem cm = obj;
-                if (cs != null) cs.LoadCaptionEx(cm.Name, obj, root.Name, cm.Name);
+                if (cs != null) cs.LoadCaptionEx(obj.Name, obj, root.Name, obj.Name);
             }
             return true;
         }
@@ -273,8 +268,8 @@ namespace GARDENOR.cLanguage
                 {
                     cs.LoadCaptionEx(c.Name, c, root.Name, String.Empty);
 
-                    Bar rb = (Bar)c;
-                    foreach (BaseItem bt in rb.Items)
+                    Bar bar = (Bar)c;
+                    foreach (BaseItem bt in bar.Items)
                     {
                         if (cs != null) cs.LoadCaptionEx(bt.Name, bt, root.Name, bt.Text);
                         Translate(bt, root);
@@ -291,22 +286,22 @@ namespace GARDENOR.cLanguage
                     }
 
                     //Translate ribbon tooltips
-                    RibbonControl ribbonControl1 = (RibbonControl)c;
-                    ribbonControl1.SystemText.MaximizeRibbonText = cs.ReadString(root.Name, c.Name + a.y(-1146514538), ribbonControl1.SystemText.MaximizeRibbonText);
-                    ribbonControl1.SystemText.MinimizeRibbonText = cs.ReadString(root.Name, c.Name + a.y(-1146514448), ribbonControl1.SystemText.MinimizeRibbonText);
-                    ribbonControl1.SystemText.QatAddItemText = cs.ReadString(root.Name, c.Name + a.y(-1146514486), ribbonControl1.SystemText.QatAddItemText);
-                    ribbonControl1.SystemText.QatCustomizeMenuLabel = cs.ReadString(root.Name, c.Name + a.y(-1146514656), ribbonControl1.SystemText.QatCustomizeMenuLabel);
-                    ribbonControl1.SystemText.QatCustomizeText = cs.ReadString(root.Name, c.Name + a.y(-1146514627), ribbonControl1.SystemText.QatCustomizeText);
-                    ribbonControl1.SystemText.QatDialogAddButton = cs.ReadString(root.Name, c.Name + a.y(-1146514667), ribbonControl1.SystemText.QatDialogAddButton);
-                    ribbonControl1.SystemText.QatDialogCancelButton = cs.ReadString(root.Name, c.Name + a.y(-1146514577), ribbonControl1.SystemText.QatDialogCancelButton);
-                    ribbonControl1.SystemText.QatDialogCaption = cs.ReadString(root.Name, c.Name + a.y(-1146514612), ribbonControl1.SystemText.QatDialogCaption);
-                    ribbonControl1.SystemText.QatDialogCategoriesLabel = cs.ReadString(root.Name, c.Name + a.y(-1146514780), ribbonControl1.SystemText.QatDialogCategoriesLabel);
-                    ribbonControl1.SystemText.QatDialogOkButton = cs.ReadString(root.Name, c.Name + a.y(-1146514812), ribbonControl1.SystemText.QatDialogOkButton);
-                    ribbonControl1.SystemText.QatDialogPlacementCheckbox = cs.ReadString(root.Name, c.Name + a.y(-1146514787), ribbonControl1.SystemText.QatDialogPlacementCheckbox);
-                    ribbonControl1.SystemText.QatDialogRemoveButton = cs.ReadString(root.Name, c.Name + a.y(-1146514689), ribbonControl1.SystemText.QatDialogRemoveButton);
-                    ribbonControl1.SystemText.QatPlaceAboveRibbonText = cs.ReadString(root.Name, c.Name + a.y(-1146514724), ribbonControl1.SystemText.QatPlaceAboveRibbonText);
-                    ribbonControl1.SystemText.QatPlaceBelowRibbonText = cs.ReadString(root.Name, c.Name + a.y(-1146514885), ribbonControl1.SystemText.QatPlaceBelowRibbonText);
-                    ribbonControl1.SystemText.QatRemoveItemText = cs.ReadString(root.Name, c.Name + a.y(-1146514918), ribbonControl1.SystemText.QatRemoveItemText);
+                    RibbonControl ribbon = (RibbonControl)c;
+                    ribbon.SystemText.MaximizeRibbonText = cs.ReadString(root.Name, c.Name + a.y(-1146514538), ribbon.SystemText.MaximizeRibbonText);
+                    ribbon.SystemText.MinimizeRibbonText = cs.ReadString(root.Name, c.Name + a.y(-1146514448), ribbon.SystemText.MinimizeRibbonText);
+                    ribbon.SystemText.QatAddItemText = cs.ReadString(root.Name, c.Name + a.y(-1146514486), ribbon.SystemText.QatAddItemText);
+                    ribbon.SystemText.QatCustomizeMenuLabel = cs.ReadString(root.Name, c.Name + a.y(-1146514656), ribbon.SystemText.QatCustomizeMenuLabel);
+                    ribbon.SystemText.QatCustomizeText = cs.ReadString(root.Name, c.Name + a.y(-1146514627), ribbon.SystemText.QatCustomizeText);
+                    ribbon.SystemText.QatDialogAddButton = cs.ReadString(root.Name, c.Name + a.y(-1146514667), ribbon.SystemText.QatDialogAddButton);
+                    ribbon.SystemText.QatDialogCancelButton = cs.ReadString(root.Name, c.Name + a.y(-1146514577), ribbon.SystemText.QatDialogCancelButton);
+                    ribbon.SystemText.QatDialogCaption = cs.ReadString(root.Name, c.Name + a.y(-1146514612), ribbon.SystemText.QatDialogCaption);
+                    ribbon.SystemText.QatDialogCategoriesLabel = cs.ReadString(root.Name, c.Name + a.y(-1146514780), ribbon.SystemText.QatDialogCategoriesLabel);
+                    ribbon.SystemText.QatDialogOkButton = cs.ReadString(root.Name, c.Name + a.y(-1146514812), ribbon.SystemText.QatDialogOkButton);
+                    ribbon.SystemText.QatDialogPlacementCheckbox = cs.ReadString(root.Name, c.Name + a.y(-1146514787), ribbon.SystemText.QatDialogPlacementCheckbox);
+                    ribbon.SystemText.QatDialogRemoveButton = cs.ReadString(root.Name, c.Name + a.y(-1146514689), ribbon.SystemText.QatDialogRemoveButton);
+                    ribbon.SystemText.QatPlaceAboveRibbonText = cs.ReadString(root.Name, c.Name + a.y(-1146514724), ribbon.SystemText.QatPlaceAboveRibbonText);
+                    ribbon.SystemText.QatPlaceBelowRibbonText = cs.ReadString(root.Name, c.Name + a.y(-1146514885), ribbon.SystemText.QatPlaceBelowRibbonText);
+                    ribbon.SystemText.QatRemoveItemText = cs.ReadString(root.Name, c.Name + a.y(-1146514918), ribbon.SystemText.QatRemoveItemText);
                 }
 
                 if (c.GetType() == typeof(DevComponents.DotNetBar.TabControl))
@@ -338,7 +333,7 @@ namespace GARDENOR.cLanguage
         void DoubleClickHandler(object sender, EventArgs e)
         {
             Control c = (Control)sender;
-            Control cParent = ((Control)sender).Parent;
+            Control cParent = c.Parent;
             string sId = c.Name;
             string sSection = String.Empty;
             if (cParent == null)
@@ -456,8 +451,7 @@ namespace GARDENOR.cLanguage
         }
         public bool MakeTemplate(ContextMenuStrip obj, Control root)
         {
-            ContextMenuStrip cms = obj;
-            foreach (ToolStripItem tsi in cms.Items)
+            foreach (ToolStripItem tsi in obj.Items)
             {
                 if (tsi.GetType() == typeof(ToolStripMenuItem))
                 {
@@ -587,12 +581,10 @@ namespace GARDENOR.cLanguage
                 {
                     str[a] = (byte)(str[a] ^ iCrc);
                 }
-                sTxt = Encoding.Default.GetString(str);
-                return sTxt;
+                return Encoding.Default.GetString(str);
             }
-            catch (System.Exception err)
+            catch (System.Exception)
             {
-              err.ToString();
                 return String.Empty;
             }
         }
@@ -698,9 +690,8 @@ namespace GARDENOR.cLanguage
             {
                 u = (uint)i;
             }
-            catch (System.Exception err)
+            catch (System.Exception)
             {
-              err.ToString();
                 u = 0;
             }
             return u;
@@ -743,16 +734,16 @@ namespace GARDENOR.cLanguage
         /// that is called from many forms, but to localise it, it would have to accept a regular
         /// string table in C#, C++ or C of native char or wide char data types.
         /// </summary>
-        /// <param name="sidentifier"></param>
+        /// <param name="sIdentifier"></param>
         /// <param name="sDefault"></param>
         /// <param name="aStringList"></param>
         /// <returns></returns>
-        public static string GetText(string sidentifier, string sDefault, string[,] aStringList)
+        public static string GetText(string sIdentifier, string sDefault, string[,] aStringList)
         {
             if (aStringList == null) return sDefault;
             for (int b = 0; b < aStringList.GetLength(0); b++)
             {
-                if (aStringList[b, 0].ToLower() == sidentifier.ToLower())
+                if (aStringList[b, 0].ToLower() == sIdentifier.ToLower())
                 {
                     return System.Text.RegularExpressions.Regex.Unescape(aStringList[b, 1]);
                 }
@@ -807,63 +798,62 @@ namespace GARDENOR.cLanguage
                 }
             }
         }
-        public void TranslateTooltips(RibbonControl rc, SuperTooltip superTooltip1)
+        public void TranslateTooltips(RibbonControl rc, SuperTooltip superTooltip)
         {
-            foreach (object o in ((Control)rc).Controls)
+            foreach (object o in rc.Controls)
             {
                 if (o.GetType() == typeof(RibbonPanel))
                 {
-                    TranslateTooltips((RibbonPanel)o, superTooltip1);
+                    TranslateTooltips((RibbonPanel)o, superTooltip);
                 }
             }
         }
-        public void TranslateTooltips(RibbonPanel rp, SuperTooltip superTooltip1)
+        public void TranslateTooltips(RibbonPanel rp, SuperTooltip superTooltip)
         {
             foreach (RibbonBar rb in rp.Controls)
             {
-                TranslateTooltips(rb, superTooltip1);
+                TranslateTooltips(rb, superTooltip);
             }
         }
-        public void TranslateTooltips(Bar bar, SuperTooltip superTooltip1)
+        public void TranslateTooltips(Bar bar, SuperTooltip superTooltip)
         {
             foreach (BaseItem bi in bar.Items)
             {
-                TranslateTooltips(bi, superTooltip1);
+                TranslateTooltips(bi, superTooltip);
             }
             foreach (object o in bar.Controls)
             {
                 if (o.GetType() == typeof(BaseItem))
                 {
-                    TranslateTooltips((BaseItem)o, superTooltip1);
+                    TranslateTooltips((BaseItem)o, superTooltip);
                 }
             }
         }
-        public void TranslateTooltips(RibbonBar rb, SuperTooltip superTooltip1)
+        public void TranslateTooltips(RibbonBar rb, SuperTooltip superTooltip)
         {
             foreach (BaseItem bt in rb.Items)
             {
-                TranslateTooltips(bt, superTooltip1);
+                TranslateTooltips(bt, superTooltip);
             }
         }
-        public void TranslateTooltips(ItemContainer ic, SuperTooltip superTooltip1)
+        public void TranslateTooltips(ItemContainer ic, SuperTooltip superTooltip)
         {
             foreach (BaseItem bt in ic.SubItems)
             {
-                TranslateTooltips(bt, superTooltip1);
+                TranslateTooltips(bt, superTooltip);
             }
         }
-        public void TranslateTooltips(BaseItem control, SuperTooltip superTooltip1)
+        public void TranslateTooltips(BaseItem control, SuperTooltip superTooltip)
         {
             if (control.IsContainer)
             {
                 foreach (BaseItem bt in control.SubItems)
                 {
-                    TranslateTooltips(bt, superTooltip1);
+                    TranslateTooltips(bt, superTooltip);
                 }
             }
 
-            SuperTooltipInfo superTooltipInfo;
-            superTooltipInfo = superTooltip1.GetSuperTooltip(control);
+            SuperTooltipInfo superTooltipInfo = superTooltip.GetSuperTooltip(control);
 
             if (superTooltipInfo != null)
             {
@@ -873,7 +863,7 @@ namespace GARDENOR.cLanguage
                 superTooltipInfo.HeaderText = GetText(a.y(-1146515162),
                                                       control.Name + a.y(-1146515196),
                                                       superTooltipInfo.HeaderText);
-                superTooltip1.SetSuperTooltip(control, superTooltipInfo);
+                superTooltip.SetSuperTooltip(control, superTooltipInfo);
                 SetText(a.y(-1146515162),
                         control.Name + a.y(-1146515147),
                         superTooltipInfo.BodyText);
