@@ -1,13 +1,10 @@
 using System;
-using System.Linq;
 using System.Text;
 using System.Windows.Forms;
 using System.IO;
 using System.Reflection;
 
 using DevComponents.DotNetBar;
-
-using Microsoft.VisualBasic;
 
 namespace GARDENOR.cLanguage
 {

@@ -1,10 +1,6 @@
-using System;
-using System.Collections;
-using System.Collections.Specialized;
 using System.Runtime.InteropServices;
 using System.Text;
 using Microsoft.VisualBasic;
-using Microsoft.VisualBasic.CompilerServices;
 
 namespace GARDENOR
 {

@@ -1,10 +1,7 @@
 using System;
 using System.Collections;
 using System.Drawing;
-using System.IO;
-using System.Runtime.CompilerServices;
 using System.Windows.Forms;
-using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
 
 namespace GARDENOR
