@@ -1,10 +1,6 @@
-using System;
-using System.Collections;
-using System.Collections.Specialized;
 using System.Runtime.InteropServices;
 using System.Text;
 using Microsoft.VisualBasic;
-using Microsoft.VisualBasic.CompilerServices;
 
 namespace GARDENOR
 {
@@ -61,11 +57,11 @@ namespace GARDENOR
 
 
         private string strFilename;
-        public bool UniCode;
+        public bool Unicode;
 
         public cIni(string Filename)
         {
-            UniCode = true;
+            Unicode = true;
             strFilename = Filename;
         }
 
@@ -80,8 +76,6 @@ namespace GARDENOR
         // Returns an array of Strings representing the various sections present in an ini file
         public string[] GetSections()
         {
-            _ = new string[3];
-            ArrayList SectionArrayList;
             int SectionCount;
             nint SectAlloc;
             int Ret;
@@ -91,7 +85,6 @@ namespace GARDENOR
             // Unicode = 131070
 
             var SectBuilder = new StringBuilder(32767);
-            var mNemc = new NameValueCollection();
 
             // Allocate the necessary memory
             SectAlloc = Marshal.AllocHGlobal(65534);
@@ -105,9 +98,7 @@ namespace GARDENOR
             }
 
             // Copy the information from unmanaged to managed memory
-            int SectCounter = 0;
-            int LoopTo = Ret - 1;
-            for (int i = SectCounter; i <= LoopTo; i++)
+            for (int i = 0; i < Ret; i++)
                 SectBuilder.Append((char)Marshal.ReadInt16(SectAlloc, i * 2));
             Marshal.FreeHGlobal(SectAlloc);
 
@@ -117,14 +108,11 @@ namespace GARDENOR
             // Remove the last NULL character from the
             // output and split the items along the NULLs.
             SectBuilder.Remove(SectBuilder.Length - 1, 1);
-            SectionArrayList = default;
             SectionCount = 0;
-            SectionArrayList = new ArrayList();
 
-            string[] Lines = SectBuilder.ToString().Split(Convert.ToChar(0));
+            string[] Lines = SectBuilder.ToString().Split('\0');
             foreach (string Line in Lines)
             {
-                var _Item = Line;
                 SectionCount += 1;
             }
 
@@ -132,13 +120,12 @@ namespace GARDENOR
             SectArray = new string[SectionCount];
             SectionCount = 0;
 
-            string[] SectLines = SectBuilder.ToString().Split(Convert.ToChar(0));
+            string[] SectLines = SectBuilder.ToString().Split('\0');
             foreach (string Line in SectLines)
             {
-                var sect = Line;
-                if (!string.IsNullOrEmpty(sect))
+                if (!string.IsNullOrEmpty(Line))
                 {
-                    SectArray[SectionCount] = sect;
+                    SectArray[SectionCount] = Line;
                     SectionCount += 1;
                 }
             }
@@ -178,7 +165,7 @@ namespace GARDENOR
 
         public bool GetBoolean(string Section, string Key, bool Default)
         {
-            return !(GetPrivateProfileIntW(Section, Key, -(Default ? 1 : 0), strFilename) == 0);
+            return !(GetPrivateProfileIntW(Section, Key, Default ? -1 : 0, strFilename) == 0);
         }
 
         public void WriteString(string Section, string Key, string Value)
@@ -189,13 +176,13 @@ namespace GARDENOR
 
         public void WriteInteger(string Section, string Key, int Value)
         {
-            WriteString(Section, Key, Conversions.ToString(Value));
+            WriteString(Section, Key, Value.ToString());
             Flush();
         }
 
         public void WriteBoolean(string Section, string Key, bool Value)
         {
-            WriteString(Section, Key, Conversions.ToString(-(Value ? 1 : 0)));
+            WriteString(Section, Key, (Value ? -1 : 0).ToString());
             Flush();
         }
 
@@ -206,12 +193,11 @@ namespace GARDENOR
 
         public void EraseSection(string Section)
         {
-            WritePrivateProfileSectionW(Section, Conversions.ToInteger(null), strFilename);
+            WritePrivateProfileSectionW(Section, 0, strFilename);
         }
 
         public string[,] GetSection(string Section)
         {
-            _ = new string[3];
             nint SectAlloc;
             int Ret;
 
@@ -219,7 +205,6 @@ namespace GARDENOR
             // Unicode = 131070
 
             var SectBuilder = new StringBuilder(32767);
-            var mNemc = new NameValueCollection();
 
             // Allocate the necessary memory
             SectAlloc = Marshal.AllocHGlobal(65534);
@@ -227,9 +212,7 @@ namespace GARDENOR
             Ret = GetPrivateProfileSectionW(Section, SectAlloc, 32767, strFilename);
 
             // Copy the information from unmanaged to managed memory
-            int SectCounter = 0;
-            int LoopTo = Ret - 1;
-            for (int i = SectCounter; i <= LoopTo; i++)
+            for (int i = 0; i < Ret; i++)
                 SectBuilder.Append((char)Marshal.ReadInt16(SectAlloc, i * 2));
             Marshal.FreeHGlobal(SectAlloc);
 
@@ -241,16 +224,13 @@ namespace GARDENOR
             if (SectBuilder.Length > 0)
             {
                 SectBuilder.Remove(SectBuilder.Length - 1, 1);
-                var keyArrayList = default(ArrayList);
                 int equalSignPos;
                 int entryCount = 0;
-                keyArrayList = new ArrayList();
 
                 // Count the number of lines
-                string[] keyLines = SectBuilder.ToString().Split(Convert.ToChar(0));
+                string[] keyLines = SectBuilder.ToString().Split('\0');
                 foreach (string keyLine in keyLines)
                 {
-                    string _Item = keyLine;
                     entryCount += 1;
                 }
 
@@ -259,7 +239,7 @@ namespace GARDENOR
 
 
                 // Assign the entries in the Lines array to the 2D array
-                string[] Lines = SectBuilder.ToString().Split(Convert.ToChar(0));
+                string[] Lines = SectBuilder.ToString().Split('\0');
                 foreach (string line in Lines)
                 {
                     equalSignPos = line.IndexOf("=");

@@ -1,10 +1,7 @@
 using System;
 using System.Collections;
 using System.Drawing;
-using System.IO;
-using System.Runtime.CompilerServices;
 using System.Windows.Forms;
-using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
 
 namespace GARDENOR
@@ -16,7 +13,7 @@ namespace GARDENOR
         // Settings file
         private string mPath;
         // Type of settings
-        private SettingsType mType = 0;
+        private SettingsType mType = SettingsType.Ini;
         private bool _unicode;
 
         // Types of settings
@@ -104,14 +101,14 @@ namespace GARDENOR
         }
 
         // Write an integer
-        public bool WriteInteger(string sSection, string sParameter, int sValue)
+        public bool WriteInteger(string sSection, string sParameter, int iValue)
         {
             switch (mType)
             {
                 case SettingsType.Ini:
                     {
                         var ini = new cIni(mPath);
-                        ini.WriteInteger(sSection, sParameter, sValue);
+                        ini.WriteInteger(sSection, sParameter, iValue);
                         break;
                     }
             }
@@ -120,14 +117,14 @@ namespace GARDENOR
         }
 
         // Write a bool
-        public bool WriteBool(string sSection, string sParameter, bool sValue)
+        public bool WriteBool(string sSection, string sParameter, bool bValue)
         {
             switch (mType)
             {
                 case SettingsType.Ini:
                     {
                         var ini = new cIni(mPath);
-                        ini.WriteBoolean(sSection, sParameter, sValue);
+                        ini.WriteBoolean(sSection, sParameter, bValue);
                         break;
                     }
             }
@@ -143,7 +140,7 @@ namespace GARDENOR
                 case SettingsType.Ini:
                     {
                         var ini = new cIni(mPath);
-                        ini.UniCode = Unicode;
+                        ini.Unicode = Unicode;
                         return ini.GetString(sSection, sParameter, sDefault);
                     }
 
@@ -180,7 +177,7 @@ namespace GARDENOR
                 case SettingsType.Ini:
                     {
                         var ini = new cIni(mPath);
-                        return ini.GetInteger(sSection, sParameter, -(bDefault ? 1 : 0)) != 0;
+                        return ini.GetInteger(sSection, sParameter, bDefault ? -1 : 0) != 0;
                     }
 
                 default:
@@ -217,9 +214,8 @@ namespace GARDENOR
         }
 
         // Load a setting from the ini file into a control
-        public bool LoadSetting(string sSetting, object oControl, string sSection, bool sDefault)
+        public bool LoadSetting(string sSetting, object oControl, string sSection, bool bDefault)
         {
-            bool LoadSetting = default;
             try
             {
                 // We check (in order) vor VB6-like values, .NET-like values
@@ -228,20 +224,20 @@ namespace GARDENOR
                     // Checkbox
                     case CheckBox:
                         {
-                            ((CheckBox)oControl).Checked = ReadBool(sSection, sSetting, sDefault);
+                            ((CheckBox)oControl).Checked = ReadBool(sSection, sSetting, bDefault);
                             break;
                         }
 
                     case DevComponents.DotNetBar.Controls.CheckBoxX:
                         {
-                            ((DevComponents.DotNetBar.Controls.CheckBoxX)oControl).Checked = ReadBool(sSection, sSetting, sDefault);
+                            ((DevComponents.DotNetBar.Controls.CheckBoxX)oControl).Checked = ReadBool(sSection, sSetting, bDefault);
                             break;
                         }
 
                     // RadioButton
                     case RadioButton:
                         {
-                            ((RadioButton)oControl).Checked = ReadBool(sSection, sSetting, sDefault);
+                            ((RadioButton)oControl).Checked = ReadBool(sSection, sSetting, bDefault);
                             break;
                         }
                 }
@@ -250,35 +246,34 @@ namespace GARDENOR
             {
             }
 
-            return LoadSetting;
+            return false;
         }
 
         // Load a setting from the ini file into a control (Section = General, no default)
         public bool LoadSetting(string sSetting, object oControl)
         {
-            return LoadSetting(sSetting, RuntimeHelpers.GetObjectValue(oControl), "General", "");
+            return LoadSetting(sSetting, oControl, "General", "");
         }
 
         // Load a setting from the ini file into a control (Section = General)
         public bool LoadSetting(string sSetting, object oControl, string sDefault)
         {
-            return LoadSetting(sSetting, RuntimeHelpers.GetObjectValue(oControl), "General", sDefault);
+            return LoadSetting(sSetting, oControl, "General", sDefault);
         }
 
 
         // Load a setting from the ini file into a control (Section = General, Default as bool)
         public bool LoadSetting(string sSetting, object oControl, bool bDefault)
         {
-            return LoadSetting(sSetting, RuntimeHelpers.GetObjectValue(oControl), "General", bDefault);
+            return LoadSetting(sSetting, oControl, "General", bDefault);
         }
 
         // Load a setting from the ini file into a control
         public bool LoadSetting(string sSetting, object oControl, string sSection, string sDefault)
         {
-            bool LoadSetting = default;
-            if (Information.IsArray(RuntimeHelpers.GetObjectValue(oControl)))
+            if (oControl is Array)
             {
-                return LoadSetting;
+                return false;
             }
 
             try
@@ -370,13 +365,13 @@ namespace GARDENOR
             {
             }
 
-            return LoadSetting;
+            return false;
         }
 
         // Save a setting from a control to the ini file
         public bool SaveSetting(string sSetting, object oControl, string sSection = "General")
         {
-            if (Information.IsArray(RuntimeHelpers.GetObjectValue(oControl)))
+            if (oControl is Array)
             {
                 // Arrays are skipped
             }
@@ -428,39 +423,36 @@ namespace GARDENOR
             else if (oControl is FontDialog)
             {
                 WriteString(sSection, sSetting + ".Name", ((FontDialog)oControl).Font.Name);
-                WriteInteger(sSection, sSetting + ".Size", checked((int)Math.Round(((FontDialog)oControl).Font.Size)));
+                WriteInteger(sSection, sSetting + ".Size", (int)Math.Round(((FontDialog)oControl).Font.Size));
             }
 
-            bool SaveSetting = default;
-            return SaveSetting;
+            return false;
         }
 
         // Load a caption from the ini file into a control
         public bool LoadCaption(string sSetting, object oControl, string sSection = "General", string sDefault = "")
         {
-            bool LoadCaption = default;
-
             // TreeView
             if (oControl is TreeView)
             {
                 // TreeView is different than others - there are node items (for each subnode)
                 foreach (TreeNode mNode in ((TreeView)oControl).Nodes)
-                    mNode.Text = ReadString(sSection, sSetting + ".Item." + Conversions.ToString(mNode.Index), mNode.Text);
+                    mNode.Text = ReadString(sSection, sSetting + ".Item." + mNode.Index, mNode.Text);
             }
             // ListView
             else if (oControl is ListView)
             {
                 // ListView is different than others - there are column items (for headers)
                 foreach (ColumnHeader mColumn in ((ListView)oControl).Columns)
-                    mColumn.Text = ReadString(sSection, sSetting + ".Header" + Conversions.ToString(mColumn.Index), mColumn.Text);
+                    mColumn.Text = ReadString(sSection, sSetting + ".Header" + mColumn.Index, mColumn.Text);
             }
             // @ ComboBox (items + text)
             else if (oControl is ComboBox)
             {
                 ((ComboBox)oControl).Text = ReadString(sSection, sSetting, sDefault);
                 int Lim = ((ComboBox)oControl).Items.Count - 1;
-                for (int i = 0, loopTo = Lim; i <= loopTo; i++)
-                    ((ComboBox)oControl).Items[i] = ReadString(sSection, sSetting + ".Item." + Conversions.ToString(i), ((ComboBox)oControl).Items[i].ToString());
+                for (int i = 0; i <= Lim; i++)
+                    ((ComboBox)oControl).Items[i] = ReadString(sSection, sSetting + ".Item." + i, ((ComboBox)oControl).Items[i].ToString());
             }
             // UI (items)
             else
@@ -506,19 +498,18 @@ namespace GARDENOR
                     default:
                         {
                             // Otherwise, let the variant version do the job
-                            LoadSetting(sSetting, RuntimeHelpers.GetObjectValue(oControl), sSection, sDefault);
+                            LoadSetting(sSetting, oControl, sSection, sDefault);
                             break;
                         }
                 }
             }
 
-            return LoadCaption;
+            return false;
         }
 
         // Load a caption from the ini file into a control, DotNetBar items and panels included
         public bool LoadCaptionEx(string sSetting, object oControl, string sSection, string sDefault)
         {
-            bool LoadCaptionEx = default;
             switch (oControl)
             {
                 // @ BaseItem (text)
@@ -551,12 +542,12 @@ namespace GARDENOR
 
                 default:
                     {
-                        LoadCaption(sSetting, RuntimeHelpers.GetObjectValue(oControl), sSection, sDefault);
+                        LoadCaption(sSetting, oControl, sSection, sDefault);
                         break;
                     }
             }
 
-            return LoadCaptionEx;
+            return false;
         }
 
         // Save a caption from a control to the ini file (the mirror of LoadCaptionEx)
@@ -586,20 +577,20 @@ namespace GARDENOR
             else if (oControl is TreeView)
             {
                 foreach (TreeNode mNode in ((TreeView)oControl).Nodes)
-                    WriteString(sSection, sSetting + ".Item." + Conversions.ToString(mNode.Index), mNode.Text);
+                    WriteString(sSection, sSetting + ".Item." + mNode.Index, mNode.Text);
             }
             // ListView (column headers)
             else if (oControl is ListView)
             {
                 foreach (ColumnHeader mColumn in ((ListView)oControl).Columns)
-                    WriteString(sSection, sSetting + ".Header" + Conversions.ToString(mColumn.Index), mColumn.Text);
+                    WriteString(sSection, sSetting + ".Header" + mColumn.Index, mColumn.Text);
             }
             // @ ComboBox (items + text)
             else if (oControl is ComboBox)
             {
                 WriteString(sSection, sSetting, ((ComboBox)oControl).Text);
-                for (int i = 0, loopTo = ((ComboBox)oControl).Items.Count - 1; i <= loopTo; i++)
-                    WriteString(sSection, sSetting + ".Item." + Conversions.ToString(i), ((ComboBox)oControl).Items[i].ToString());
+                for (int i = 0; i < ((ComboBox)oControl).Items.Count; i++)
+                    WriteString(sSection, sSetting + ".Item." + i, ((ComboBox)oControl).Items[i].ToString());
             }
             // @ ToolStripItem, GroupBox, CheckBox, RadioButton, Panel (caption)
             else if (oControl is ToolStripItem)
@@ -613,21 +604,19 @@ namespace GARDENOR
             // Otherwise, let the variant version do the job
             else
             {
-                SaveSetting(sSetting, RuntimeHelpers.GetObjectValue(oControl), sSection);
+                SaveSetting(sSetting, oControl, sSection);
             }
 
-            bool SaveCaption = default;
-            return SaveCaption;
+            return false;
         }
 
         public static bool SelectInCombo(ref ComboBox c, string s)
         {
             foreach (object Item in c.Items)
             {
-                var mValue = RuntimeHelpers.GetObjectValue(Item);
-                if (mValue.ToString().ToUpper() == s.ToUpper())
+                if (Item.ToString().ToUpper() == s.ToUpper())
                 {
-                    c.SelectedItem = RuntimeHelpers.GetObjectValue(mValue);
+                    c.SelectedItem = Item;
                     return true; // The item was found; select it and get out.
                 }
             }
