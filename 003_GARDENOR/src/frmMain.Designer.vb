@@ -389,9 +389,9 @@ Partial Class frmMain
         AddHandler Me.contMain.Opening, AddressOf Me.ContextMenuOpening
         AddHandler Me.TabContextMenu.Opening, AddressOf Me.PasteMenuOpening
         AddHandler Me.EditorContextMenu.Closing, AddressOf Me.MenuClosing
-        AddHandler Me.cmdConfigure.Click, AddressOf Me.OnImportClicked
-        AddHandler Me.SecondaryButton.Click, AddressOf Me.OnEditClicked
-        AddHandler Me.OpenButton.Click, AddressOf Me.OnEditClicked
+        AddHandler Me.cmdConfigure.Click, AddressOf Me.OnReceiveClicked
+        AddHandler Me.SecondaryButton.Click, AddressOf Me.OnSendClicked
+        AddHandler Me.OpenButton.Click, AddressOf Me.OnSendClicked
         AddHandler Me.btnSettings.Click, AddressOf Me.OnSettingsClicked
         AddHandler Me.PrintButton.Click, AddressOf Me.ShowOptions
         AddHandler Me.cOpenFileMain.Click, AddressOf Me.OpenFileInDefaultApp

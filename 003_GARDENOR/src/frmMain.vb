@@ -210,7 +210,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OnEditClicked(ByVal sender As Object, ByVal e As System.EventArgs)
+  Private Sub OnSendClicked(ByVal sender As Object, ByVal e As System.EventArgs)
     Dim sSelectedMachine As String
     sSelectedMachine = CurrentMachine.ReadString("Current", "Machine", String.Empty)
 
@@ -275,7 +275,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OnImportClicked(ByVal sender As Object, ByVal e As System.EventArgs)
+  Private Sub OnReceiveClicked(ByVal sender As Object, ByVal e As System.EventArgs)
     Dim sSelectedMachine As String
     sSelectedMachine = CurrentMachine.ReadString("Current", "Machine", String.Empty)
 

@@ -119,7 +119,7 @@ Public Class TransferTests
         Dim sent As String = Path.Combine(dir, "MILL1", "TO", "P1.nc")
         Dim copied As String = Nothing
         Dim dlg As TransferDialog = Nothing
-        RunCommand("OnEditClicked", Put("P1.nc", Prog), Function(f)
+        RunCommand("OnSendClicked", Put("P1.nc", Prog), Function(f)
                                                             dlg = DirectCast(f, TransferDialog)
                                                             If copied Is Nothing Then
                                                                 Part(Of Button)(f, "btnSend").PerformClick()
@@ -143,7 +143,7 @@ Public Class TransferTests
         Dim chosen As String = Put("MILL1/FROM/B.nc", Prog)
         Put("MILL1/TO/C.nc", Prog)
         Dim listed As String() = Nothing, logged As String() = Nothing
-        RunCommand("OnImportClicked", Put("P1.nc", Prog), Function(f)
+        RunCommand("OnReceiveClicked", Put("P1.nc", Prog), Function(f)
                                                               Dim xfers As ListView = Part(Of ListView)(f, "lvXfers")
                                                               If xfers.Items.Count < 2 Then Return False
                                                               listed = xfers.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).OrderBy(Function(n) n).ToArray()
