@@ -149,32 +149,32 @@ Partial Public Class frmMain
   Private Sub HandlePathChanged(ByVal sMachine As String)
   End Sub
 
-  Private Sub AnalyzeFile(ByVal sMachine As String)
+  Private Sub AnalyzeFile(ByVal fileName As String)
     Dim mode As LanguageSession.TransferMode = LanguageSession.TransferMode.None
     Dim itmTemp As ListViewItem
-    Dim sConsumable As String()
-    Dim sMapID As String()
-    Dim sAreaDescription As String()
-    Dim sID As String()
-    Dim cTempFile As String = System.IO.Path.GetTempFileName()
+    Dim words As String()
+    Dim blocks As String()
+    Dim comments As String()
+    Dim items As String()
+    Dim tempFile As String = System.IO.Path.GetTempFileName()
 
     lvwPreviewPages.Items.Clear()
 
     If ViewMenuItem.Checked = True Then
       ' Each array starts with one element because index 0 may be written for BMP files before the
-      ' list is filled; the loop below takes its count from sID and indexes the other three arrays
+      ' list is filled; the loop below takes its count from items and indexes the other three arrays
       ' too, so they must be at least that long.
-      ReDim sID(0)
-      ReDim sConsumable(0)
-      ReDim sMapID(0)
-      ReDim sAreaDescription(0)
+      ReDim items(0)
+      ReDim words(0)
+      ReDim blocks(0)
+      ReDim comments(0)
 
-      LanguageSession.FileRepair(sMachine, cTempFile)
+      LanguageSession.FileRepair(fileName, tempFile)
       ' Mode is tried in order: the mode selected in the editor, then the one detected from the
       ' file contents, then the machine's configured language.
       mode = LanguageSession.LookupLanguage(EditorPanel.SelectedMode)
       If mode = LanguageSession.TransferMode.None Then
-        mode = LanguageSession.DetectMode(cTempFile)
+        mode = LanguageSession.DetectMode(tempFile)
       End If
       If mode = LanguageSession.TransferMode.None Then
         mode = LanguageSession.LookupLanguage(CurrentMachine.ReadString("Machine", "Language", "0"))
@@ -182,17 +182,17 @@ Partial Public Class frmMain
       If Language IsNot Nothing Then
         FileTools.LoadLanguage(Language.GetLanguageFile())
       End If
-      FileTools.SearchFiles(cTempFile, mode, sID, sConsumable, sMapID, sAreaDescription)
+      FileTools.SearchFiles(tempFile, mode, items, words, blocks, comments)
       ' The extension is compared without case, so ".BMP" takes this path too.
-      If IO.Path.GetExtension(sMachine).ToLower = ".bmp" Then
-        sConsumable(0) = LanguageSession.ReadBMPStr(cTempFile)
+      If IO.Path.GetExtension(fileName).ToLower = ".bmp" Then
+        words(0) = LanguageSession.ReadBMPStr(tempFile)
       End If
       lvwPreviewPages.Items.Clear()
-      For i As Integer = 0 To sID.Length - 1
-        itmTemp = lvwPreviewPages.Items.Add(sID(i))
-        itmTemp.SubItems.Add(sConsumable(i))
-        itmTemp.SubItems.Add(sMapID(i))
-        itmTemp.SubItems.Add(sAreaDescription(i))
+      For i As Integer = 0 To items.Length - 1
+        itmTemp = lvwPreviewPages.Items.Add(items(i))
+        itmTemp.SubItems.Add(words(i))
+        itmTemp.SubItems.Add(blocks(i))
+        itmTemp.SubItems.Add(comments(i))
         itmTemp = Nothing
       Next
     End If
@@ -201,9 +201,9 @@ Partial Public Class frmMain
     Try
       ' A temp file that cannot be deleted now is queued in CleanupList, which must already exist
       ' when this runs.
-      If File.Exists(cTempFile) Then File.Delete(cTempFile)
+      If File.Exists(tempFile) Then File.Delete(tempFile)
     Catch ex As Exception
-      CleanupList.Add(cTempFile)
+      CleanupList.Add(tempFile)
     End Try
 
     RefreshCommandStates()
