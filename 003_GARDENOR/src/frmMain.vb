@@ -99,23 +99,23 @@ Partial Public Class frmMain
   End Sub
 
 
-  Private Sub LoadLocation(ByVal sMachine As String, ByVal sConsumable As CShItem)
+  Private Sub LoadLocation(ByVal selectedPath As String, ByVal item As CShItem)
     Dim ncsr As Cursor = Cursors.Default
     Cursor.Current = Cursors.WaitCursor
     EditorPanel.ClearFilters()
     EditorPanel.Update()
     lvwPreviewPages.Items.Clear()
     lvwPreviewPages.Update()
-    If IO.Path.GetExtension(sMachine.ToLower) = ".amz" And File.Exists(sMachine) Then
+    If IO.Path.GetExtension(selectedPath.ToLower) = ".amz" And File.Exists(selectedPath) Then
       Dim sTemp As String = Path.GetTempPath() & "apctemp\"
       ' The shared apctemp folder is wiped first so files from a previously opened archive do not
       ' appear next to the new ones.
       If Directory.Exists(sTemp) Then Directory.Delete(sTemp, True)
       Directory.CreateDirectory(sTemp)
-      ExtractZipFile(sMachine, String.Empty, sTemp)
-      ' From here on sMachine is the extracted folder, not the archive, so the editor root points
-      ' at the unpacked copies.
-      sMachine = sTemp
+      ExtractZipFile(selectedPath, String.Empty, sTemp)
+      ' From here on selectedPath is the extracted folder, not the archive, so the editor root
+      ' points at the unpacked copies.
+      selectedPath = sTemp
       cmdConfigure.Enabled = False
       AboutMenuItem.Enabled = False
       PrintPreviewContextMenu.Enabled = False
@@ -128,7 +128,7 @@ Partial Public Class frmMain
     End If
 
     If Not EditorPanel Is Nothing Then
-      EditorPanel.SetRoot(sMachine)
+      EditorPanel.SetRoot(selectedPath)
     End If
 
     cmdSelectMachine.Enabled = False
