@@ -223,7 +223,7 @@ Partial Public Class frmMain
             MainSplitContainer.Panel2Collapsed = True
         End If
     End Sub
-    Private Sub ToggleOption(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ToggleGrid(ByVal sender As Object, ByVal e As EventArgs)
         SaveAsMenuItem.Checked = Not SaveAsMenuItem.Checked
         Settings.SaveSetting(StringTable.GetString(-584170078), SaveAsMenuItem, StringTable.GetString(-584140454))
         EditorPanel.SelectedFile(SaveAsMenuItem.Checked)
@@ -282,7 +282,7 @@ Partial Public Class frmMain
         If toolProcess IsNot Nothing Then toolProcess.Dispose()
 
     End Sub
-    Private Sub ClearRecentList(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ClearFileList(ByVal sender As Object, ByVal e As EventArgs)
         ' Clearing the list is refused while an archive is open.
         If IsArchiveOpen Then
             MsgBox(Language.GetText(StringTable.GetString(-584165064), StringTable.GetString(-584165085)), MsgBoxStyle.Exclamation, Nothing)
@@ -453,7 +453,7 @@ Partial Public Class frmMain
             btnPrintFile.Enabled = True
         End If
     End Sub
-    Private Sub ResetChangedState(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub RefreshFilesClick(ByVal sender As Object, ByVal e As EventArgs)
         EditorPanel.SetChanged(False)
     End Sub
 

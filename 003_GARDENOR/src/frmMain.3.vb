@@ -43,7 +43,7 @@ Partial Public Class frmMain
 
         End If
     End Sub
-    Private Sub ToggleOptionChecked(ByVal e As System.Object, ByVal as1 As System.EventArgs)
+    Private Sub ToggleShowAllFiles(ByVal e As System.Object, ByVal as1 As System.EventArgs)
         ' The setting is saved first, then applied to the list, so the saved value and the view
         ' stay the same.
         Settings.WriteBool(SEC_SETTINGS, KEY_SHOW_ALL_FILES, WordWrapCheckBox.Checked)
@@ -401,7 +401,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Deletes the selected files in the list; the tree is not refreshed here.
     ''' </summary>
-    Private Sub RefreshTreeClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub DeleteFilesClick(ByVal sender As Object, ByVal e As System.EventArgs)
 
         EditorPanel.DeleteSelectedFiles()
     End Sub

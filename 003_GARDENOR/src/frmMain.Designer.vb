@@ -367,7 +367,7 @@ Partial Class frmMain
         Me.Text = "GARDENOR"
         AddHandler Me.Load, AddressOf Me.LoadMainForm
         AddHandler Me.FormClosing, AddressOf Me.CleanupOnClosing
-        AddHandler Me.KeyDown, AddressOf Me.OnKeyDown
+        AddHandler Me.KeyDown, AddressOf Me.MainFormKeyDown
         AddHandler Me.cboCurrentMachine.SelectedIndexChanged, AddressOf Me.ApplyMachineSettings
         AddHandler Me.GARDENORDirectoryTree1.ExpTreeNodeSelected, AddressOf Me.LoadLocation
         AddHandler Me.GARDENORDirectoryTree1.DragEnter, AddressOf Me.TreeDragEnter
@@ -383,9 +383,9 @@ Partial Class frmMain
         AddHandler Me.EditorPanel.Leave, AddressOf Me.DisableCommandsWhenUnfocused
         AddHandler Me.lvwPreviewPages.MouseDoubleClick, AddressOf Me.ShowFileInfoOnMouse
         AddHandler Me.FilterTextBox.KeyUp, AddressOf Me.FilterKeyUp
-        AddHandler Me.WordWrapCheckBox.Click, AddressOf Me.ToggleOptionChecked
+        AddHandler Me.WordWrapCheckBox.Click, AddressOf Me.ToggleShowAllFiles
         AddHandler Me.ShowRulerCheckBox.Click, AddressOf Me.ToggleSplitPanel
-        AddHandler Me.ShowGridCheckBox.Click, AddressOf Me.ToggleOption
+        AddHandler Me.ShowGridCheckBox.Click, AddressOf Me.ToggleGrid
         AddHandler Me.contMain.Opening, AddressOf Me.ContextMenuOpening
         AddHandler Me.TabContextMenu.Opening, AddressOf Me.PasteMenuOpening
         AddHandler Me.EditorContextMenu.Closing, AddressOf Me.MenuClosing
@@ -401,8 +401,8 @@ Partial Class frmMain
         AddHandler Me.ExportButton.Click, AddressOf Me.ShowFileProperties
         AddHandler Me.btnRemoveFiles.Click, AddressOf Me.DeleteSelectedFiles
         AddHandler Me.AboutMenuItem.Click, AddressOf Me.DeleteSelectedFiles
-        AddHandler Me.btnRefresh.Click, AddressOf Me.ResetChangedState
-        AddHandler Me.ThirdButton.Click, AddressOf Me.ResetChangedState
+        AddHandler Me.btnRefresh.Click, AddressOf Me.RefreshFilesClick
+        AddHandler Me.ThirdButton.Click, AddressOf Me.RefreshFilesClick
         AddHandler Me.VoorbeeldMaken.Click, AddressOf Me.OpenViewer
         AddHandler Me.btnPrintFile.Click, AddressOf Me.OpenViewer
         AddHandler Me.NewButton.Click, AddressOf Me.OpenViewer
@@ -415,14 +415,14 @@ Partial Class frmMain
         AddHandler Me.btnWebsite.Click, AddressOf Me.OpenWebsite
         AddHandler Me.btnExit.Click, AddressOf Me.ConfirmExit
         AddHandler Me.CloseMenuItem.Click, AddressOf Me.CloseForm
-        AddHandler Me.SaveAsMenuItem.Click, AddressOf Me.ToggleOption
+        AddHandler Me.SaveAsMenuItem.Click, AddressOf Me.ToggleGrid
         AddHandler Me.ViewMenuItem.Click, AddressOf Me.ToggleSplitPanel
         AddHandler Me.HintMenuItem.Click, AddressOf Me.ClearHintFlag
-        AddHandler Me.PrintPreviewContextMenu.Click, AddressOf Me.ClearRecentList
+        AddHandler Me.PrintPreviewContextMenu.Click, AddressOf Me.ClearFileList
         AddHandler Me.FindMenuItem.Click, AddressOf Me.CopyFilesToClipboard
         AddHandler Me.SelectAllMenuItem.Click, AddressOf Me.CutFilesToClipboard
         AddHandler Me.ReplaceMenuItem.Click, AddressOf Me.PasteFiles
-        AddHandler Me.BoldButton.Click, AddressOf Me.RefreshTreeClick
+        AddHandler Me.BoldButton.Click, AddressOf Me.DeleteFilesClick
         AddHandler Me.NewFolderMenuItem.Click, AddressOf Me.CreateFolderClick
         AddHandler Me.GoToLineMenuItem.Click, AddressOf Me.PasteFilesIntoFolder
         AddHandler Me.CopyHereMenuItem.Click, AddressOf Me.SetCopyMode

@@ -387,7 +387,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Overloads Sub OnKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+  Private Sub MainFormKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
 
     Select Case e.KeyCode
       Case Keys.F4 ' F4 key

@@ -80,11 +80,11 @@ Public Class FileBrowserTests
         Assert.False(m.btnRemoveFiles.Enabled)
 
         m.EditorPanel.SelectFile("b.txt")
-        Run(m, "RefreshTreeClick")
+        Run(m, "DeleteFilesClick")
         Assert.Empty(Directory.GetFiles(root))
         File.WriteAllText(Path.Combine(root, "c.nc"), "%")
         m.EditorPanel.RefreshList()
-        Run(m, "ClearRecentList")
+        Run(m, "ClearFileList")
         Assert.Empty(Listed(m.EditorPanel))
     End Sub
 
@@ -135,7 +135,7 @@ Public Class FileBrowserTests
         GetType(frmMain).GetField("IsArchiveOpen", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(m, True)
         m.EditorPanel.SelectFile("a.nc")
         Answering(Sub() Dialog().Close(), Sub() Run(m, "DeleteSelectedFiles"))
-        Answering(Sub() Dialog().Close(), Sub() Run(m, "ClearRecentList"))
+        Answering(Sub() Dialog().Close(), Sub() Run(m, "ClearFileList"))
         Assert.True(File.Exists(Path.Combine(root, "a.nc")))
         Assert.Equal({"a.nc", "b.txt"}, Listed(m.EditorPanel))
     End Sub
@@ -226,11 +226,11 @@ Public Class FileBrowserTests
         Dim m As frmMain = Main()
         m.EditorPanel.FileType("nc")
         m.WordWrapCheckBox.Checked = False
-        Run(m, "ToggleOptionChecked")
+        Run(m, "ToggleShowAllFiles")
         Assert.Equal({"a.nc"}, Listed(m.EditorPanel))
         Assert.False(New cSettings(TestEnv.SettingsFile()).ReadBool("-584140454", "-584170419", True))
         Dim grid As Boolean = m.SaveAsMenuItem.Checked
-        Run(m, "ToggleOption")
+        Run(m, "ToggleGrid")
         Assert.Equal(Not grid, m.EditorPanel.ListView1.GridLines)
 
         m.FilterTextBox.Text = other.Replace("/", "\")
