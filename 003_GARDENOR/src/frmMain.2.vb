@@ -79,7 +79,7 @@ Partial Public Class frmMain
         DocumentPanel.Text = Language.GetText(StringTable.GetString(-584169998), StringTable.GetString(-584170013))
 
         DocumentPanel.Text &= StringTable.GetString(-584124926) & userName & StringTable.GetString(-584153128) & licenseNumber & StringTable.GetString(-584132856)
-        RefreshFileList()
+        RefreshMachineList()
 
         Settings.LoadSetting(StringTable.GetString(-584170102), cboCurrentMachine, StringTable.GetString(-584140454), String.Empty)
         Settings.LoadSetting(StringTable.GetString(-584170064), ViewMenuItem, StringTable.GetString(-584140454), String.Empty)

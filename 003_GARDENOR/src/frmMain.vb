@@ -42,24 +42,24 @@ Partial Public Class frmMain
     Return False
   End Function
 
-  Private Sub RefreshFileList()
+  Private Sub RefreshMachineList()
     ' Read before Clear, which also drops the selection, so the same machine can be picked again
     ' afterwards.
-    Dim selectedFile As String = Me.cboCurrentMachine.Text
+    Dim selectedMachine As String = Me.cboCurrentMachine.Text
     Me.cboCurrentMachine.Items.Clear()
-    Dim files As String
+    Dim mapFile As String
     Try
       ' Machine settings are the .map files beside the executable; if listing fails, the combo
       ' stays empty.
-      Dim listFiles() As String = Directory.GetFiles(SettingsPath(), "*.map")
-      For Each files In listFiles
-        Me.cboCurrentMachine.Items.Add(System.IO.Path.GetFileNameWithoutExtension(files))
+      Dim mapFiles() As String = Directory.GetFiles(SettingsPath(), "*.map")
+      For Each mapFile In mapFiles
+        Me.cboCurrentMachine.Items.Add(System.IO.Path.GetFileNameWithoutExtension(mapFile))
       Next
     Catch ex As Exception
       MsgBox("Error:  There was an error loading the current files", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly)
     End Try
-    If selectedFile <> String.Empty Then
-      SelectComboItem(Me.cboCurrentMachine, selectedFile)
+    If selectedMachine <> String.Empty Then
+      SelectComboItem(Me.cboCurrentMachine, selectedMachine)
     End If
   End Sub
 
@@ -418,7 +418,7 @@ Partial Public Class frmMain
     aSettings.ShowDialog()
     ' Rebuilds the combo from the .map files present after the dialog, keeping the current machine
     ' selected when it still exists.
-    RefreshFileList()
+    RefreshMachineList()
   End Sub
 
   Private Function XorValues(ByVal val As Integer, ByVal key As Integer) As Integer
