@@ -14,7 +14,7 @@ Partial Public Class frmMain
     ''' still waiting for a choice.
     ''' </summary>
     Private _dropAction As DropAction
-    Private Sub CreateFolderClick(ByVal e As System.Object, ByVal as1 As System.EventArgs)
+    Private Sub CreateFolderClick(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Cancelling the input box returns an empty string, so no folder is created.
         Dim MDIname As String = InputBox(Language.GetText(2040, "Enter the name of the new folder"), Language.GetText(2041, "New folder"))
         If MDIname <> String.Empty Then
@@ -35,7 +35,7 @@ Partial Public Class frmMain
     End Sub
     Private Sub OnSpareClick(ByVal e As System.Object, ByVal as1 As System.EventArgs)
     End Sub
-    Private Sub ClearHintFlag(ByVal e As System.Object, ByVal as1 As System.EventArgs)
+    Private Sub ClearHintFlag(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Writes only when the flag is still set, so later clicks leave the settings file
         ' untouched.
         If Settings.ReadBool(SEC_SETTINGS, KEY_SHOW_DIRS, True) = True Then
@@ -43,7 +43,7 @@ Partial Public Class frmMain
 
         End If
     End Sub
-    Private Sub ToggleShowAllFiles(ByVal e As System.Object, ByVal as1 As System.EventArgs)
+    Private Sub ToggleShowAllFiles(ByVal sender As Object, ByVal e As System.EventArgs)
         ' The setting is saved first, then applied to the list, so the saved value and the view
         ' stay the same.
         Settings.WriteBool(SEC_SETTINGS, KEY_SHOW_ALL_FILES, WordWrapCheckBox.Checked)
@@ -157,7 +157,7 @@ Partial Public Class frmMain
     ''' The paste item depends only on the clipboard holding a file list; the other items and
     ''' buttons need a selected file.
     ''' </summary>
-    Private Sub ContextMenuOpening(ByVal e As System.Object, ByVal as1 As System.ComponentModel.CancelEventArgs)
+    Private Sub ContextMenuOpening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
         If My.Computer.Clipboard.ContainsFileDropList() Then
             ReplaceMenuItem.Enabled = True
         Else
@@ -343,7 +343,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Enabled only while the clipboard holds a file drop list, since the paste handlers need one.
     ''' </summary>
-    Private Sub PasteMenuOpening(ByVal e As System.Object, ByVal as1 As System.ComponentModel.CancelEventArgs)
+    Private Sub PasteMenuOpening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
         If My.Computer.Clipboard.ContainsFileDropList() Then
             GoToLineMenuItem.Enabled = True
         Else
