@@ -215,18 +215,18 @@ Partial Public Class frmMain
     sSelectedMachine = CurrentMachine.ReadString("Current", "Machine", String.Empty)
 
     If sSelectedMachine <> String.Empty Then
-      Dim frmSetups As New TransferDialog(Settings.ReadString("Current", "Machine", sSelectedMachine), sSelectedMachine)
-      frmSetups.Outcome = TransferDialog.TransferResult.CreateMachine
-      frmSetups.lblTo.Text = Me.cboCurrentMachine.Text
-      frmSetups.TargetName = sSelectedMachine
-      frmSetups.LoadSettings(EditorPanel.CurrentPath)
-      frmSetups.ShowDialog()
+      Dim transferForm As New TransferDialog(Settings.ReadString("Current", "Machine", sSelectedMachine), sSelectedMachine)
+      transferForm.Outcome = TransferDialog.TransferResult.CreateMachine
+      transferForm.lblTo.Text = Me.cboCurrentMachine.Text
+      transferForm.TargetName = sSelectedMachine
+      transferForm.LoadSettings(EditorPanel.CurrentPath)
+      transferForm.ShowDialog()
     Else
       'Check Language file for existence
-      Dim curm As LanguageSession.TransferMode
-      curm = LanguageSession.LookupLanguage(CurrentMachine.ReadString("Machine", "Language", "0"))
+      Dim machineMode As LanguageSession.TransferMode
+      machineMode = LanguageSession.LookupLanguage(CurrentMachine.ReadString("Machine", "Language", "0"))
 
-      If curm = LanguageSession.TransferMode.None Then
+      If machineMode = LanguageSession.TransferMode.None Then
         MsgBox(Language.GetText("frmMain", "NoLanguage"), MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly)
         Exit Sub
       End If
@@ -235,10 +235,10 @@ Partial Public Class frmMain
           MsgBox(Language.GetText("frmMain", "ThisAddinOnlySupportsLabelsSoftware"), MsgBoxStyle.Critical + MsgBoxStyle.OkOnly)
         Case Else
           If Demo = True Then MsgBox("Demo mode, the setup combo box will not be populated.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly)
-          Dim frmSetups As New SerialTransferForm(SettingsPath() & "\" & cboCurrentMachine.Text & ".map")
+          Dim transferForm As New SerialTransferForm(SettingsPath() & "\" & cboCurrentMachine.Text & ".map")
           ' Checked before the form is shown, so this only catches an Abort set while the form was
           ' being built.
-          If frmSetups.DialogResult = DialogResult.Abort Then
+          If transferForm.DialogResult = DialogResult.Abort Then
             Exit Sub
           End If
           Dim tempfile As String = System.IO.Path.GetTempFileName
@@ -250,18 +250,18 @@ Partial Public Class frmMain
           End If
           LanguageSession.FileRepair(sFile, tempfile)
 
-          If Not FileTools.VerifyLabelType(tempfile, curm) Then
+          If Not FileTools.VerifyLabelType(tempfile, machineMode) Then
             ' Answering Yes continues with a label type that failed verification; only No stops
             ' here.
             If MsgBox(Language.GetText("cSystem", "UpgradeStatement"), MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question) = MsgBoxResult.No Then
               CleanupList.Add(tempfile)
-              frmSetups.Dispose()
+              transferForm.Dispose()
               Exit Sub
             End If
           End If
 
-          If frmSetups.ConfigureConsumable(tempfile, sFile) Then
-            frmSetups.ShowDialog()
+          If transferForm.ConfigureConsumable(tempfile, sFile) Then
+            transferForm.ShowDialog()
           End If
 
           Try
@@ -269,7 +269,7 @@ Partial Public Class frmMain
           Catch ex As Exception
             CleanupList.Add(tempfile)
           End Try
-          frmSetups.Dispose()
+          transferForm.Dispose()
       End Select
     End If
 
@@ -280,50 +280,50 @@ Partial Public Class frmMain
     sSelectedMachine = CurrentMachine.ReadString("Current", "Machine", String.Empty)
 
     If sSelectedMachine <> String.Empty Then
-      Dim frmSetups As New TransferHistoryForm(Settings.ReadString("Current", "Machine", sSelectedMachine), sSelectedMachine)
-      If frmSetups.ShowDialog() = Windows.Forms.DialogResult.OK Then
-        Dim sFoldername As String = System.IO.Path.GetDirectoryName(frmSetups.FileName)
+      Dim transferForm As New TransferHistoryForm(Settings.ReadString("Current", "Machine", sSelectedMachine), sSelectedMachine)
+      If transferForm.ShowDialog() = Windows.Forms.DialogResult.OK Then
+        Dim sFoldername As String = System.IO.Path.GetDirectoryName(transferForm.FileName)
         If sFoldername <> String.Empty Then Me.GARDENORDirectoryTree1.SelectPath = sFoldername
         If sFoldername <> String.Empty Then EditorPanel.SetRoot(sFoldername)
-        EditorPanel.Filename = IO.Path.GetFileName(frmSetups.FileName)
+        EditorPanel.Filename = IO.Path.GetFileName(transferForm.FileName)
       End If
-      frmSetups.Dispose()
+      transferForm.Dispose()
     Else
       If IsArchiveOpen = True Then
         MsgBox(Language.GetText("frmMain", "ConsumableModeDeletion"), MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly)
         Exit Sub
       End If
       'Check Language file for existence
-      Dim curm As LanguageSession.TransferMode
-      curm = LanguageSession.LookupLanguage(CurrentMachine.ReadString("Machine", "Language", "0"))
+      Dim machineMode As LanguageSession.TransferMode
+      machineMode = LanguageSession.LookupLanguage(CurrentMachine.ReadString("Machine", "Language", "0"))
       ' Both the language and this machine setting must be present, otherwise receiving is
       ' refused.
-      If curm = LanguageSession.TransferMode.None Or CurrentMachine.ReadString("Machine", StringTable.mv(-584140522), String.Empty) = String.Empty Then
+      If machineMode = LanguageSession.TransferMode.None Or CurrentMachine.ReadString("Machine", StringTable.mv(-584140522), String.Empty) = String.Empty Then
         MsgBox(Language.GetText("frmMain", "NoLanguage"), MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly)
         Exit Sub
       End If
-      Dim frmSetups As New SerialTransferForm(SettingsPath() & "\" & cboCurrentMachine.Text & ".map")
+      Dim transferForm As New SerialTransferForm(SettingsPath() & "\" & cboCurrentMachine.Text & ".map")
       If Demo = True Then MsgBox(StringTable.mv(-584164879), MsgBoxStyle.Information + MsgBoxStyle.OkOnly)
 
       Dim tempfile As String = System.IO.Path.GetTempFileName
       Dim info As frmInfo
-      Dim newsamName As String
-      Dim ttype As LanguageSession.TransferMode
+      Dim receivedName As String
+      Dim receivedMode As LanguageSession.TransferMode
 
       ' AndAlso keeps the dialog from opening when Receive fails.
-      If frmSetups.Receive(tempfile, Language.GetText(StringTable.mv(-584165277), StringTable.mv(-584165359))) AndAlso frmSetups.ShowDialog() = DialogResult.OK Then
-        newsamName = frmSetups.ReceivedFileName
-        ttype = LanguageSession.DetectMode(tempfile)
-        If curm <> ttype Then
-          MsgBox(Language.GetText(StringTable.mv(-584165370), StringTable.mv(-584165332) & LanguageSession.GetName(curm) & StringTable.mv(-584165142) & LanguageSession.GetName(ttype) & StringTable.mv(-584165150)), MsgBoxStyle.Exclamation, StringTable.mv(-584165207))
+      If transferForm.Receive(tempfile, Language.GetText(StringTable.mv(-584165277), StringTable.mv(-584165359))) AndAlso transferForm.ShowDialog() = DialogResult.OK Then
+        receivedName = transferForm.ReceivedFileName
+        receivedMode = LanguageSession.DetectMode(tempfile)
+        If machineMode <> receivedMode Then
+          MsgBox(Language.GetText(StringTable.mv(-584165370), StringTable.mv(-584165332) & LanguageSession.GetName(machineMode) & StringTable.mv(-584165142) & LanguageSession.GetName(receivedMode) & StringTable.mv(-584165150)), MsgBoxStyle.Exclamation, StringTable.mv(-584165207))
         End If
         ' A numeric received name loses leading zeros, e.g. "00042" becomes "42".
-        If CurrentMachine.Setting(StringTable.mv(-584164513), True) AndAlso IsNumeric(newsamName) Then
-          newsamName = CStr(CLng(newsamName))
+        If CurrentMachine.Setting(StringTable.mv(-584164513), True) AndAlso IsNumeric(receivedName) Then
+          receivedName = CStr(CLng(receivedName))
         End If
-        If newsamName = String.Empty Then
+        If receivedName = String.Empty Then
           ' An empty name is replaced by a default built from the machine name and a fixed date.
-          newsamName = LanguageSession.DefaultFileName(cboCurrentMachine.Text, #1/1/1974#)
+          receivedName = LanguageSession.DefaultFileName(cboCurrentMachine.Text, #1/1/1974#)
         End If
 
         info = New frmInfo()
@@ -335,7 +335,7 @@ Partial Public Class frmMain
           info.FileNameBox.Enabled = False
           info.LocationBox.Enabled = False
         Else
-          info.FileNameBox.Text = newsamName
+          info.FileNameBox.Text = receivedName
           info.LocationBox.Text = Me.GARDENORDirectoryTree1.SelectPath
         End If
         info.SizeBox.Text = FileLen(tempfile).ToString()
@@ -382,7 +382,7 @@ Partial Public Class frmMain
       Catch ex As Exception
         CleanupList.Add(tempfile)
       End Try
-      frmSetups.Dispose()
+      transferForm.Dispose()
     End If
 
   End Sub
