@@ -16,18 +16,18 @@ Partial Public Class frmMain
     Private _dropAction As DropAction
     Private Sub CreateFolderClick(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Cancelling the input box returns an empty string, so no folder is created.
-        Dim MDIname As String = InputBox(Language.GetText(2040, "Enter the name of the new folder"), Language.GetText(2041, "New folder"))
-        If MDIname <> String.Empty Then
+        Dim folderName As String = InputBox(Language.GetText(2040, "Enter the name of the new folder"), Language.GetText(2041, "New folder"))
+        If folderName <> String.Empty Then
             Dim dirpath As String = GARDENORDirectoryTree1.SelectPath
 
             Try
                 ' CreateDirectory also creates any missing parent folders, so a name containing
                 ' "\" creates nested folders.
-                Directory.CreateDirectory(dirpath & "\" & MDIname)
+                Directory.CreateDirectory(dirpath & "\" & folderName)
                 ' The tree is refreshed first so the new folder's node exists before it is
                 ' selected.
                 GARDENORDirectoryTree1.RefreshTree()
-                GARDENORDirectoryTree1.SelectPath = dirpath & "\" & MDIname
+                GARDENORDirectoryTree1.SelectPath = dirpath & "\" & folderName
             Catch ex As Exception
                 MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             End Try
@@ -407,14 +407,14 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub ExportMachineData(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim dirpath = System.IO.Path.GetDirectoryName(Application.ExecutablePath)
-        dirpath = dirpath & "\MazakEscape.exe"
+        Dim editorPath = System.IO.Path.GetDirectoryName(Application.ExecutablePath)
+        editorPath = editorPath & "\MazakEscape.exe"
         ' GetTempFileName creates an empty file; the editor writes into it, and it is deleted at
         ' the end whatever happens.
         Dim outTmp As String = System.IO.Path.GetTempFileName
         Dim proc As System.Diagnostics.Process = Nothing
         Dim procInfo As ProcessStartInfo = New ProcessStartInfo
-        procInfo.FileName = dirpath
+        procInfo.FileName = editorPath
 
         procInfo.Verb = "Open"
         ' Quoted so a temp path containing spaces reaches the editor as one argument.
@@ -423,10 +423,10 @@ Partial Public Class frmMain
         ' Shell execute is needed for the "Open" verb; with it, Process.Start may return Nothing,
         ' which the checks below handle.
         procInfo.UseShellExecute = True
-        Dim sel As New frmSelectMazak
-        ' The machine is chosen before the editor starts; sel1 is passed to the converter only if
-        ' the user saves.
-        Dim sel1 As Integer = sel.ShowDialog2()
+        Dim machineDialog As New frmSelectMazak
+        ' The machine is chosen before the editor starts; machineIndex is passed to the converter
+        ' only if the user saves.
+        Dim machineIndex As Integer = machineDialog.ShowDialog2()
 
 
         Try
@@ -454,14 +454,14 @@ Partial Public Class frmMain
 
                 If dlg.ShowDialog = Windows.Forms.DialogResult.OK Then
 
-                    Dim oAsciiConv1 As New ConnectionProfile(SettingsPath)
+                    Dim converter As New ConnectionProfile(SettingsPath)
                     ' Conversion runs on the UI thread, so the wait cursor covers the whole call.
                     Me.Cursor = Cursors.WaitCursor
-                    oAsciiConv1.setSourceFileName(outTmp)
-                    oAsciiConv1.setDestFileName(dlg.FileName)
-                    oAsciiConv1.setCurrentMachine(sel1)
-                    oAsciiConv1.setExtension(CurrentMachine.ReadString(SEC_SETTINGS, PROGRAM_TYPE, ProgExt))
-                    oAsciiConv1.StartConvertAsciiToEsp()
+                    converter.setSourceFileName(outTmp)
+                    converter.setDestFileName(dlg.FileName)
+                    converter.setCurrentMachine(machineIndex)
+                    converter.setExtension(CurrentMachine.ReadString(SEC_SETTINGS, PROGRAM_TYPE, ProgExt))
+                    converter.StartConvertAsciiToEsp()
                     Me.Cursor = Cursors.Default
                 End If
             End If
@@ -482,12 +482,12 @@ Partial Public Class frmMain
 
     End Sub
     Private Sub ExportToFile(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim dirpath = System.IO.Path.GetDirectoryName(Application.ExecutablePath)
-        dirpath = dirpath & "\MazakEscape.exe"
+        Dim editorPath = System.IO.Path.GetDirectoryName(Application.ExecutablePath)
+        editorPath = editorPath & "\MazakEscape.exe"
         Dim outTmp As String = System.IO.Path.GetTempFileName
         Dim proc As System.Diagnostics.Process = Nothing
         Dim procInfo As ProcessStartInfo = New ProcessStartInfo
-        procInfo.FileName = dirpath
+        procInfo.FileName = editorPath
 
         procInfo.Verb = "Open"
         procInfo.Arguments = DblQuote & outTmp & DblQuote
@@ -544,8 +544,8 @@ Partial Public Class frmMain
         Dim dlgOpen As New OpenFileDialog
         ' The machine is chosen before the source file; cancelling the file dialogs afterwards
         ' discards that choice.
-        Dim sel As New frmSelectMazak
-        Dim sel1 As Integer = sel.ShowDialog2()
+        Dim machineDialog As New frmSelectMazak
+        Dim machineIndex As Integer = machineDialog.ShowDialog2()
         dlgOpen.FileName = String.Empty
         dlgOpen.Filter = "All Files (*.*)|*.*"
         dlgOpen.DefaultExt = "sio"
@@ -559,13 +559,13 @@ Partial Public Class frmMain
             dlg.DefaultExt = CurrentMachine.ReadString(SEC_SETTINGS, PROGRAM_TYPE, ProgExt)
 
             If dlg.ShowDialog = Windows.Forms.DialogResult.OK Then
-                Dim oAsciiConv1 As New ConnectionProfile(SettingsPath)
+                Dim converter As New ConnectionProfile(SettingsPath)
                 Me.Cursor = Cursors.WaitCursor
-                oAsciiConv1.setSourceFileName(dlgOpen.FileName)
-                oAsciiConv1.setDestFileName(dlg.FileName)
-                oAsciiConv1.setCurrentMachine(sel1)
-                oAsciiConv1.setExtension(CurrentMachine.ReadString(SEC_SETTINGS, PROGRAM_TYPE, ProgExt))
-                oAsciiConv1.StartConvertAsciiToEsp()
+                converter.setSourceFileName(dlgOpen.FileName)
+                converter.setDestFileName(dlg.FileName)
+                converter.setCurrentMachine(machineIndex)
+                converter.setExtension(CurrentMachine.ReadString(SEC_SETTINGS, PROGRAM_TYPE, ProgExt))
+                converter.StartConvertAsciiToEsp()
                 Me.Cursor = Cursors.Default
             End If
         End If
