@@ -177,10 +177,10 @@ Partial Public Class frmMain
         CurrentMachine.Path = SettingsPath() & StringTable.GetString(-584131729) & cboCurrentMachine.Text & StringTable.GetString(-584163616)
         Settings.SaveSetting(StringTable.GetString(-584170102), cboCurrentMachine, StringTable.GetString(-584140454))
         Try
-            Dim ShRoot As New CShItem(CurrentMachine.ReadString(StringTable.GetString(-584140454), StringTable.GetString(-584170266), StringTable.GetString(-584170347)))
-            Dim LPath As String = CurrentMachine.ReadString(StringTable.GetString(-584140454), StringTable.GetString(-584170363), StringTable.GetString(-584170316))
-            GARDENORDirectoryTree1.RootItem = ShRoot
-            GARDENORDirectoryTree1.SelectPath = LPath.ToString()
+            Dim rootItem As New CShItem(CurrentMachine.ReadString(StringTable.GetString(-584140454), StringTable.GetString(-584170266), StringTable.GetString(-584170347)))
+            Dim startPath As String = CurrentMachine.ReadString(StringTable.GetString(-584140454), StringTable.GetString(-584170363), StringTable.GetString(-584170316))
+            GARDENORDirectoryTree1.RootItem = rootItem
+            GARDENORDirectoryTree1.SelectPath = startPath
             EditorPanel.FileType(CurrentMachine.ReadString(StringTable.GetString(-584140454), StringTable.GetString(-584170331), StringTable.GetString(-584130944)))
             EditorPanel.Configure(CurrentMachine.ReadString(StringTable.GetString(-584140454), StringTable.GetString(-584169647), StringTable.GetString(-584169602)))
         Catch ex As Exception
@@ -361,32 +361,32 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub OpenViewer(ByVal sender As Object, ByVal e As EventArgs)
-        Dim XView As New frmView
+        Dim viewer As New frmView
         ' GetTempFileName creates an empty file on every call. It is added to CleanupList at the
         ' end and deleted when the form closes.
         Dim tempFile As String = Path.GetTempFileName()
         LanguageSession.FileRepair(EditorPanel.SelectedFile(), tempFile)
-        If Demo Then XView.Chop = True
+        If Demo Then viewer.Chop = True
         ' Plain, text and ASCII files are shown directly; other types are shown from the converted
         ' temporary copy.
         If EditorPanel.FileType() = LanguageSession.GetName(LanguageSession.TransferMode.Plain) Or EditorPanel.FileType() = LanguageSession.GetName(LanguageSession.TransferMode.Text) Or EditorPanel.FileType() = LanguageSession.GetName(LanguageSession.TransferMode.Ascii) Then
-            XView.Filename = EditorPanel.SelectedFile()
+            viewer.Filename = EditorPanel.SelectedFile()
         Else
-            XView.Filename = tempFile
+            viewer.Filename = tempFile
         End If
-        XView.OrgFilename = EditorPanel.SelectedFile()
+        viewer.OrgFilename = EditorPanel.SelectedFile()
         ' Files whose type is None take the machine's configured type, with None as the fallback.
         If EditorPanel.FileType() = LanguageSession.GetName(LanguageSession.TransferMode.None) Then
-            XView.MazakType = CurrentMachine.Setting(StringTable.GetString(-584140448), LanguageSession.GetName(LanguageSession.TransferMode.None))
+            viewer.MazakType = CurrentMachine.Setting(StringTable.GetString(-584140448), LanguageSession.GetName(LanguageSession.TransferMode.None))
         Else
-            XView.MazakType = EditorPanel.FileType()
+            viewer.MazakType = EditorPanel.FileType()
         End If
 
 
-        XView.FileComment = LanguageSession.FileComment(EditorPanel.SelectedFile())
-        XView.PreviewLanguage = CurrentMachine.Setting(StringTable.GetString(-584143378), String.Empty)
-        XView.Inch = CurrentMachine.Setting(StringTable.GetString(-584169930), False)
-        XView.Show()
+        viewer.FileComment = LanguageSession.FileComment(EditorPanel.SelectedFile())
+        viewer.PreviewLanguage = CurrentMachine.Setting(StringTable.GetString(-584143378), String.Empty)
+        viewer.Inch = CurrentMachine.Setting(StringTable.GetString(-584169930), False)
+        viewer.Show()
         CleanupList.Add(tempFile)
     End Sub
 
@@ -501,21 +501,21 @@ Partial Public Class frmMain
 
     Private Sub ShowTreeContextMenu(ByVal sender As Object, ByVal e As MouseEventArgs)
         If e.Button = MouseButtons.Right Then
-            Dim XNode As System.Windows.Forms.TreeNode
-            Dim XPoint As System.Drawing.Point = New Point(e.X, e.Y)
-            GARDENORDirectoryTree1.TreeView.PointToClient(XPoint)
-            XNode = GARDENORDirectoryTree1.TreeView.GetNodeAt(XPoint)
+            Dim node As System.Windows.Forms.TreeNode
+            Dim point As System.Drawing.Point = New Point(e.X, e.Y)
+            GARDENORDirectoryTree1.TreeView.PointToClient(point)
+            node = GARDENORDirectoryTree1.TreeView.GetNodeAt(point)
             ' If a TreeNode object is returned, the pointer is at the node.
-            If XNode IsNot Nothing Then
+            If node IsNot Nothing Then
                 'Determine whether the pointer is on the node or in an area 
                 'to the right or left of the node.
-                If XNode.Bounds.Contains(XPoint) Then
+                If node.Bounds.Contains(point) Then
 
                     ' The node is selected before the menu opens so the menu commands act on the
                     ' right-clicked node.
-                    GARDENORDirectoryTree1.TreeView.SelectedNode = XNode
+                    GARDENORDirectoryTree1.TreeView.SelectedNode = node
 
-                    TabContextMenu.Show(GARDENORDirectoryTree1.TreeView, XPoint)
+                    TabContextMenu.Show(GARDENORDirectoryTree1.TreeView, point)
 
                 End If
             End If
