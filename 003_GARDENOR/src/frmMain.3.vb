@@ -55,13 +55,13 @@ Partial Public Class frmMain
         Dim ScreenPoint As Point
         Dim TargetNode As TreeNode
         Dim LastSelectedNode As TreeNode
-        Dim FT As String
+        Dim firstFile As String
         ScreenPoint = New Point(e.X, e.Y)
         ClientPoint = GARDENORDirectoryTree1.PointToClient(ScreenPoint)
 
         TargetNode = GARDENORDirectoryTree1.GetNodeAt(ClientPoint.X, ClientPoint.Y)
         LastSelectedNode = GARDENORDirectoryTree1.SelectedNode
-        FT = String.Empty
+        firstFile = String.Empty
 
         Dim s As Integer
         If (TargetNode IsNot Nothing) Then
@@ -88,9 +88,9 @@ Partial Public Class frmMain
                 TargetDir = GARDENORDirectoryTree1.NodeToPath(TargetNode) & "\"
                 If TargetDir <> String.Empty Then
                     Dim names() As String = e.Data.GetData(DataFormats.FileDrop)
-                    ' s is still 0 here, so FT holds the first dropped name; it is used afterwards
-                    ' to select that file in the list.
-                    FT = names(s)
+                    ' firstFile holds the first dropped name; it is used afterwards to select that
+                    ' file in the list.
+                    firstFile = names(0)
 
                     For s = 0 To names.Length - 1
                         Select Case _dropAction
@@ -112,7 +112,7 @@ Partial Public Class frmMain
                         GARDENORDirectoryTree1.SelectedNode = LastSelectedNode
                         GARDENORDirectoryTree1.EnableEventPost = True
                         GARDENORDirectoryTree1.SelectedNode = TargetNode
-                        EditorPanel.SelectFile(Path.GetFileName(FT))
+                        EditorPanel.SelectFile(Path.GetFileName(firstFile))
                     Case Else
                         ' The list is refreshed before the previous folder is reselected quietly,
                         ' so the moved files no longer appear in it.

@@ -100,7 +100,7 @@ Partial Public Class frmMain
 
 
   Private Sub LoadLocation(ByVal selectedPath As String, ByVal item As CShItem)
-    Dim ncsr As Cursor = Cursors.Default
+    Dim defaultCursor As Cursor = Cursors.Default
     Cursor.Current = Cursors.WaitCursor
     EditorPanel.ClearFilters()
     EditorPanel.Update()
@@ -139,7 +139,7 @@ Partial Public Class frmMain
     PrintPreviewContextMenu.Enabled = Not IsArchiveOpen
 
     lvwPreviewPages.Items.Clear()
-    Cursor.Current = ncsr
+    Cursor.Current = defaultCursor
 
     RefreshCommandStates()
 
