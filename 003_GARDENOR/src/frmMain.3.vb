@@ -234,65 +234,61 @@ Partial Public Class frmMain
         End If
     End Sub
     Private Sub CopyFilesToClipboard(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim dataObject3 As DataObject = New DataObject()
-        Dim stream3 As MemoryStream
-        Dim byteArray3 As Byte()
-        Dim fileList3 As StringCollection
+        Dim data As DataObject = New DataObject()
+        Dim stream As MemoryStream
+        Dim fileList As StringCollection
         ' Written as the 4-byte "Preferred DropEffect" value; the paste handlers branch only on
         ' its first byte, so this byte must match a case there.
-        Dim byteArray4 As Byte() = {5, 0, 0, 0}
-        byteArray3 = byteArray4
-        stream3 = New MemoryStream()
-        stream3.Write(byteArray3, 0, byteArray3.Length)
+        Dim dropEffect As Byte() = {5, 0, 0, 0}
+        stream = New MemoryStream()
+        stream.Write(dropEffect, 0, dropEffect.Length)
         ' Rewound, as Mono hands the paste handlers this same stream.
-        stream3.Position = 0
-        fileList3 = New StringCollection()
-        fileList3.AddRange(EditorPanel.GetSelectedFilenames())
-        dataObject3.SetFileDropList(fileList3)
+        stream.Position = 0
+        fileList = New StringCollection()
+        fileList.AddRange(EditorPanel.GetSelectedFilenames())
+        data.SetFileDropList(fileList)
         ' Mono keeps the file drop as the StringCollection; the paste handlers read a String().
-        dataObject3.SetData(DataFormats.FileDrop, EditorPanel.GetSelectedFilenames())
-        dataObject3.SetData("Preferred DropEffect", stream3)
-        My.Computer.Clipboard.SetDataObject(dataObject3)
+        data.SetData(DataFormats.FileDrop, EditorPanel.GetSelectedFilenames())
+        data.SetData("Preferred DropEffect", stream)
+        My.Computer.Clipboard.SetDataObject(data)
     End Sub
     Private Sub CutFilesToClipboard(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim dataObject2 As DataObject = New DataObject()
-        Dim stream2 As MemoryStream
-        Dim byteArray2 As Byte()
-        Dim fileList2 As StringCollection
+        Dim data As DataObject = New DataObject()
+        Dim stream As MemoryStream
+        Dim fileList As StringCollection
         ' Same layout as in CopyFilesToClipboard; only the first byte differs, and the paste
         ' handlers map it to the other action.
-        Dim byteArray1 As Byte() = {2, 0, 0, 0}
-        byteArray2 = byteArray1
-        stream2 = New MemoryStream()
-        stream2.Write(byteArray2, 0, byteArray2.Length)
+        Dim dropEffect As Byte() = {2, 0, 0, 0}
+        stream = New MemoryStream()
+        stream.Write(dropEffect, 0, dropEffect.Length)
         ' Rewound, as Mono hands the paste handlers this same stream.
-        stream2.Position = 0
-        fileList2 = New StringCollection()
-        fileList2.AddRange(EditorPanel.GetSelectedFilenames())
-        dataObject2.SetFileDropList(fileList2)
+        stream.Position = 0
+        fileList = New StringCollection()
+        fileList.AddRange(EditorPanel.GetSelectedFilenames())
+        data.SetFileDropList(fileList)
         ' Mono keeps the file drop as the StringCollection; the paste handlers read a String().
-        dataObject2.SetData(DataFormats.FileDrop, EditorPanel.GetSelectedFilenames())
-        dataObject2.SetData("Preferred DropEffect", stream2)
-        My.Computer.Clipboard.SetDataObject(dataObject2)
+        data.SetData(DataFormats.FileDrop, EditorPanel.GetSelectedFilenames())
+        data.SetData("Preferred DropEffect", stream)
+        My.Computer.Clipboard.SetDataObject(data)
 
     End Sub
     Private Sub PasteFiles(ByVal sender As Object, ByVal e As System.EventArgs)
         If My.Computer.Clipboard.ContainsFileDropList() Then
-            Dim dataObject1 As IDataObject = My.Computer.Clipboard.GetDataObject()
+            Dim data As IDataObject = My.Computer.Clipboard.GetDataObject()
             Dim ScreenPoint1, ClientPoint1 As Point
             ScreenPoint1 = New Point(System.Windows.Forms.Cursor.Position.X, System.Windows.Forms.Cursor.Position.Y)
             ClientPoint1 = EditorPanel.PointToClient(ScreenPoint1)
-            Dim lastFile1 As String = String.Empty
-            If (dataObject1.GetDataPresent(DataFormats.FileDrop) = True) Then
+            Dim lastFile As String = String.Empty
+            If (data.GetDataPresent(DataFormats.FileDrop) = True) Then
                 Dim dir As String = EditorPanel.GetCurrentPath() & "\"
                 _dropAction = DropAction.Copy
-                Dim byteArray1 As Byte() = {5, 0, 0, 0}
+                Dim dropEffect As Byte() = {5, 0, 0, 0}
                 ' Only the first of the four bytes is read; any value other than the two written
                 ' by the copy and cut handlers ends the paste. A file list without a drop effect is
                 ' copied.
-                Dim strm2 As MemoryStream = DirectCast(My.Computer.Clipboard.GetData("Preferred DropEffect"), MemoryStream)
-                If strm2 IsNot Nothing Then strm2.Read(byteArray1, 0, byteArray1.Length)
-                Select Case byteArray1(0)
+                Dim dropEffectStream As MemoryStream = DirectCast(My.Computer.Clipboard.GetData("Preferred DropEffect"), MemoryStream)
+                If dropEffectStream IsNot Nothing Then dropEffectStream.Read(dropEffect, 0, dropEffect.Length)
+                Select Case dropEffect(0)
                     Case 2
                         _dropAction = DropAction.Move
                     Case 5
@@ -307,9 +303,9 @@ Partial Public Class frmMain
                 Try
 
                     If dir <> String.Empty Then
-                        Dim Files() As String = dataObject1.GetData(DataFormats.FileDrop)
+                        Dim Files() As String = data.GetData(DataFormats.FileDrop)
                         For i As Integer = 0 To Files.Length - 1
-                            lastFile1 = Files(i)
+                            lastFile = Files(i)
                             ' Compared without case so that pasting into the folder a file already
                             ' lives in skips it instead of copying the file onto itself.
                             If Files(i).ToLower <> (dir & Path.GetFileName(Files(i))).ToLower Then
@@ -332,7 +328,7 @@ Partial Public Class frmMain
                         EditorPanel.RefreshFiles(False)
                         ' After a copy, the list selects the last file pasted; after a move,
                         ' nothing is selected.
-                        EditorPanel.SelectFile(Path.GetFileName(lastFile1))
+                        EditorPanel.SelectFile(Path.GetFileName(lastFile))
                     Case DropAction.Move
                         EditorPanel.RefreshFiles(False)
                 End Select
@@ -352,17 +348,17 @@ Partial Public Class frmMain
     End Sub
     Private Sub PasteFilesIntoFolder(ByVal sender As Object, ByVal e As System.EventArgs)
         If My.Computer.Clipboard.ContainsFileDropList() Then
-            Dim dataObject1 As IDataObject = My.Computer.Clipboard.GetDataObject()
+            Dim data As IDataObject = My.Computer.Clipboard.GetDataObject()
             Dim ScreenPoint1, ClientPoint1 As Point
             ScreenPoint1 = New Point(System.Windows.Forms.Cursor.Position.X, System.Windows.Forms.Cursor.Position.Y)
             ClientPoint1 = EditorPanel.PointToClient(ScreenPoint1)
-            If (dataObject1.GetDataPresent(DataFormats.FileDrop) = True) Then
+            If (data.GetDataPresent(DataFormats.FileDrop) = True) Then
                 Dim dir As String = EditorPanel.GetCurrentPath() & "\"
                 _dropAction = DropAction.Copy
-                Dim byteArray1 As Byte() = {5, 0, 0, 0}
-                Dim strm2 As MemoryStream = DirectCast(My.Computer.Clipboard.GetData("Preferred DropEffect"), MemoryStream)
-                If strm2 IsNot Nothing Then strm2.Read(byteArray1, 0, byteArray1.Length)
-                Select Case byteArray1(0)
+                Dim dropEffect As Byte() = {5, 0, 0, 0}
+                Dim dropEffectStream As MemoryStream = DirectCast(My.Computer.Clipboard.GetData("Preferred DropEffect"), MemoryStream)
+                If dropEffectStream IsNot Nothing Then dropEffectStream.Read(dropEffect, 0, dropEffect.Length)
+                Select Case dropEffect(0)
                     Case 2
                         _dropAction = DropAction.Move
                     Case 5
@@ -375,7 +371,7 @@ Partial Public Class frmMain
                         Return
                 End Select
                 If dir <> String.Empty Then
-                    Dim Files() As String = dataObject1.GetData(DataFormats.FileDrop)
+                    Dim Files() As String = data.GetData(DataFormats.FileDrop)
                     Dim i As Integer
                     For i = 0 To Files.Length - 1
                         Select Case _dropAction
