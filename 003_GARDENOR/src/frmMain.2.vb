@@ -167,8 +167,6 @@ Partial Public Class frmMain
     ''' and types.
     ''' </summary>
     Private Sub ApplyMachineSettings(ByVal sender As Object, ByVal e As EventArgs)
-        Dim watch As New Stopwatch
-        watch.Start()
         Me.UseWaitCursor = True
         ' DoEvents lets the wait cursor appear before the slow tree and file-type setup.
         Application.DoEvents()
@@ -194,7 +192,6 @@ Partial Public Class frmMain
         RefreshCommandStates()
         GARDENORDirectoryTree1.Cursor = Cursors.Default
         Me.UseWaitCursor = False
-        watch.Stop()
     End Sub
     Private Sub UpdateSelectionButtons(ByVal sender As Object, ByVal e As MouseEventArgs)
 
@@ -315,10 +312,8 @@ Partial Public Class frmMain
         End If
     End Sub
     Private Sub OpenFileInDefaultApp(ByVal sender As Object, ByVal e As EventArgs)
-        Dim fileProcess As Process = Nothing
-
         Try
-            fileProcess = Process.Start(EditorPanel.SelectedFile())
+            Process.Start(EditorPanel.SelectedFile())
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
@@ -503,7 +498,6 @@ Partial Public Class frmMain
         If e.Button = MouseButtons.Right Then
             Dim node As System.Windows.Forms.TreeNode
             Dim point As System.Drawing.Point = New Point(e.X, e.Y)
-            GARDENORDirectoryTree1.TreeView.PointToClient(point)
             node = GARDENORDirectoryTree1.TreeView.GetNodeAt(point)
             ' If a TreeNode object is returned, the pointer is at the node.
             If node IsNot Nothing Then

@@ -191,11 +191,9 @@ Partial Public Class frmMain
         End If
     End Sub
     Private Sub ListDragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
-        Dim ClientPoint As Point
         Dim ScreenPoint As Point
 
         ScreenPoint = New Point(e.X, e.Y)
-        ClientPoint = EditorPanel.PointToClient(ScreenPoint)
         ' Drops whose sender is the form itself are ignored; only drops raised by other controls
         ' ask for copy or move.
         If sender IsNot Me Then
@@ -275,9 +273,6 @@ Partial Public Class frmMain
     Private Sub PasteFiles(ByVal sender As Object, ByVal e As System.EventArgs)
         If My.Computer.Clipboard.ContainsFileDropList() Then
             Dim data As IDataObject = My.Computer.Clipboard.GetDataObject()
-            Dim ScreenPoint1, ClientPoint1 As Point
-            ScreenPoint1 = New Point(System.Windows.Forms.Cursor.Position.X, System.Windows.Forms.Cursor.Position.Y)
-            ClientPoint1 = EditorPanel.PointToClient(ScreenPoint1)
             Dim lastFile As String = String.Empty
             If (data.GetDataPresent(DataFormats.FileDrop) = True) Then
                 Dim dir As String = EditorPanel.GetCurrentPath() & "\"
@@ -349,9 +344,6 @@ Partial Public Class frmMain
     Private Sub PasteFilesIntoFolder(ByVal sender As Object, ByVal e As System.EventArgs)
         If My.Computer.Clipboard.ContainsFileDropList() Then
             Dim data As IDataObject = My.Computer.Clipboard.GetDataObject()
-            Dim ScreenPoint1, ClientPoint1 As Point
-            ScreenPoint1 = New Point(System.Windows.Forms.Cursor.Position.X, System.Windows.Forms.Cursor.Position.Y)
-            ClientPoint1 = EditorPanel.PointToClient(ScreenPoint1)
             If (data.GetDataPresent(DataFormats.FileDrop) = True) Then
                 Dim dir As String = EditorPanel.GetCurrentPath() & "\"
                 _dropAction = DropAction.Copy
