@@ -193,7 +193,6 @@ Partial Public Class frmMain
         itmTemp.SubItems.Add(words(i))
         itmTemp.SubItems.Add(blocks(i))
         itmTemp.SubItems.Add(comments(i))
-        itmTemp = Nothing
       Next
     End If
 
