@@ -92,7 +92,6 @@ Partial Public Class frmMain
         ' Set before Close so closing the archive also closes the FileStream opened above, which
         ' is not disposed anywhere else.
         zf.IsStreamOwner = True
-        ' Makes close also shut the underlying stream
         zf.Close()             ' Ensure we release resources
       End If
     End Try
