@@ -2,7 +2,6 @@ Imports System.IO
 Imports System.Windows.Forms
 Imports System.Drawing
 Imports System.Diagnostics
-Imports System.Drawing.Printing
 Imports System.Collections.Specialized
 
 
