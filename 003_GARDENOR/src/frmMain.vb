@@ -42,24 +42,24 @@ Partial Public Class frmMain
     Return False
   End Function
 
-  Private Sub RefreshFileList()
+  Private Sub RefreshMachineList()
     ' Read before Clear, which also drops the selection, so the same machine can be picked again
     ' afterwards.
-    Dim selectedFile As String = Me.cboCurrentMachine.Text
+    Dim selectedMachine As String = Me.cboCurrentMachine.Text
     Me.cboCurrentMachine.Items.Clear()
-    Dim files As String
+    Dim mapFile As String
     Try
       ' Machine settings are the .map files beside the executable; if listing fails, the combo
       ' stays empty.
-      Dim listFiles() As String = Directory.GetFiles(SettingsPath(), "*.map")
-      For Each files In listFiles
-        Me.cboCurrentMachine.Items.Add(System.IO.Path.GetFileNameWithoutExtension(files))
+      Dim mapFiles() As String = Directory.GetFiles(SettingsPath(), "*.map")
+      For Each mapFile In mapFiles
+        Me.cboCurrentMachine.Items.Add(System.IO.Path.GetFileNameWithoutExtension(mapFile))
       Next
     Catch ex As Exception
       MsgBox("Error:  There was an error loading the current files", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly)
     End Try
-    If selectedFile <> String.Empty Then
-      SelectComboItem(Me.cboCurrentMachine, selectedFile)
+    If selectedMachine <> String.Empty Then
+      SelectComboItem(Me.cboCurrentMachine, selectedMachine)
     End If
   End Sub
 
@@ -92,30 +92,29 @@ Partial Public Class frmMain
         ' Set before Close so closing the archive also closes the FileStream opened above, which
         ' is not disposed anywhere else.
         zf.IsStreamOwner = True
-        ' Makes close also shut the underlying stream
         zf.Close()             ' Ensure we release resources
       End If
     End Try
   End Sub
 
 
-  Private Sub LoadLocation(ByVal sMachine As String, ByVal sConsumable As CShItem)
-    Dim ncsr As Cursor = Cursors.Default
+  Private Sub LoadLocation(ByVal selectedPath As String, ByVal item As CShItem)
+    Dim defaultCursor As Cursor = Cursors.Default
     Cursor.Current = Cursors.WaitCursor
     EditorPanel.ClearFilters()
     EditorPanel.Update()
     lvwPreviewPages.Items.Clear()
     lvwPreviewPages.Update()
-    If IO.Path.GetExtension(sMachine.ToLower) = ".amz" And File.Exists(sMachine) Then
+    If IO.Path.GetExtension(selectedPath.ToLower) = ".amz" And File.Exists(selectedPath) Then
       Dim sTemp As String = Path.GetTempPath() & "apctemp\"
       ' The shared apctemp folder is wiped first so files from a previously opened archive do not
       ' appear next to the new ones.
       If Directory.Exists(sTemp) Then Directory.Delete(sTemp, True)
       Directory.CreateDirectory(sTemp)
-      ExtractZipFile(sMachine, String.Empty, sTemp)
-      ' From here on sMachine is the extracted folder, not the archive, so the editor root points
-      ' at the unpacked copies.
-      sMachine = sTemp
+      ExtractZipFile(selectedPath, String.Empty, sTemp)
+      ' From here on selectedPath is the extracted folder, not the archive, so the editor root
+      ' points at the unpacked copies.
+      selectedPath = sTemp
       cmdConfigure.Enabled = False
       AboutMenuItem.Enabled = False
       PrintPreviewContextMenu.Enabled = False
@@ -128,7 +127,7 @@ Partial Public Class frmMain
     End If
 
     If Not EditorPanel Is Nothing Then
-      EditorPanel.SetRoot(sMachine)
+      EditorPanel.SetRoot(selectedPath)
     End If
 
     cmdSelectMachine.Enabled = False
@@ -139,7 +138,7 @@ Partial Public Class frmMain
     PrintPreviewContextMenu.Enabled = Not IsArchiveOpen
 
     lvwPreviewPages.Items.Clear()
-    Cursor.Current = ncsr
+    Cursor.Current = defaultCursor
 
     RefreshCommandStates()
 
@@ -149,32 +148,32 @@ Partial Public Class frmMain
   Private Sub HandlePathChanged(ByVal sMachine As String)
   End Sub
 
-  Private Sub AnalyzeFile(ByVal sMachine As String)
+  Private Sub AnalyzeFile(ByVal fileName As String)
     Dim mode As LanguageSession.TransferMode = LanguageSession.TransferMode.None
     Dim itmTemp As ListViewItem
-    Dim sConsumable As String()
-    Dim sMapID As String()
-    Dim sAreaDescription As String()
-    Dim sID As String()
-    Dim cTempFile As String = System.IO.Path.GetTempFileName()
+    Dim words As String()
+    Dim blocks As String()
+    Dim comments As String()
+    Dim items As String()
+    Dim tempFile As String = System.IO.Path.GetTempFileName()
 
     lvwPreviewPages.Items.Clear()
 
     If ViewMenuItem.Checked = True Then
       ' Each array starts with one element because index 0 may be written for BMP files before the
-      ' list is filled; the loop below takes its count from sID and indexes the other three arrays
+      ' list is filled; the loop below takes its count from items and indexes the other three arrays
       ' too, so they must be at least that long.
-      ReDim sID(0)
-      ReDim sConsumable(0)
-      ReDim sMapID(0)
-      ReDim sAreaDescription(0)
+      ReDim items(0)
+      ReDim words(0)
+      ReDim blocks(0)
+      ReDim comments(0)
 
-      LanguageSession.FileRepair(sMachine, cTempFile)
+      LanguageSession.FileRepair(fileName, tempFile)
       ' Mode is tried in order: the mode selected in the editor, then the one detected from the
       ' file contents, then the machine's configured language.
       mode = LanguageSession.LookupLanguage(EditorPanel.SelectedMode)
       If mode = LanguageSession.TransferMode.None Then
-        mode = LanguageSession.DetectMode(cTempFile)
+        mode = LanguageSession.DetectMode(tempFile)
       End If
       If mode = LanguageSession.TransferMode.None Then
         mode = LanguageSession.LookupLanguage(CurrentMachine.ReadString("Machine", "Language", "0"))
@@ -182,18 +181,17 @@ Partial Public Class frmMain
       If Language IsNot Nothing Then
         FileTools.LoadLanguage(Language.GetLanguageFile())
       End If
-      FileTools.SearchFiles(cTempFile, mode, sID, sConsumable, sMapID, sAreaDescription)
+      FileTools.SearchFiles(tempFile, mode, items, words, blocks, comments)
       ' The extension is compared without case, so ".BMP" takes this path too.
-      If IO.Path.GetExtension(sMachine).ToLower = ".bmp" Then
-        sConsumable(0) = LanguageSession.ReadBMPStr(cTempFile)
+      If IO.Path.GetExtension(fileName).ToLower = ".bmp" Then
+        words(0) = LanguageSession.ReadBMPStr(tempFile)
       End If
       lvwPreviewPages.Items.Clear()
-      For i As Integer = 0 To sID.Length - 1
-        itmTemp = lvwPreviewPages.Items.Add(sID(i))
-        itmTemp.SubItems.Add(sConsumable(i))
-        itmTemp.SubItems.Add(sMapID(i))
-        itmTemp.SubItems.Add(sAreaDescription(i))
-        itmTemp = Nothing
+      For i As Integer = 0 To items.Length - 1
+        itmTemp = lvwPreviewPages.Items.Add(items(i))
+        itmTemp.SubItems.Add(words(i))
+        itmTemp.SubItems.Add(blocks(i))
+        itmTemp.SubItems.Add(comments(i))
       Next
     End If
 
@@ -201,32 +199,32 @@ Partial Public Class frmMain
     Try
       ' A temp file that cannot be deleted now is queued in CleanupList, which must already exist
       ' when this runs.
-      If File.Exists(cTempFile) Then File.Delete(cTempFile)
+      If File.Exists(tempFile) Then File.Delete(tempFile)
     Catch ex As Exception
-      CleanupList.Add(cTempFile)
+      CleanupList.Add(tempFile)
     End Try
 
     RefreshCommandStates()
 
   End Sub
 
-  Private Sub OnEditClicked(ByVal sender As Object, ByVal e As System.EventArgs)
+  Private Sub OnSendClicked(ByVal sender As Object, ByVal e As System.EventArgs)
     Dim sSelectedMachine As String
     sSelectedMachine = CurrentMachine.ReadString("Current", "Machine", String.Empty)
 
     If sSelectedMachine <> String.Empty Then
-      Dim frmSetups As New TransferDialog(Settings.ReadString("Current", "Machine", sSelectedMachine), sSelectedMachine)
-      frmSetups.Outcome = TransferDialog.TransferResult.CreateMachine
-      frmSetups.lblTo.Text = Me.cboCurrentMachine.Text
-      frmSetups.TargetName = sSelectedMachine
-      frmSetups.LoadSettings(EditorPanel.CurrentPath)
-      frmSetups.ShowDialog()
+      Dim transferForm As New TransferDialog(Settings.ReadString("Current", "Machine", sSelectedMachine), sSelectedMachine)
+      transferForm.Outcome = TransferDialog.TransferResult.CreateMachine
+      transferForm.lblTo.Text = Me.cboCurrentMachine.Text
+      transferForm.TargetName = sSelectedMachine
+      transferForm.LoadSettings(EditorPanel.CurrentPath)
+      transferForm.ShowDialog()
     Else
       'Check Language file for existence
-      Dim curm As LanguageSession.TransferMode
-      curm = LanguageSession.LookupLanguage(CurrentMachine.ReadString("Machine", "Language", "0"))
+      Dim machineMode As LanguageSession.TransferMode
+      machineMode = LanguageSession.LookupLanguage(CurrentMachine.ReadString("Machine", "Language", "0"))
 
-      If curm = LanguageSession.TransferMode.None Then
+      If machineMode = LanguageSession.TransferMode.None Then
         MsgBox(Language.GetText("frmMain", "NoLanguage"), MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly)
         Exit Sub
       End If
@@ -235,10 +233,10 @@ Partial Public Class frmMain
           MsgBox(Language.GetText("frmMain", "ThisAddinOnlySupportsLabelsSoftware"), MsgBoxStyle.Critical + MsgBoxStyle.OkOnly)
         Case Else
           If Demo = True Then MsgBox("Demo mode, the setup combo box will not be populated.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly)
-          Dim frmSetups As New SerialTransferForm(SettingsPath() & "\" & cboCurrentMachine.Text & ".map")
+          Dim transferForm As New SerialTransferForm(SettingsPath() & "\" & cboCurrentMachine.Text & ".map")
           ' Checked before the form is shown, so this only catches an Abort set while the form was
           ' being built.
-          If frmSetups.DialogResult = DialogResult.Abort Then
+          If transferForm.DialogResult = DialogResult.Abort Then
             Exit Sub
           End If
           Dim tempfile As String = System.IO.Path.GetTempFileName
@@ -250,18 +248,18 @@ Partial Public Class frmMain
           End If
           LanguageSession.FileRepair(sFile, tempfile)
 
-          If Not FileTools.VerifyLabelType(tempfile, curm) Then
+          If Not FileTools.VerifyLabelType(tempfile, machineMode) Then
             ' Answering Yes continues with a label type that failed verification; only No stops
             ' here.
             If MsgBox(Language.GetText("cSystem", "UpgradeStatement"), MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question) = MsgBoxResult.No Then
               CleanupList.Add(tempfile)
-              frmSetups.Dispose()
+              transferForm.Dispose()
               Exit Sub
             End If
           End If
 
-          If frmSetups.ConfigureConsumable(tempfile, sFile) Then
-            frmSetups.ShowDialog()
+          If transferForm.ConfigureConsumable(tempfile, sFile) Then
+            transferForm.ShowDialog()
           End If
 
           Try
@@ -269,61 +267,61 @@ Partial Public Class frmMain
           Catch ex As Exception
             CleanupList.Add(tempfile)
           End Try
-          frmSetups.Dispose()
+          transferForm.Dispose()
       End Select
     End If
 
   End Sub
 
-  Private Sub OnImportClicked(ByVal sender As Object, ByVal e As System.EventArgs)
+  Private Sub OnReceiveClicked(ByVal sender As Object, ByVal e As System.EventArgs)
     Dim sSelectedMachine As String
     sSelectedMachine = CurrentMachine.ReadString("Current", "Machine", String.Empty)
 
     If sSelectedMachine <> String.Empty Then
-      Dim frmSetups As New TransferHistoryForm(Settings.ReadString("Current", "Machine", sSelectedMachine), sSelectedMachine)
-      If frmSetups.ShowDialog() = Windows.Forms.DialogResult.OK Then
-        Dim sFoldername As String = System.IO.Path.GetDirectoryName(frmSetups.FileName)
+      Dim transferForm As New TransferHistoryForm(Settings.ReadString("Current", "Machine", sSelectedMachine), sSelectedMachine)
+      If transferForm.ShowDialog() = Windows.Forms.DialogResult.OK Then
+        Dim sFoldername As String = System.IO.Path.GetDirectoryName(transferForm.FileName)
         If sFoldername <> String.Empty Then Me.GARDENORDirectoryTree1.SelectPath = sFoldername
         If sFoldername <> String.Empty Then EditorPanel.SetRoot(sFoldername)
-        EditorPanel.Filename = IO.Path.GetFileName(frmSetups.FileName)
+        EditorPanel.Filename = IO.Path.GetFileName(transferForm.FileName)
       End If
-      frmSetups.Dispose()
+      transferForm.Dispose()
     Else
       If IsArchiveOpen = True Then
         MsgBox(Language.GetText("frmMain", "ConsumableModeDeletion"), MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly)
         Exit Sub
       End If
       'Check Language file for existence
-      Dim curm As LanguageSession.TransferMode
-      curm = LanguageSession.LookupLanguage(CurrentMachine.ReadString("Machine", "Language", "0"))
+      Dim machineMode As LanguageSession.TransferMode
+      machineMode = LanguageSession.LookupLanguage(CurrentMachine.ReadString("Machine", "Language", "0"))
       ' Both the language and this machine setting must be present, otherwise receiving is
       ' refused.
-      If curm = LanguageSession.TransferMode.None Or CurrentMachine.ReadString("Machine", StringTable.mv(-584140522), String.Empty) = String.Empty Then
+      If machineMode = LanguageSession.TransferMode.None Or CurrentMachine.ReadString("Machine", StringTable.mv(-584140522), String.Empty) = String.Empty Then
         MsgBox(Language.GetText("frmMain", "NoLanguage"), MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly)
         Exit Sub
       End If
-      Dim frmSetups As New SerialTransferForm(SettingsPath() & "\" & cboCurrentMachine.Text & ".map")
+      Dim transferForm As New SerialTransferForm(SettingsPath() & "\" & cboCurrentMachine.Text & ".map")
       If Demo = True Then MsgBox(StringTable.mv(-584164879), MsgBoxStyle.Information + MsgBoxStyle.OkOnly)
 
       Dim tempfile As String = System.IO.Path.GetTempFileName
       Dim info As frmInfo
-      Dim newsamName As String
-      Dim ttype As LanguageSession.TransferMode
+      Dim receivedName As String
+      Dim receivedMode As LanguageSession.TransferMode
 
       ' AndAlso keeps the dialog from opening when Receive fails.
-      If frmSetups.Receive(tempfile, Language.GetText(StringTable.mv(-584165277), StringTable.mv(-584165359))) AndAlso frmSetups.ShowDialog() = DialogResult.OK Then
-        newsamName = frmSetups.ReceivedFileName
-        ttype = LanguageSession.DetectMode(tempfile)
-        If curm <> ttype Then
-          MsgBox(Language.GetText(StringTable.mv(-584165370), StringTable.mv(-584165332) & LanguageSession.GetName(curm) & StringTable.mv(-584165142) & LanguageSession.GetName(ttype) & StringTable.mv(-584165150)), MsgBoxStyle.Exclamation, StringTable.mv(-584165207))
+      If transferForm.Receive(tempfile, Language.GetText(StringTable.mv(-584165277), StringTable.mv(-584165359))) AndAlso transferForm.ShowDialog() = DialogResult.OK Then
+        receivedName = transferForm.ReceivedFileName
+        receivedMode = LanguageSession.DetectMode(tempfile)
+        If machineMode <> receivedMode Then
+          MsgBox(Language.GetText(StringTable.mv(-584165370), StringTable.mv(-584165332) & LanguageSession.GetName(machineMode) & StringTable.mv(-584165142) & LanguageSession.GetName(receivedMode) & StringTable.mv(-584165150)), MsgBoxStyle.Exclamation, StringTable.mv(-584165207))
         End If
         ' A numeric received name loses leading zeros, e.g. "00042" becomes "42".
-        If CurrentMachine.Setting(StringTable.mv(-584164513), True) AndAlso IsNumeric(newsamName) Then
-          newsamName = CStr(CLng(newsamName))
+        If CurrentMachine.Setting(StringTable.mv(-584164513), True) AndAlso IsNumeric(receivedName) Then
+          receivedName = CStr(CLng(receivedName))
         End If
-        If newsamName = String.Empty Then
+        If receivedName = String.Empty Then
           ' An empty name is replaced by a default built from the machine name and a fixed date.
-          newsamName = LanguageSession.DefaultFileName(cboCurrentMachine.Text, #1/1/1974#)
+          receivedName = LanguageSession.DefaultFileName(cboCurrentMachine.Text, #1/1/1974#)
         End If
 
         info = New frmInfo()
@@ -335,7 +333,7 @@ Partial Public Class frmMain
           info.FileNameBox.Enabled = False
           info.LocationBox.Enabled = False
         Else
-          info.FileNameBox.Text = newsamName
+          info.FileNameBox.Text = receivedName
           info.LocationBox.Text = Me.GARDENORDirectoryTree1.SelectPath
         End If
         info.SizeBox.Text = FileLen(tempfile).ToString()
@@ -382,12 +380,12 @@ Partial Public Class frmMain
       Catch ex As Exception
         CleanupList.Add(tempfile)
       End Try
-      frmSetups.Dispose()
+      transferForm.Dispose()
     End If
 
   End Sub
 
-  Private Overloads Sub OnKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+  Private Sub MainFormKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
 
     Select Case e.KeyCode
       Case Keys.F4 ' F4 key
@@ -418,7 +416,7 @@ Partial Public Class frmMain
     aSettings.ShowDialog()
     ' Rebuilds the combo from the .map files present after the dialog, keeping the current machine
     ' selected when it still exists.
-    RefreshFileList()
+    RefreshMachineList()
   End Sub
 
   Private Function XorValues(ByVal val As Integer, ByVal key As Integer) As Integer

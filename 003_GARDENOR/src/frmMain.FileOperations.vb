@@ -2,7 +2,6 @@ Imports System.IO
 Imports System.Windows.Forms
 Imports System.Drawing
 Imports System.Diagnostics
-Imports System.Drawing.Printing
 Imports System.Collections.Specialized
 
 
@@ -14,20 +13,20 @@ Partial Public Class frmMain
     ''' still waiting for a choice.
     ''' </summary>
     Private _dropAction As DropAction
-    Private Sub CreateFolderClick(ByVal e As System.Object, ByVal as1 As System.EventArgs)
+    Private Sub CreateFolderClick(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Cancelling the input box returns an empty string, so no folder is created.
-        Dim MDIname As String = InputBox(Language.GetText(2040, "Enter the name of the new folder"), Language.GetText(2041, "New folder"))
-        If MDIname <> String.Empty Then
+        Dim folderName As String = InputBox(Language.GetText(2040, "Enter the name of the new folder"), Language.GetText(2041, "New folder"))
+        If folderName <> String.Empty Then
             Dim dirpath As String = GARDENORDirectoryTree1.SelectPath
 
             Try
                 ' CreateDirectory also creates any missing parent folders, so a name containing
                 ' "\" creates nested folders.
-                Directory.CreateDirectory(dirpath & "\" & MDIname)
+                Directory.CreateDirectory(dirpath & "\" & folderName)
                 ' The tree is refreshed first so the new folder's node exists before it is
                 ' selected.
                 GARDENORDirectoryTree1.RefreshTree()
-                GARDENORDirectoryTree1.SelectPath = dirpath & "\" & MDIname
+                GARDENORDirectoryTree1.SelectPath = dirpath & "\" & folderName
             Catch ex As Exception
                 MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             End Try
@@ -35,7 +34,7 @@ Partial Public Class frmMain
     End Sub
     Private Sub OnSpareClick(ByVal e As System.Object, ByVal as1 As System.EventArgs)
     End Sub
-    Private Sub ClearHintFlag(ByVal e As System.Object, ByVal as1 As System.EventArgs)
+    Private Sub ClearHintFlag(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Writes only when the flag is still set, so later clicks leave the settings file
         ' untouched.
         If Settings.ReadBool(SEC_SETTINGS, KEY_SHOW_DIRS, True) = True Then
@@ -43,7 +42,7 @@ Partial Public Class frmMain
 
         End If
     End Sub
-    Private Sub ToggleOptionChecked(ByVal e As System.Object, ByVal as1 As System.EventArgs)
+    Private Sub ToggleShowAllFiles(ByVal sender As Object, ByVal e As System.EventArgs)
         ' The setting is saved first, then applied to the list, so the saved value and the view
         ' stay the same.
         Settings.WriteBool(SEC_SETTINGS, KEY_SHOW_ALL_FILES, WordWrapCheckBox.Checked)
@@ -55,13 +54,13 @@ Partial Public Class frmMain
         Dim ScreenPoint As Point
         Dim TargetNode As TreeNode
         Dim LastSelectedNode As TreeNode
-        Dim FT As String
+        Dim firstFile As String
         ScreenPoint = New Point(e.X, e.Y)
         ClientPoint = GARDENORDirectoryTree1.PointToClient(ScreenPoint)
 
         TargetNode = GARDENORDirectoryTree1.GetNodeAt(ClientPoint.X, ClientPoint.Y)
         LastSelectedNode = GARDENORDirectoryTree1.SelectedNode
-        FT = String.Empty
+        firstFile = String.Empty
 
         Dim s As Integer
         If (TargetNode IsNot Nothing) Then
@@ -88,9 +87,9 @@ Partial Public Class frmMain
                 TargetDir = GARDENORDirectoryTree1.NodeToPath(TargetNode) & "\"
                 If TargetDir <> String.Empty Then
                     Dim names() As String = e.Data.GetData(DataFormats.FileDrop)
-                    ' s is still 0 here, so FT holds the first dropped name; it is used afterwards
-                    ' to select that file in the list.
-                    FT = names(s)
+                    ' firstFile holds the first dropped name; it is used afterwards to select that
+                    ' file in the list.
+                    firstFile = names(0)
 
                     For s = 0 To names.Length - 1
                         Select Case _dropAction
@@ -112,7 +111,7 @@ Partial Public Class frmMain
                         GARDENORDirectoryTree1.SelectedNode = LastSelectedNode
                         GARDENORDirectoryTree1.EnableEventPost = True
                         GARDENORDirectoryTree1.SelectedNode = TargetNode
-                        EditorPanel.SelectFile(Path.GetFileName(FT))
+                        EditorPanel.SelectFile(Path.GetFileName(firstFile))
                     Case Else
                         ' The list is refreshed before the previous folder is reselected quietly,
                         ' so the moved files no longer appear in it.
@@ -157,7 +156,7 @@ Partial Public Class frmMain
     ''' The paste item depends only on the clipboard holding a file list; the other items and
     ''' buttons need a selected file.
     ''' </summary>
-    Private Sub ContextMenuOpening(ByVal e As System.Object, ByVal as1 As System.ComponentModel.CancelEventArgs)
+    Private Sub ContextMenuOpening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
         If My.Computer.Clipboard.ContainsFileDropList() Then
             ReplaceMenuItem.Enabled = True
         Else
@@ -191,11 +190,9 @@ Partial Public Class frmMain
         End If
     End Sub
     Private Sub ListDragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
-        Dim ClientPoint As Point
         Dim ScreenPoint As Point
 
         ScreenPoint = New Point(e.X, e.Y)
-        ClientPoint = EditorPanel.PointToClient(ScreenPoint)
         ' Drops whose sender is the form itself are ignored; only drops raised by other controls
         ' ask for copy or move.
         If sender IsNot Me Then
@@ -234,65 +231,58 @@ Partial Public Class frmMain
         End If
     End Sub
     Private Sub CopyFilesToClipboard(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim dataObject3 As DataObject = New DataObject()
-        Dim stream3 As MemoryStream
-        Dim byteArray3 As Byte()
-        Dim fileList3 As StringCollection
+        Dim data As DataObject = New DataObject()
+        Dim stream As MemoryStream
+        Dim fileList As StringCollection
         ' Written as the 4-byte "Preferred DropEffect" value; the paste handlers branch only on
         ' its first byte, so this byte must match a case there.
-        Dim byteArray4 As Byte() = {5, 0, 0, 0}
-        byteArray3 = byteArray4
-        stream3 = New MemoryStream()
-        stream3.Write(byteArray3, 0, byteArray3.Length)
+        Dim dropEffect As Byte() = {5, 0, 0, 0}
+        stream = New MemoryStream()
+        stream.Write(dropEffect, 0, dropEffect.Length)
         ' Rewound, as Mono hands the paste handlers this same stream.
-        stream3.Position = 0
-        fileList3 = New StringCollection()
-        fileList3.AddRange(EditorPanel.GetSelectedFilenames())
-        dataObject3.SetFileDropList(fileList3)
+        stream.Position = 0
+        fileList = New StringCollection()
+        fileList.AddRange(EditorPanel.GetSelectedFilenames())
+        data.SetFileDropList(fileList)
         ' Mono keeps the file drop as the StringCollection; the paste handlers read a String().
-        dataObject3.SetData(DataFormats.FileDrop, EditorPanel.GetSelectedFilenames())
-        dataObject3.SetData("Preferred DropEffect", stream3)
-        My.Computer.Clipboard.SetDataObject(dataObject3)
+        data.SetData(DataFormats.FileDrop, EditorPanel.GetSelectedFilenames())
+        data.SetData("Preferred DropEffect", stream)
+        My.Computer.Clipboard.SetDataObject(data)
     End Sub
     Private Sub CutFilesToClipboard(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim dataObject2 As DataObject = New DataObject()
-        Dim stream2 As MemoryStream
-        Dim byteArray2 As Byte()
-        Dim fileList2 As StringCollection
+        Dim data As DataObject = New DataObject()
+        Dim stream As MemoryStream
+        Dim fileList As StringCollection
         ' Same layout as in CopyFilesToClipboard; only the first byte differs, and the paste
         ' handlers map it to the other action.
-        Dim byteArray1 As Byte() = {2, 0, 0, 0}
-        byteArray2 = byteArray1
-        stream2 = New MemoryStream()
-        stream2.Write(byteArray2, 0, byteArray2.Length)
+        Dim dropEffect As Byte() = {2, 0, 0, 0}
+        stream = New MemoryStream()
+        stream.Write(dropEffect, 0, dropEffect.Length)
         ' Rewound, as Mono hands the paste handlers this same stream.
-        stream2.Position = 0
-        fileList2 = New StringCollection()
-        fileList2.AddRange(EditorPanel.GetSelectedFilenames())
-        dataObject2.SetFileDropList(fileList2)
+        stream.Position = 0
+        fileList = New StringCollection()
+        fileList.AddRange(EditorPanel.GetSelectedFilenames())
+        data.SetFileDropList(fileList)
         ' Mono keeps the file drop as the StringCollection; the paste handlers read a String().
-        dataObject2.SetData(DataFormats.FileDrop, EditorPanel.GetSelectedFilenames())
-        dataObject2.SetData("Preferred DropEffect", stream2)
-        My.Computer.Clipboard.SetDataObject(dataObject2)
+        data.SetData(DataFormats.FileDrop, EditorPanel.GetSelectedFilenames())
+        data.SetData("Preferred DropEffect", stream)
+        My.Computer.Clipboard.SetDataObject(data)
 
     End Sub
     Private Sub PasteFiles(ByVal sender As Object, ByVal e As System.EventArgs)
         If My.Computer.Clipboard.ContainsFileDropList() Then
-            Dim dataObject1 As IDataObject = My.Computer.Clipboard.GetDataObject()
-            Dim ScreenPoint1, ClientPoint1 As Point
-            ScreenPoint1 = New Point(System.Windows.Forms.Cursor.Position.X, System.Windows.Forms.Cursor.Position.Y)
-            ClientPoint1 = EditorPanel.PointToClient(ScreenPoint1)
-            Dim lastFile1 As String = String.Empty
-            If (dataObject1.GetDataPresent(DataFormats.FileDrop) = True) Then
+            Dim data As IDataObject = My.Computer.Clipboard.GetDataObject()
+            Dim lastFile As String = String.Empty
+            If (data.GetDataPresent(DataFormats.FileDrop) = True) Then
                 Dim dir As String = EditorPanel.GetCurrentPath() & "\"
                 _dropAction = DropAction.Copy
-                Dim byteArray1 As Byte() = {5, 0, 0, 0}
+                Dim dropEffect As Byte() = {5, 0, 0, 0}
                 ' Only the first of the four bytes is read; any value other than the two written
                 ' by the copy and cut handlers ends the paste. A file list without a drop effect is
                 ' copied.
-                Dim strm2 As MemoryStream = DirectCast(My.Computer.Clipboard.GetData("Preferred DropEffect"), MemoryStream)
-                If strm2 IsNot Nothing Then strm2.Read(byteArray1, 0, byteArray1.Length)
-                Select Case byteArray1(0)
+                Dim dropEffectStream As MemoryStream = DirectCast(My.Computer.Clipboard.GetData("Preferred DropEffect"), MemoryStream)
+                If dropEffectStream IsNot Nothing Then dropEffectStream.Read(dropEffect, 0, dropEffect.Length)
+                Select Case dropEffect(0)
                     Case 2
                         _dropAction = DropAction.Move
                     Case 5
@@ -307,9 +297,9 @@ Partial Public Class frmMain
                 Try
 
                     If dir <> String.Empty Then
-                        Dim Files() As String = dataObject1.GetData(DataFormats.FileDrop)
+                        Dim Files() As String = data.GetData(DataFormats.FileDrop)
                         For i As Integer = 0 To Files.Length - 1
-                            lastFile1 = Files(i)
+                            lastFile = Files(i)
                             ' Compared without case so that pasting into the folder a file already
                             ' lives in skips it instead of copying the file onto itself.
                             If Files(i).ToLower <> (dir & Path.GetFileName(Files(i))).ToLower Then
@@ -332,7 +322,7 @@ Partial Public Class frmMain
                         EditorPanel.RefreshFiles(False)
                         ' After a copy, the list selects the last file pasted; after a move,
                         ' nothing is selected.
-                        EditorPanel.SelectFile(Path.GetFileName(lastFile1))
+                        EditorPanel.SelectFile(Path.GetFileName(lastFile))
                     Case DropAction.Move
                         EditorPanel.RefreshFiles(False)
                 End Select
@@ -343,7 +333,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Enabled only while the clipboard holds a file drop list, since the paste handlers need one.
     ''' </summary>
-    Private Sub PasteMenuOpening(ByVal e As System.Object, ByVal as1 As System.ComponentModel.CancelEventArgs)
+    Private Sub PasteMenuOpening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
         If My.Computer.Clipboard.ContainsFileDropList() Then
             GoToLineMenuItem.Enabled = True
         Else
@@ -352,17 +342,14 @@ Partial Public Class frmMain
     End Sub
     Private Sub PasteFilesIntoFolder(ByVal sender As Object, ByVal e As System.EventArgs)
         If My.Computer.Clipboard.ContainsFileDropList() Then
-            Dim dataObject1 As IDataObject = My.Computer.Clipboard.GetDataObject()
-            Dim ScreenPoint1, ClientPoint1 As Point
-            ScreenPoint1 = New Point(System.Windows.Forms.Cursor.Position.X, System.Windows.Forms.Cursor.Position.Y)
-            ClientPoint1 = EditorPanel.PointToClient(ScreenPoint1)
-            If (dataObject1.GetDataPresent(DataFormats.FileDrop) = True) Then
+            Dim data As IDataObject = My.Computer.Clipboard.GetDataObject()
+            If (data.GetDataPresent(DataFormats.FileDrop) = True) Then
                 Dim dir As String = EditorPanel.GetCurrentPath() & "\"
                 _dropAction = DropAction.Copy
-                Dim byteArray1 As Byte() = {5, 0, 0, 0}
-                Dim strm2 As MemoryStream = DirectCast(My.Computer.Clipboard.GetData("Preferred DropEffect"), MemoryStream)
-                If strm2 IsNot Nothing Then strm2.Read(byteArray1, 0, byteArray1.Length)
-                Select Case byteArray1(0)
+                Dim dropEffect As Byte() = {5, 0, 0, 0}
+                Dim dropEffectStream As MemoryStream = DirectCast(My.Computer.Clipboard.GetData("Preferred DropEffect"), MemoryStream)
+                If dropEffectStream IsNot Nothing Then dropEffectStream.Read(dropEffect, 0, dropEffect.Length)
+                Select Case dropEffect(0)
                     Case 2
                         _dropAction = DropAction.Move
                     Case 5
@@ -375,7 +362,7 @@ Partial Public Class frmMain
                         Return
                 End Select
                 If dir <> String.Empty Then
-                    Dim Files() As String = dataObject1.GetData(DataFormats.FileDrop)
+                    Dim Files() As String = data.GetData(DataFormats.FileDrop)
                     Dim i As Integer
                     For i = 0 To Files.Length - 1
                         Select Case _dropAction
@@ -401,20 +388,20 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Deletes the selected files in the list; the tree is not refreshed here.
     ''' </summary>
-    Private Sub RefreshTreeClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub DeleteFilesClick(ByVal sender As Object, ByVal e As System.EventArgs)
 
         EditorPanel.DeleteSelectedFiles()
     End Sub
 
     Private Sub ExportMachineData(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim dirpath = System.IO.Path.GetDirectoryName(Application.ExecutablePath)
-        dirpath = dirpath & "\MazakEscape.exe"
+        Dim editorPath = System.IO.Path.GetDirectoryName(Application.ExecutablePath)
+        editorPath = editorPath & "\MazakEscape.exe"
         ' GetTempFileName creates an empty file; the editor writes into it, and it is deleted at
         ' the end whatever happens.
         Dim outTmp As String = System.IO.Path.GetTempFileName
         Dim proc As System.Diagnostics.Process = Nothing
         Dim procInfo As ProcessStartInfo = New ProcessStartInfo
-        procInfo.FileName = dirpath
+        procInfo.FileName = editorPath
 
         procInfo.Verb = "Open"
         ' Quoted so a temp path containing spaces reaches the editor as one argument.
@@ -423,10 +410,10 @@ Partial Public Class frmMain
         ' Shell execute is needed for the "Open" verb; with it, Process.Start may return Nothing,
         ' which the checks below handle.
         procInfo.UseShellExecute = True
-        Dim sel As New frmSelectMazak
-        ' The machine is chosen before the editor starts; sel1 is passed to the converter only if
-        ' the user saves.
-        Dim sel1 As Integer = sel.ShowDialog2()
+        Dim machineDialog As New frmSelectMazak
+        ' The machine is chosen before the editor starts; machineIndex is passed to the converter
+        ' only if the user saves.
+        Dim machineIndex As Integer = machineDialog.ShowDialog2()
 
 
         Try
@@ -454,14 +441,14 @@ Partial Public Class frmMain
 
                 If dlg.ShowDialog = Windows.Forms.DialogResult.OK Then
 
-                    Dim oAsciiConv1 As New ConnectionProfile(SettingsPath)
+                    Dim converter As New ConnectionProfile(SettingsPath)
                     ' Conversion runs on the UI thread, so the wait cursor covers the whole call.
                     Me.Cursor = Cursors.WaitCursor
-                    oAsciiConv1.setSourceFileName(outTmp)
-                    oAsciiConv1.setDestFileName(dlg.FileName)
-                    oAsciiConv1.setCurrentMachine(sel1)
-                    oAsciiConv1.setExtension(CurrentMachine.ReadString(SEC_SETTINGS, PROGRAM_TYPE, ProgExt))
-                    oAsciiConv1.StartConvertAsciiToEsp()
+                    converter.setSourceFileName(outTmp)
+                    converter.setDestFileName(dlg.FileName)
+                    converter.setCurrentMachine(machineIndex)
+                    converter.setExtension(CurrentMachine.ReadString(SEC_SETTINGS, PROGRAM_TYPE, ProgExt))
+                    converter.StartConvertAsciiToEsp()
                     Me.Cursor = Cursors.Default
                 End If
             End If
@@ -482,12 +469,12 @@ Partial Public Class frmMain
 
     End Sub
     Private Sub ExportToFile(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim dirpath = System.IO.Path.GetDirectoryName(Application.ExecutablePath)
-        dirpath = dirpath & "\MazakEscape.exe"
+        Dim editorPath = System.IO.Path.GetDirectoryName(Application.ExecutablePath)
+        editorPath = editorPath & "\MazakEscape.exe"
         Dim outTmp As String = System.IO.Path.GetTempFileName
         Dim proc As System.Diagnostics.Process = Nothing
         Dim procInfo As ProcessStartInfo = New ProcessStartInfo
-        procInfo.FileName = dirpath
+        procInfo.FileName = editorPath
 
         procInfo.Verb = "Open"
         procInfo.Arguments = DblQuote & outTmp & DblQuote
@@ -544,8 +531,8 @@ Partial Public Class frmMain
         Dim dlgOpen As New OpenFileDialog
         ' The machine is chosen before the source file; cancelling the file dialogs afterwards
         ' discards that choice.
-        Dim sel As New frmSelectMazak
-        Dim sel1 As Integer = sel.ShowDialog2()
+        Dim machineDialog As New frmSelectMazak
+        Dim machineIndex As Integer = machineDialog.ShowDialog2()
         dlgOpen.FileName = String.Empty
         dlgOpen.Filter = "All Files (*.*)|*.*"
         dlgOpen.DefaultExt = "sio"
@@ -559,13 +546,13 @@ Partial Public Class frmMain
             dlg.DefaultExt = CurrentMachine.ReadString(SEC_SETTINGS, PROGRAM_TYPE, ProgExt)
 
             If dlg.ShowDialog = Windows.Forms.DialogResult.OK Then
-                Dim oAsciiConv1 As New ConnectionProfile(SettingsPath)
+                Dim converter As New ConnectionProfile(SettingsPath)
                 Me.Cursor = Cursors.WaitCursor
-                oAsciiConv1.setSourceFileName(dlgOpen.FileName)
-                oAsciiConv1.setDestFileName(dlg.FileName)
-                oAsciiConv1.setCurrentMachine(sel1)
-                oAsciiConv1.setExtension(CurrentMachine.ReadString(SEC_SETTINGS, PROGRAM_TYPE, ProgExt))
-                oAsciiConv1.StartConvertAsciiToEsp()
+                converter.setSourceFileName(dlgOpen.FileName)
+                converter.setDestFileName(dlg.FileName)
+                converter.setCurrentMachine(machineIndex)
+                converter.setExtension(CurrentMachine.ReadString(SEC_SETTINGS, PROGRAM_TYPE, ProgExt))
+                converter.StartConvertAsciiToEsp()
                 Me.Cursor = Cursors.Default
             End If
         End If
