@@ -56,10 +56,10 @@ Partial Public NotInheritable Class FileBrowser
 
     Private timerdelayedmessages As System.Threading.Timer = Nothing
 
-    Private IsActive As Boolean = False
+    Private listing As Boolean = False
     Private _folder As String = String.Empty
     Private _filter As String = "*.*"
-    Private showfiletypes As Boolean = True 'Show all filetypes by default
+    Private showallfiles As Boolean = True 'Show all filetypes by default
 
     Private enableddragdrop As Boolean = False
     ''' <summary>
@@ -85,7 +85,7 @@ Partial Public NotInheritable Class FileBrowser
 
     Private currentlyselecteditems As String = String.Empty
     Private currentfilename As String
-    Private headerclickedevent As ColumnHeader
+    Private sortcolumn As ColumnHeader
     Private lastfolder As String
 
 #End Region
@@ -202,7 +202,7 @@ Partial Public NotInheritable Class FileBrowser
     End Sub
 
     Public Sub SetShowAllFiles(ByVal showall As Boolean)
-        showfiletypes = showall
+        showallfiles = showall
         Me.RefreshFiles(True)
     End Sub
 
@@ -338,7 +338,7 @@ Partial Public NotInheritable Class FileBrowser
         Else
             currentfilename = String.Empty
         End If
-        IsActive = True
+        listing = True
         pnlWait.Visible = True
         pnlWait.Refresh()
         ListView1.BeginUpdate()
@@ -349,7 +349,7 @@ Partial Public NotInheritable Class FileBrowser
                 Dim patterns() As String = ListedPatterns()
                 For Each file As String In IO.Directory.GetFiles(_folder)
                     Dim info As New IO.FileInfo(file)
-                    If showfiletypes OrElse patterns.Any(Function(pattern) info.Name.ToLower() Like pattern) Then
+                    If showallfiles OrElse patterns.Any(Function(pattern) info.Name.ToLower() Like pattern) Then
                         Dim item As ListViewItem = ListView1.Items.Add(info.Name)
                         item.SubItems.Add(info.Length.ToString())
                         item.SubItems.Add(info.Extension.TrimStart("."c).ToUpper())
@@ -365,7 +365,7 @@ Partial Public NotInheritable Class FileBrowser
             Me.SortList()
             ListView1.EndUpdate()
             pnlWait.Visible = False
-            IsActive = False
+            listing = False
         End Try
         RaiseEvent FolderLoaded(Me, EventArgs.Empty)
         RaiseEvent ListViewSelectedItemChanged(Me, EventArgs.Empty)
@@ -410,22 +410,22 @@ Partial Public NotInheritable Class FileBrowser
         Dim main As frmMain = TryCast(Me.FindForm(), frmMain)
         Dim numeric As Boolean = True
         If main IsNot Nothing AndAlso main.CurrentMachine IsNot Nothing Then numeric = main.CurrentMachine.ReadBool(StringTable.GetString(-584140454), StringTable.GetString(-584158004), True)
-        If headerclickedevent Is Nothing Then headerclickedevent = ListView1.Columns(0)
-        ListView1.ListViewItemSorter = New ColumnSorter(headerclickedevent.Index, sortorder, numeric)
+        If sortcolumn Is Nothing Then sortcolumn = ListView1.Columns(0)
+        ListView1.ListViewItemSorter = New ColumnSorter(sortcolumn.Index, sortorder, numeric)
     End Sub
 
     Private Sub ListView1_ColumnClick(ByVal sender As Object, ByVal e As ColumnClickEventArgs) Handles ListView1.ColumnClick
-        If headerclickedevent Is ListView1.Columns(e.Column) AndAlso sortorder = SortOrder.Ascending Then
+        If sortcolumn Is ListView1.Columns(e.Column) AndAlso sortorder = SortOrder.Ascending Then
             sortorder = SortOrder.Descending
         Else
             sortorder = SortOrder.Ascending
         End If
-        headerclickedevent = ListView1.Columns(e.Column)
+        sortcolumn = ListView1.Columns(e.Column)
         Me.SortList()
     End Sub
 
     Private Sub ListView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ListView1.SelectedIndexChanged
-        If IsActive Then Return
+        If listing Then Return
         If ListView1.SelectedItems.Count > 0 Then
             currentfilename = ListView1.SelectedItems(0).Text
             RaiseEvent UserSelection(Me.SelectedFile())
@@ -495,7 +495,6 @@ Partial Public NotInheritable Class FileBrowser
 
 
         Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements IComparer.Compare
-            Dim result As Integer
             ' A row without the sort column compares equal to anything, which also avoids indexing
             ' past SubItems.
             If CType(x, ListViewItem).SubItems.Count <= SortCol Then Return 0
@@ -568,9 +567,8 @@ Partial Public NotInheritable Class FileBrowser
                         Return DateTime.Parse(ytext).CompareTo(DateTime.Parse(xtext))
                 End Select
             End If
-            ' Columns other than 0 to 4 reach here and compare equal, since result is never
-            ' assigned.
-            Return result
+            ' Columns other than 0 to 4 reach here and compare equal.
+            Return 0
         End Function
 
     End Class
