@@ -178,27 +178,23 @@ Partial Public NotInheritable Class FileBrowser
     ''' The machine's program extension (".nc", "*.nc" or "nc"; several may be separated by ";", ","
     ''' or spaces). Applied by the next refresh.
     ''' </summary>
-    Public Sub FileType(ByVal extension As String)
+    Public Sub SetProgramExtension(ByVal extension As String)
         _filter = extension
     End Sub
 
     ''' <summary>
-    ''' Further extensions of the machine that are listed too, written as for FileType.
+    ''' Further extensions of the machine that are listed too, written as for SetProgramExtension.
     ''' </summary>
-    Public Sub Configure(ByVal extensions As String)
+    Public Sub SetOtherExtensions(ByVal extensions As String)
         _extensions = extensions
     End Sub
 
     ''' <summary>
     ''' Files can be dragged out of the list and dropped onto it.
     ''' </summary>
-    Public Sub Configure(ByVal allowdragdrop As Boolean)
+    Public Sub AllowDragDrop(ByVal allowdragdrop As Boolean)
         enableddragdrop = allowdragdrop
         ListView1.AllowDrop = allowdragdrop
-    End Sub
-
-    Public Sub FileType(ByVal showall As Boolean)
-        Me.SetShowAllFiles(showall)
     End Sub
 
     Public Sub SetShowAllFiles(ByVal showall As Boolean)
@@ -209,7 +205,7 @@ Partial Public NotInheritable Class FileBrowser
     ''' <summary>
     ''' The grid lines of the list.
     ''' </summary>
-    Public Sub SelectedFile(ByVal showgrid As Boolean)
+    Public Sub ShowGridLines(ByVal showgrid As Boolean)
         ListView1.GridLines = showgrid
     End Sub
 
@@ -308,7 +304,7 @@ Partial Public NotInheritable Class FileBrowser
     ''' <summary>
     ''' Empties the list before a new folder is loaded.
     ''' </summary>
-    Public Sub ClearFilters()
+    Public Sub ClearItems()
         ListView1.Items.Clear()
     End Sub
 

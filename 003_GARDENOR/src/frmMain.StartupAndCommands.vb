@@ -43,7 +43,7 @@ Partial Public Class frmMain
         Settings.SetType = cSettings.SettingsType.Ini
         ' In demo mode the trial window shows the days left; it ends the program once the trial is over.
         If Demo Then frmTrial.ShowDialog()
-        EditorPanel.Configure(True)
+        EditorPanel.AllowDragDrop(True)
         EditorPanel.ContextMenuStrip = contMain
         languageName = Settings.ReadString(StringTable.GetString(-584140454), StringTable.GetString(-584140472), String.Empty)
         ' Translation runs only when a language is configured and it differs from the StringTable
@@ -89,8 +89,8 @@ Partial Public Class frmMain
         ShowGridCheckBox.Checked = SaveAsMenuItem.Checked
         ShowRulerCheckBox.Checked = ViewMenuItem.Checked
         WordWrapCheckBox.Checked = Settings.ReadBool(StringTable.GetString(-584140454), StringTable.GetString(-584170419), True)
-        EditorPanel.FileType(WordWrapCheckBox.Checked)
-        EditorPanel.SelectedFile(SaveAsMenuItem.Checked)
+        EditorPanel.SetShowAllFiles(WordWrapCheckBox.Checked)
+        EditorPanel.ShowGridLines(SaveAsMenuItem.Checked)
         If ViewMenuItem.Checked Then
             MainSplitContainer.Panel2Collapsed = False
         Else
@@ -179,8 +179,8 @@ Partial Public Class frmMain
             Dim startPath As String = CurrentMachine.ReadString(StringTable.GetString(-584140454), StringTable.GetString(-584170363), StringTable.GetString(-584170316))
             GARDENORDirectoryTree1.RootItem = rootItem
             GARDENORDirectoryTree1.SelectPath = startPath
-            EditorPanel.FileType(CurrentMachine.ReadString(StringTable.GetString(-584140454), StringTable.GetString(-584170331), StringTable.GetString(-584130944)))
-            EditorPanel.Configure(CurrentMachine.ReadString(StringTable.GetString(-584140454), StringTable.GetString(-584169647), StringTable.GetString(-584169602)))
+            EditorPanel.SetProgramExtension(CurrentMachine.ReadString(StringTable.GetString(-584140454), StringTable.GetString(-584170331), StringTable.GetString(-584130944)))
+            EditorPanel.SetOtherExtensions(CurrentMachine.ReadString(StringTable.GetString(-584140454), StringTable.GetString(-584169647), StringTable.GetString(-584169602)))
         Catch ex As Exception
             ' On any read or tree error the method returns before the changed flag and command
             ' states are reset.
@@ -223,7 +223,7 @@ Partial Public Class frmMain
     Private Sub ToggleGrid(ByVal sender As Object, ByVal e As EventArgs)
         SaveAsMenuItem.Checked = Not SaveAsMenuItem.Checked
         Settings.SaveSetting(StringTable.GetString(-584170078), SaveAsMenuItem, StringTable.GetString(-584140454))
-        EditorPanel.SelectedFile(SaveAsMenuItem.Checked)
+        EditorPanel.ShowGridLines(SaveAsMenuItem.Checked)
     End Sub
     Private Sub ShowOptions(ByVal sender As Object, ByVal e As EventArgs)
         My.Forms.frmSettings.ShowDialog()

@@ -101,7 +101,7 @@ Partial Public Class frmMain
   Private Sub LoadLocation(ByVal selectedPath As String, ByVal item As CShItem)
     Dim defaultCursor As Cursor = Cursors.Default
     Cursor.Current = Cursors.WaitCursor
-    EditorPanel.ClearFilters()
+    EditorPanel.ClearItems()
     EditorPanel.Update()
     lvwPreviewPages.Items.Clear()
     lvwPreviewPages.Update()

@@ -224,7 +224,7 @@ Public Class FileBrowserTests
     <Fact>
     Public Sub ShowAllGridAndAddressBoxAreSavedAndShown()
         Dim m As frmMain = Main()
-        m.EditorPanel.FileType("nc")
+        m.EditorPanel.SetProgramExtension("nc")
         m.WordWrapCheckBox.Checked = False
         Run(m, "ToggleShowAllFiles")
         Assert.Equal({"a.nc"}, Listed(m.EditorPanel))
@@ -276,9 +276,9 @@ Public Class FileBrowserTests
     <Fact>
     Public Sub ListsMachineExtensionsInAnyWritingOrEveryFileWhenShowAllIsOn()
         Dim b As FileBrowser = Browser("P1.NC", "p2.nc", "x.eia", "n.txt", "p.ncx", "readme")
-        b.FileType(".nc")
-        b.Configure("eia; *.t?t")
-        b.FileType(False)
+        b.SetProgramExtension(".nc")
+        b.SetOtherExtensions("eia; *.t?t")
+        b.SetShowAllFiles(False)
         Assert.Equal({"n.txt", "P1.NC", "p2.nc", "x.eia"}, Listed(b).OrderBy(Function(n) n.ToLower()).ToArray())
         b.SetShowAllFiles(True)
         Assert.Equal(6, Listed(b).Length)
