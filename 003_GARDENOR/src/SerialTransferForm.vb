@@ -6,8 +6,8 @@ Partial Public NotInheritable Class SerialTransferForm
 
 
     Private _remoteDevice As String = String.Empty
-    Private strformlang As GARDENOR.cLanguage.CLanguage = New GARDENOR.cLanguage.CLanguage
-    Private strfilename As String = String.Empty
+    Private formlanguage As GARDENOR.cLanguage.CLanguage = New GARDENOR.cLanguage.CLanguage
+    Private machinefile As String = String.Empty
     Private filename As String = String.Empty
     Private pbiconmode As LanguageSession.TransferMode = LanguageSession.TransferMode.None
     Private ExtraInfo As String = "Receiving"
@@ -33,7 +33,7 @@ Partial Public NotInheritable Class SerialTransferForm
     Private sendername As String
     Private receivername As String
     Private transferinfo As String
-    Private fullpath_irdadebug As String = String.Empty
+    Private debugfile As String = String.Empty
     Private lasterror As String = String.Empty
     Private lastmessage As String = String.Empty
 
@@ -54,17 +54,17 @@ Partial Public NotInheritable Class SerialTransferForm
 
     Public Sub New(ByVal file As String)
         InitializeComponent()
-        ' Runs first. The settings file opened below uses strfilename as it stands after this
+        ' Runs first. The settings file opened below uses machinefile as it stands after this
         ' call.
         LoadTransferFile(file)
         Dim language As String = frmMain.Settings.ReadString(StringTable.Decode(-584140454), StringTable.Decode(-584140472), String.Empty)
         ' Translation is skipped when the setting is empty or equals one excluded name, compared
         ' lower-cased.
         If language <> String.Empty And language.ToLower() <> StringTable.Decode(-584140417) Then
-            strformlang.LanguageFile(Path.GetDirectoryName(Application.ExecutablePath) & StringTable.Decode(-584131729) & language & StringTable.Decode(-584140435))
-            strformlang.Translate(Me)
+            formlanguage.LanguageFile(Path.GetDirectoryName(Application.ExecutablePath) & StringTable.Decode(-584131729) & language & StringTable.Decode(-584140435))
+            formlanguage.Translate(Me)
         End If
-        settings = New GARDENOR.cSettings(strfilename)
+        settings = New GARDENOR.cSettings(machinefile)
         settings.SetType = GARDENOR.cSettings.SettingsType.Ini
         Dim mode As String = settings.ReadString(StringTable.Decode(-584140454), StringTable.Decode(-584140448), StringTable.Decode(-584133199))
         ' Parsed into two fields. Both hold the same mode here but can be changed independently
@@ -119,7 +119,7 @@ Partial Public NotInheritable Class SerialTransferForm
     ''' machine's.
     ''' </summary>
     Private Sub LoadTransferFile(ByVal file As String)
-        strfilename = file
+        machinefile = file
         _remoteDevice = Path.GetFileNameWithoutExtension(file)
         devicesname = Environment.MachineName
     End Sub
@@ -137,7 +137,7 @@ Partial Public NotInheritable Class SerialTransferForm
     ''' Readies the form to send tempFile, the program in tape form that LanguageSession wrote
     ''' from sourceFile. False when the port is not open or there is nothing to send.
     ''' </summary>
-    Public Function ConfigureConsumable(ByVal tempFile As String, ByVal sourceFile As String) As Boolean
+    Public Function PrepareSend(ByVal tempFile As String, ByVal sourceFile As String) As Boolean
         sending = True
         filename = tempFile
         rffilename = Path.GetFileName(sourceFile)
@@ -242,8 +242,8 @@ Partial Public NotInheritable Class SerialTransferForm
         BlinkTimer.Stop()
         sentfile = (result = DialogResult.OK)
         If sentfile AndAlso debug_isenabled_tosave AndAlso sfdDebug.ShowDialog() = DialogResult.OK Then
-            fullpath_irdadebug = sfdDebug.FileName
-            File.WriteAllBytes(fullpath_irdadebug, spComm.Encoding.GetBytes(transferdata.ToString()))
+            debugfile = sfdDebug.FileName
+            File.WriteAllBytes(debugfile, spComm.Encoding.GetBytes(transferdata.ToString()))
         End If
         Me.DialogResult = result
     End Sub

@@ -258,7 +258,7 @@ Partial Public Class frmMain
             End If
           End If
 
-          If transferForm.ConfigureConsumable(tempfile, sFile) Then
+          If transferForm.PrepareSend(tempfile, sFile) Then
             transferForm.ShowDialog()
           End If
 

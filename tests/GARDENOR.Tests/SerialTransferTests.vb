@@ -152,6 +152,6 @@ Public Class SerialTransferTests
         Assert.Equal(1, messages)
         Assert.Equal(DialogResult.Abort, form.DialogResult)
         Assert.False(form.Receive(Path.Combine(dir, "temp.tmp"), "Receive"))
-        Assert.False(form.ConfigureConsumable(map, map))
+        Assert.False(form.PrepareSend(map, map))
     End Sub
 End Class
