@@ -5,15 +5,15 @@ Imports GARDENOR.Strings
 Partial Public NotInheritable Class TextViewer
 
     Private loadedcontent As Boolean = False
-    Private strformlang As CLanguage.CLanguage
+    Private formlanguage As CLanguage.CLanguage
     Private cFile As String
     Private cd As LanguageSession.TransferMode
     Private cPath As String = String.Empty
     Public DisplayTitle As String
     Public DisplayFooter As String
 
-    Private stackcountpage As Integer = 0 'the index of the current page.
-    Private stackcount As Integer = 0
+    Private pagenumber As Integer = 0 'the number of the page being printed.
+    Private nextline As Integer = 0
     Private myfont As Font
     Private nfontsize As Boolean = True
 
@@ -30,7 +30,7 @@ Partial Public NotInheritable Class TextViewer
         myfont = New Font("tahoma", 10)
         ' This is a separate CLanguage from the one held inside gui. A file loaded into either
         ' does not reach the other.
-        strformlang = New CLanguage.CLanguage
+        formlanguage = New CLanguage.CLanguage
     End Sub
 
     ' Demo mode shows and prints only this many lines from the start of the program.
@@ -65,7 +65,7 @@ Partial Public NotInheritable Class TextViewer
     Public WriteOnly Property ViewLanguage() As String
         Set(ByVal value As String)
             If value <> String.Empty AndAlso value.ToLower <> "english" Then
-                strformlang.LanguageFile(IO.Path.GetDirectoryName(Application.ExecutablePath) & "\Languages\" & value & ".xml")
+                formlanguage.LanguageFile(IO.Path.GetDirectoryName(Application.ExecutablePath) & "\Languages\" & value & ".xml")
             End If
         End Set
     End Property
@@ -86,7 +86,7 @@ Partial Public NotInheritable Class TextViewer
         Dim lines() As String = IO.File.ReadAllLines(cFile)
         If ChopCode And ShowChop And lines.Length > choplines Then
             ReDim Preserve lines(choplines)
-            lines(choplines) = strformlang.GetText("ViewChop", "(Demo version: the rest of the program is cut.)")
+            lines(choplines) = formlanguage.GetText("ViewChop", "(Demo version: the rest of the program is cut.)")
         End If
         rtbDisplay.Font = myfont
         rtbDisplay.Lines = lines
@@ -104,8 +104,8 @@ Partial Public NotInheritable Class TextViewer
     End Sub
 
     Private Sub PrintDocument1_BeginPrint(ByVal sender As Object, ByVal e As Printing.PrintEventArgs) Handles PrintDocument1.BeginPrint
-        stackcount = 0
-        stackcountpage = 0
+        nextline = 0
+        pagenumber = 0
     End Sub
 
     ' Each page: DisplayTitle and the program type at the top, the next lines of the program, then
@@ -118,18 +118,18 @@ Partial Public NotInheritable Class TextViewer
         Dim bodylines As Integer = Math.Max(1, CInt(Math.Floor(area.Height / lineheight)) - 2 * pagingsize)
         Dim lines() As String = rtbDisplay.Lines
         Dim y As Single = area.Top + pagingsize * lineheight
-        stackcountpage += 1
+        pagenumber += 1
         e.Graphics.DrawString(DisplayTitle, myfont, Brushes.Black, area.Left, area.Top)
         e.Graphics.DrawString(MazakType, myfont, Brushes.Black, area.Right - e.Graphics.MeasureString(MazakType, myfont).Width, area.Top)
-        Do While stackcount < lines.Length And bodylines > 0
-            e.Graphics.DrawString(lines(stackcount), myfont, Brushes.Black, area.Left, y)
+        Do While nextline < lines.Length And bodylines > 0
+            e.Graphics.DrawString(lines(nextline), myfont, Brushes.Black, area.Left, y)
             y += lineheight
-            stackcount += 1
+            nextline += 1
             bodylines -= 1
         Loop
         e.Graphics.DrawString(DisplayFooter, myfont, Brushes.Black, area.Left, area.Bottom - lineheight)
-        Dim page As String = String.Format(strformlang.GetText("ViewPage", "Page {0}"), stackcountpage)
+        Dim page As String = String.Format(formlanguage.GetText("ViewPage", "Page {0}"), pagenumber)
         e.Graphics.DrawString(page, myfont, Brushes.Black, area.Right - e.Graphics.MeasureString(page, myfont).Width, area.Bottom - lineheight)
-        e.HasMorePages = stackcount < lines.Length
+        e.HasMorePages = nextline < lines.Length
     End Sub
 End Class
