@@ -41,7 +41,7 @@ Public NotInheritable Class LanguageSession
     End Enum
 
     ' Program files are written without a byte order mark, which a machine would read as part of
-    ' the program (Mono's FileEncoding writes one).
+    ' the program (Mono's Encoding.Default writes one).
     Private Shared ReadOnly FileEncoding As Encoding = New UTF8Encoding(False)
     Private Shared ReadOnly CommentRule As New Regex("\(([^)]*)\)?")
     Private Shared ReadOnly WordRule As New Regex("^[A-Za-z][-+.0-9]*")
@@ -80,7 +80,7 @@ Public NotInheritable Class LanguageSession
         Return If(mode = TransferMode.None, TransferMode.Plain, mode)
     End Function
 
-    Public Function VerifyLabelType(ByVal file As String, ByVal mode As TransferMode) As Boolean
+    Public Function IsMode(ByVal file As String, ByVal mode As TransferMode) As Boolean
         Return DetectMode(file) = mode
     End Function
 
@@ -150,7 +150,7 @@ Public NotInheritable Class LanguageSession
     ''' and the comment. The four arrays come back the same length; with no items they keep one empty
     ''' element, as the callers size them (AnalyzeFile writes index 0 of a .bmp program).
     ''' </summary>
-    Public Sub SearchFiles(ByVal file As String, ByVal mode As TransferMode, ByRef types As String(), ByRef titles As String(), ByRef values As String(), ByRef comments As String())
+    Public Sub ReadItems(ByVal file As String, ByVal mode As TransferMode, ByRef types As String(), ByRef titles As String(), ByRef values As String(), ByRef comments As String())
         Dim t As New List(Of String), ti As New List(Of String), v As New List(Of String), c As New List(Of String)
         Dim lines As List(Of String) = SplitLines(ReadText(file))
         For Each i As Integer In BlockLines(lines)

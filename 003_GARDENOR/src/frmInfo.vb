@@ -205,7 +205,7 @@ Public Class frmInfo
         ReDim itemComments(0)
 
 
-        cParser.SearchFiles(tmpFile, MType, itemTypes, itemTitles, itemValues, itemComments)
+        cParser.ReadItems(tmpFile, MType, itemTypes, itemTitles, itemValues, itemComments)
         System.IO.File.Delete(tmpFile)
 
         DetailsList.Items.Clear()

@@ -181,7 +181,7 @@ Partial Public Class frmMain
       If Language IsNot Nothing Then
         FileTools.LoadLanguage(Language.GetLanguageFile())
       End If
-      FileTools.SearchFiles(tempFile, mode, items, words, blocks, comments)
+      FileTools.ReadItems(tempFile, mode, items, words, blocks, comments)
       ' The extension is compared without case, so ".BMP" takes this path too.
       If IO.Path.GetExtension(fileName).ToLower = ".bmp" Then
         words(0) = LanguageSession.ReadBMPStr(tempFile)
@@ -248,7 +248,7 @@ Partial Public Class frmMain
           End If
           LanguageSession.FileRepair(sFile, tempfile)
 
-          If Not FileTools.VerifyLabelType(tempfile, machineMode) Then
+          If Not FileTools.IsMode(tempfile, machineMode) Then
             ' Answering Yes continues with a label type that failed verification; only No stops
             ' here.
             If MsgBox(Language.GetText("cSystem", "UpgradeStatement"), MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question) = MsgBoxResult.No Then

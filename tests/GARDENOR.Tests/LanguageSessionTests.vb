@@ -148,12 +148,12 @@ Public Class LanguageSessionTests
     Public Sub Items_AreCommentedBlocks_OneEmptyWithoutComments()
         Dim s As New LanguageSession
         Dim a(0), b(0), c(0), d(0) As String
-        s.SearchFiles(Put("i.mds", Prog & "N30 (AFTER END)" & vbLf), M.Plain, a, b, c, d)
+        s.ReadItems(Put("i.mds", Prog & "N30 (AFTER END)" & vbLf), M.Plain, a, b, c, d)
         Assert.Equal({"O", "N"}, a)
         Assert.Equal({"O1234", "N10"}, b)
         Assert.Equal({"", "G00 X1.0"}, c)
         Assert.Equal({"OLD NAME", "RAPID"}, d)
-        s.SearchFiles(Put("j.mds", "%" & vbLf & "O1" & vbLf & "G0" & vbLf & "%"), M.Plain, a, b, c, d)
+        s.ReadItems(Put("j.mds", "%" & vbLf & "O1" & vbLf & "G0" & vbLf & "%"), M.Plain, a, b, c, d)
         Assert.Equal({"", "", "", ""}, {a.Single(), b.Single(), c.Single(), d.Single()})
     End Sub
 
@@ -184,7 +184,7 @@ Public Class LanguageSessionTests
         Assert.Equal(M.Text, LanguageSession.DetectMode(Put("t.mds", "O1" & vbLf & "G0")))
         Assert.Equal(M.Plain, LanguageSession.DetectMode(Put("p.mds", Prog)))
         Assert.Equal(M.VNC_, LanguageSession.DetectMode(Put("v.mds", "%VNC_" & vbLf & "O1")))
-        Assert.True(New LanguageSession().VerifyLabelType(Put("v.mds", "%VNC_" & vbLf & "O1"), M.VNC_))
+        Assert.True(New LanguageSession().IsMode(Put("v.mds", "%VNC_" & vbLf & "O1"), M.VNC_))
     End Sub
 
     <Fact>
