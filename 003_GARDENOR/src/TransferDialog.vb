@@ -42,7 +42,7 @@ Partial Public NotInheritable Class TransferDialog
     ''' <summary>
     ''' The program to send; its folder and name are shown.
     ''' </summary>
-    Public Sub LoadSettings(ByVal file As String)
+    Public Sub SetProgram(ByVal file As String)
         filename = file
         lblFrom.Text = Path.GetDirectoryName(file)
         lblFilename.Text = Path.GetFileName(file)

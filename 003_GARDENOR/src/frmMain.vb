@@ -217,7 +217,7 @@ Partial Public Class frmMain
       transferForm.Outcome = TransferDialog.TransferResult.CreateMachine
       transferForm.lblTo.Text = Me.cboCurrentMachine.Text
       transferForm.TargetName = sSelectedMachine
-      transferForm.LoadSettings(EditorPanel.CurrentPath)
+      transferForm.SetProgram(EditorPanel.CurrentPath)
       transferForm.ShowDialog()
     Else
       'Check Language file for existence

@@ -43,7 +43,7 @@ Public Class TransferTests
         dlg.Outcome = TransferDialog.TransferResult.CreateMachine
         Part(Of Label)(dlg, "lblTo").Text = "Mill"
         dlg.TargetName = "MILL1"
-        dlg.LoadSettings(program)
+        dlg.SetProgram(program)
         dlg.Show()
         Return dlg
     End Function
