@@ -1,7 +1,7 @@
 Public NotInheritable Class ConnectionProfile
     Private portname As String
     Private protocol As String
-    Private profilename As String
+    Private machinefolder As String
     Private address As String
     Private remark As String = String.Empty
     Private connected As Boolean
@@ -12,11 +12,11 @@ Public NotInheritable Class ConnectionProfile
     Private machine As Integer = -1
 
     ''' <summary>
-    ''' Only the profile name is set here; port, protocol, address and baud rate keep their type
+    ''' Only the machine folder is set here; port, protocol, address and baud rate keep their type
     ''' defaults until assigned.
     ''' </summary>
-    Public Sub New(Optional ByVal name As String = "?")
-        profilename = name
+    Public Sub New(Optional ByVal folder As String = "?")
+        machinefolder = folder
     End Sub
 
     Public Sub setSourceFileName(ByVal file As String)
@@ -35,8 +35,8 @@ Public NotInheritable Class ConnectionProfile
     Public Sub setCurrentMachine(ByVal index As Integer)
         machine = index
         If index < 0 Then Return
-        Dim name As String = IO.Path.GetFileNameWithoutExtension(frmSelectMazak.Machines(profilename)(index))
-        protocol = New cSettings(profilename & StringTable.GetString(-584131729) & name & StringTable.GetString(-584163616)).Setting(StringTable.GetString(-584140448), LanguageSession.GetName(LanguageSession.TransferMode.None))
+        Dim name As String = IO.Path.GetFileNameWithoutExtension(frmSelectMazak.Machines(machinefolder)(index))
+        protocol = New cSettings(machinefolder & StringTable.GetString(-584131729) & name & StringTable.GetString(-584163616)).Setting(StringTable.GetString(-584140448), LanguageSession.GetName(LanguageSession.TransferMode.None))
     End Sub
 
     Public Sub setExtension(ByVal ext As String)
