@@ -413,7 +413,7 @@ Partial Public Class frmMain
         Dim machineDialog As New frmSelectMazak
         ' The machine is chosen before the editor starts; machineIndex is passed to the converter
         ' only if the user saves.
-        Dim machineIndex As Integer = machineDialog.ShowDialog2()
+        Dim machineIndex As Integer = machineDialog.ChooseMachine()
 
 
         Try
@@ -532,7 +532,7 @@ Partial Public Class frmMain
         ' The machine is chosen before the source file; cancelling the file dialogs afterwards
         ' discards that choice.
         Dim machineDialog As New frmSelectMazak
-        Dim machineIndex As Integer = machineDialog.ShowDialog2()
+        Dim machineIndex As Integer = machineDialog.ChooseMachine()
         dlgOpen.FileName = String.Empty
         dlgOpen.Filter = "All Files (*.*)|*.*"
         dlgOpen.DefaultExt = "sio"

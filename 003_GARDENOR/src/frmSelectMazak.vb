@@ -55,7 +55,7 @@ Public Class frmSelectMazak
     ''' <summary>
     ''' The index of the chosen machine, or -1 when cancelled or nothing was chosen.
     ''' </summary>
-    Public Function ShowDialog2() As Integer
+    Public Function ChooseMachine() As Integer
         For Each f As String In Machines(frmMain.SettingsPath())
             lstMachines.Items.Add(IO.Path.GetFileNameWithoutExtension(f))
         Next
