@@ -1,6 +1,5 @@
 Imports System.IO.Ports
 Imports System.IO
-Imports GARDENOR.Strings
 
 Partial Public NotInheritable Class SerialTransferForm
 

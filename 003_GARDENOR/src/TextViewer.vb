@@ -1,6 +1,5 @@
 Option Strict On
 Option Explicit On
-Imports GARDENOR.Strings
 
 Partial Public NotInheritable Class TextViewer
 

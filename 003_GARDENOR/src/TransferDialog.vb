@@ -1,6 +1,4 @@
-Imports System.IO.Ports
 Imports System.IO
-Imports GARDENOR.Strings
 
 Partial Public NotInheritable Class TransferDialog
     Public Outcome As TransferResult

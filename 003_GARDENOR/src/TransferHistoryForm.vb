@@ -1,5 +1,4 @@
 Imports System.IO
-Imports GARDENOR.Strings
 
 Partial Public NotInheritable Class TransferHistoryForm
     Private projectfile As String
