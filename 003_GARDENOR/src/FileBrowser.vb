@@ -192,9 +192,9 @@ Partial Public NotInheritable Class FileBrowser
     ''' <summary>
     ''' Files can be dragged out of the list and dropped onto it.
     ''' </summary>
-    Public Sub AllowDragDrop(ByVal allowdragdrop As Boolean)
-        enableddragdrop = allowdragdrop
-        ListView1.AllowDrop = allowdragdrop
+    Public Sub AllowDragDrop(ByVal allow As Boolean)
+        enableddragdrop = allow
+        ListView1.AllowDrop = allow
     End Sub
 
     Public Sub SetShowAllFiles(ByVal showall As Boolean)
