@@ -2,7 +2,7 @@ Imports System.Linq
 Imports System.Reflection
 Imports GARDENOR
 
-''' <summary>The file list of the main window (issue 5): file commands through frmMain's handlers, then the listing rules.</summary>
+''' <summary>The file list of the main window: file commands through frmMain's handlers, then the listing rules.</summary>
 <Collection("MainForm")>
 Public Class FileBrowserTests
     Implements IDisposable

@@ -3,7 +3,7 @@ Imports GARDENOR
 Imports M = GARDENOR.LanguageSession.TransferMode
 Imports K = GARDENOR.LanguageSession.LicenseStatus
 
-''' <summary>Program files (issue 4): contents list, file properties, comments.</summary>
+''' <summary>Program files: contents list, file properties, comments.</summary>
 <Collection("MainForm")>
 Public Class LanguageSessionTests
     Implements IDisposable
@@ -35,7 +35,7 @@ Public Class LanguageSessionTests
         Directory.Delete(dir, True)
     End Sub
 
-    ' Job 1: with View on, selecting a program in the file list fills the contents list with its items.
+    ' With View on, selecting a program in the file list fills the contents list with its items.
     <Fact>
     Public Sub Job1_SelectingProgramFillsContentsList()
         Put("a.nc", Prog)
@@ -70,7 +70,7 @@ Public Class LanguageSessionTests
         Assert.Equal("O0100", main.lvwPreviewPages.Items.Cast(Of ListViewItem).Single().SubItems(1).Text)
     End Sub
 
-    ' Job 2: frmInfo shows the comment and items; a rename, a move and a new comment are saved.
+    ' frmInfo shows the comment and items; a rename, a move and a new comment are saved.
     <Fact>
     Public Sub Job2_FilePropertiesShowAndSaveChanges()
         Dim info As frmInfo = InfoFor(Put("P1.sio", Prog))
@@ -101,7 +101,7 @@ Public Class LanguageSessionTests
         Assert.True(File.Exists(Path.Combine(subFolder, "P4.sio")))
     End Sub
 
-    ' Job 3: the preview opens the viewer on the repaired copy, which goes on the cleanup list.
+    ' The preview opens the viewer on the repaired copy, which goes on the cleanup list.
     <Fact>
     Public Sub Job3_PreviewShowsRepairedCopyAndQueuesIt()
         Dim m As frmMain = TestEnv.ShowMain()

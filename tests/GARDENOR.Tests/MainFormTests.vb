@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports GARDENOR
 Imports ICSharpCode.SharpZipLib.Zip
 
-''' <summary>The main window (issue 3): start, machines, folder tree, file list, keys, closing.</summary>
+''' <summary>The main window: start, machines, folder tree, file list, keys, closing.</summary>
 <Collection("MainForm")>
 Public Class MainFormTests
     Implements IDisposable

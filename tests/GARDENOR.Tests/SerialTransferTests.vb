@@ -3,7 +3,7 @@ Imports System.Linq
 Imports GARDENOR
 
 ''' <summary>
-''' Sending and receiving programs over the serial line (issue 7), against the machine stand-in:
+''' Sending and receiving programs over the serial line, against the machine stand-in:
 ''' a socat pty pair, the program on one end, stubs/machine.sh on the other. Mono's SerialPort
 ''' opens the pty only with stubs/native/ptyshim.so in LD_PRELOAD of the test process.
 ''' </summary>

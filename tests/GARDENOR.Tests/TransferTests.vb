@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports GARDENOR
 Imports M = GARDENOR.LanguageSession.TransferMode
 
-''' <summary>Folder transfers, history, and the external editor's export and import (issue 8).</summary>
+''' <summary>Folder transfers, history, and the external editor's export and import.</summary>
 Public Class TransferTests
     Implements IDisposable
 
@@ -113,7 +113,7 @@ Public Class TransferTests
         Directory.Delete(dir, True)
     End Sub
 
-    ' Job 1: the send command copies the selected program into the machine's folder and shows when it is taken.
+    ' The send command copies the selected program into the machine's folder and shows when it is taken.
     <Fact>
     Public Sub Job1_RemoteSendCopiesAndShowsTaken()
         Dim sent As String = Path.Combine(dir, "MILL1", "TO", "P1.nc")
@@ -136,7 +136,7 @@ Public Class TransferTests
         Assert.Equal(Part(Of ProgressBar)(dlg, "pbProgress").Maximum, Part(Of ProgressBar)(dlg, "pbProgress").Value)
     End Sub
 
-    ' Job 2: the receive command lists the programs waiting in the machine's folders; the chosen one is selected.
+    ' The receive command lists the programs waiting in the machine's folders; the chosen one is selected.
     <Fact>
     Public Sub Job2_RemoteReceiveListsAndSelectsChosen()
         Put("MILL1/FROM/A.nc", Prog)
@@ -157,7 +157,7 @@ Public Class TransferTests
         Assert.Equal(chosen, Part(Of FileBrowser)(MainForm(), "EditorPanel").CurrentPath)
     End Sub
 
-    ' Job 3: a text program is converted for the chosen machine and saved with the program extension.
+    ' A text program is converted for the chosen machine and saved with the program extension.
     <Fact>
     Public Sub Job3_ImportFromFileConvertsWithExtension()
         Dim saved As String = Convert(Profile("None", "GTX_"), Put("src.txt", Prog), "Program.txt", 1, ".nc")
@@ -165,7 +165,7 @@ Public Class TransferTests
         Assert.Equal(M.GTX_, LanguageSession.DetectMode(saved))
     End Sub
 
-    ' Job 4: the editor stand-in, started as frmMain starts it, saves the edited program and exits
+    ' The editor stand-in, started as frmMain starts it, saves the edited program and exits
     ' with 1; the saved program is then converted.
     <Fact>
     Public Sub Job4_ExportFromEditorConvertsSavedProgram()

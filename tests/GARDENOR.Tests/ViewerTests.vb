@@ -4,7 +4,7 @@ Imports System.Linq
 Imports System.Reflection
 Imports GARDENOR
 
-''' <summary>The viewer (issue 6): preview from the main window, printing, demo cut, paging.</summary>
+''' <summary>The viewer: preview from the main window, printing, demo cut, paging.</summary>
 <Collection("MainForm")>
 Public Class ViewerTests
     Implements IDisposable
@@ -62,7 +62,7 @@ Public Class ViewerTests
         Return False
     End Function
 
-    ' Job 1: the preview command opens frmView on the selected program.
+    ' The preview command opens frmView on the selected program.
     <Fact>
     Public Sub Job1_PreviewOpensViewerWithNameTextAndComment()
         Dim f As String = Program(3)
@@ -84,7 +84,7 @@ Public Class ViewerTests
         view.Close()
     End Sub
 
-    ' Job 2: printing draws title, program and footer on every page, and starts again at page 1.
+    ' Printing draws title, program and footer on every page, and starts again at page 1.
     <Fact>
     Public Sub Job2_PrintPageDrawsHeaderBodyFooterAndRestarts()
         Dim v As TextViewer = Viewer(Program(3))
@@ -120,7 +120,7 @@ Public Class ViewerTests
         Assert.True(Inked(pages.Last(), 708, 720))
     End Sub
 
-    ' Job 3 and the cut: in demo mode only the start is shown, followed by the notice; a short
+    ' In demo mode only the start is shown, followed by the notice; a short
     ' program or a machine with the cut turned off shows everything.
     <Fact>
     Public Sub Job3_DemoShowsStartAndNoticeOnly()

@@ -3,7 +3,7 @@ Imports System.Linq
 Imports System.Net
 Imports GARDENOR
 
-''' <summary>Settings, update notice, trial and help windows, and the main window's exit and view toggle (issue 9).</summary>
+''' <summary>Settings, update notice, trial and help windows, and the main window's exit and view toggle.</summary>
 <Collection("MainForm")>
 Public Class WindowsTests
     Implements IDisposable
