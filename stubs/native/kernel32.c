@@ -1,4 +1,4 @@
-/* Stand-in for the Windows profile API of kernel32.dll that 002_GARDENOR/src/cIni.cs declares
+/* Stand-in for the Windows profile API of kernel32.dll that src/GARDENOR.Settings/cIni.cs declares
    (GetPrivateProfileStringW, GetPrivateProfileIntW, WritePrivateProfileStringW,
    WritePrivateProfileSectionW, GetPrivateProfileSectionNamesW, GetPrivateProfileSectionW),
    working on real ini files: plain UTF-8 text, one "[section]" or "key=value" per line.

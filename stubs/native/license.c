@@ -1,4 +1,4 @@
-/* Stand-in for the licence library license.dll (License.dll) that 003_GARDENOR/src/frmMain.vb
+/* Stand-in for the licence library license.dll (License.dll) that src/GARDENOR/frmMain.vb
    and frmTrial.vb declare. It always refuses: every check returns 0 and GetHash returns 0, so
    frmMain's CheckLicIsOk(k) Xor GetHash() and frmTrial's CheckWebLicIsOk(c) Xor GetHash() stay 0
    and never equal the accepted value; the licence and an activation are never valid. The name
