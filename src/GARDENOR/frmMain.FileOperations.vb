@@ -32,7 +32,7 @@ Partial Public Class frmMain
             End Try
         End If
     End Sub
-    Private Sub OnSpareClick(ByVal e As System.Object, ByVal as1 As System.EventArgs)
+    Private Sub OnSpareClick(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
     Private Sub ClearHintFlag(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Writes only when the flag is still set, so later clicks leave the settings file
